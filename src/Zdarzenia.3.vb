@@ -1,0 +1,941 @@
+Partial Public Class Zdarzenia
+    Inherits System.Windows.Forms.Form
+#Region "Obsługa klawiszy"
+
+    ''' <summary>
+    ''' Handler for the search button. It fills the report grid for the card in Raport_karta, for
+    ''' the month given by Raport_rok and Raport_miesiac, and then totals the hours. On Error Resume
+    ''' Next covers the whole method. Any statement that fails, such as CInt on a non-numeric time
+    ''' field, is passed over and the method carries on with the next statement.
+    ''' </summary>
+    Private Sub Klawisz_szukaj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        On Error Resume Next
+        ' Clear the grid first, so that a second search, or one stopped by the check below, never
+        ' shows the previous person's rows.
+        Tabela_Raport.Rows.Clear()
+        ' The handler runs on the UI thread, so the grid and the form are repainted by hand at
+        ' each stage. Otherwise nothing new would show until the method returns.
+        Tabela_Raport.Refresh()
+        ' The card grid's selection colour is the flag that a person has been chosen. Any other
+        ' colour stops here, with the report grid already cleared and before the progress bar or
+        ' the file are touched.
+        If Tabela_Karty.RowsDefaultCellStyle.SelectionBackColor <> Color.Yellow Then
+            MsgBox("proszę wskazać osobę", MsgBoxStyle.Critical, "Zalvanix")
+            Exit Sub
+        End If
+        ' The progress bar counts three stages: rows built, values reset and file read. It is put
+        ' back to 0 at the end.
+        Tasma.Minimum = 0
+        Tasma.Maximum = 3
+
+        ' This starts from the 0 left by the previous run, so it shows stage 1.
+        Tasma.Value = Tasma.Value + 1
+        Me.Refresh()
+        'Tworzenie miesiąca
+        Dim Data_tymczasowa As DateTime
+
+        Dim Miesiac As DateTime
+        Dim Dzien_s As String
+        ' The date is parsed from the year and month texts joined with dashes and day 01. The same
+        ' two texts, joined with nothing between them, form the file name below. So year text Y
+        ' and month text M give the date Y-M-01 and the file YM.txt, and the month has to be
+        ' written the same way for both.
+        Data_tymczasowa = Raport_rok.Text & "-" & Raport_miesiac.Text & "-01"
+        ' Miesiac keeps the first day of the chosen month. Only its Month is used, to stop the
+        ' loop below.
+        Miesiac = Data_tymczasowa
+        Dzien_s = ""
+        ' Minutes worked on days 1 to 31. Each stays 0 for a day with no entry and exit pair, so
+        ' the sum below only counts complete days.
+        Dim Praca_1, Praca_2, Praca_3, Praca_4, Praca_5, Praca_6, Praca_7, Praca_8 As Integer
+        Dim Praca_9, Praca_10, Praca_11, Praca_12, Praca_13, Praca_14, Praca_15, Praca_16 As Integer
+        Dim Praca_17, Praca_18, Praca_19, Praca_20, Praca_21, Praca_22, Praca_23, Praca_24 As Integer
+        Dim Praca_25, Praca_26, Praca_27, Praca_28, Praca_29, Praca_30, Praca_31 As Integer
+        Dim Praca_suma As Integer
+
+        ' One row per calendar day, starting at row 0 for day 1. The loop stops when adding a day
+        ' rolls into the next month, so it writes 28 to 31 rows.
+        Do While Data_tymczasowa.Month = Miesiac.Month
+            ' DayOfWeek numbers Sunday as 0 and Monday as 1. The digit string is compared with the
+            ' enum's number.
+            If Data_tymczasowa.DayOfWeek = "1" Then Dzien_s = "pn"
+            If Data_tymczasowa.DayOfWeek = "2" Then Dzien_s = "wt"
+            If Data_tymczasowa.DayOfWeek = "3" Then Dzien_s = "sd"
+            If Data_tymczasowa.DayOfWeek = "4" Then Dzien_s = "cz"
+            If Data_tymczasowa.DayOfWeek = "5" Then Dzien_s = "pt"
+            If Data_tymczasowa.DayOfWeek = "6" Then Dzien_s = "sb"
+            If Data_tymczasowa.DayOfWeek = "0" Then Dzien_s = "nd"
+            ' Column 0 gets the date as text and column 1 the weekday abbreviation. Columns 2 to 4
+            ' are filled later with entry, exit and hours.
+            Tabela_Raport.Rows.Add(CStr(Data_tymczasowa), Dzien_s)
+            Data_tymczasowa = Data_tymczasowa.AddDays(1)
+        Loop
+        ' Pad the grid to 32 rows so that rows 0 to 30 exist for days 1 to 31 in any month, and
+        ' row 31 always holds the total. In a 28-day month rows 28 to 30 stay blank. A record for
+        ' a day the month does not have still writes into one of these blank rows and counts in
+        ' the total.
+        Do While Tabela_Raport.Rows.Count < 32
+            Tabela_Raport.Rows.Add("", "", "", "", "")
+        Loop
+        ' Shade all six cells of the total row so it stands apart from the day rows.
+        Tabela_Raport.Rows(31).Cells(0).Style.BackColor = Color.WhiteSmoke
+        Tabela_Raport.Rows(31).Cells(1).Style.BackColor = Color.WhiteSmoke
+        Tabela_Raport.Rows(31).Cells(2).Style.BackColor = Color.WhiteSmoke
+        Tabela_Raport.Rows(31).Cells(3).Style.BackColor = Color.WhiteSmoke
+        Tabela_Raport.Rows(31).Cells(4).Style.BackColor = Color.WhiteSmoke
+        Tabela_Raport.Rows(31).Cells(5).Style.BackColor = Color.WhiteSmoke
+        ' Stage 2: day rows are in place.
+        Tasma.Value = 2
+        Me.Refresh()
+
+        ' Day-to-variable map used by every block below. P1 is day 1, W1 day 2, P2 day 3, W2 day
+        ' 4, alternating up to P8 day 15 and W8 day 16. Then S1 is day 17 and C1 day 18,
+        ' alternating up to C7 day 30 and S8 day 31. Raport_godzin* hold the day's earliest entry
+        ' and Raport_godzinW_po* the latest exit; the same suffix means the same day. Moving any
+        ' name out of step puts its times on the wrong row.
+        Dim Raport_godzinP1, Raport_godzinP2, Raport_godzinP3, Raport_godzinP4, Raport_godzinP5, Raport_godzinP6, Raport_godzinP7, Raport_godzinP8 As String
+        Dim Raport_godzinW1, Raport_godzinW2, Raport_godzinW3, Raport_godzinW4, Raport_godzinW5, Raport_godzinW6, Raport_godzinW7, Raport_godzinW8 As String
+        Dim Raport_godzinS1, Raport_godzinS2, Raport_godzinS3, Raport_godzinS4, Raport_godzinS5, Raport_godzinS6, Raport_godzinS7, Raport_godzinS8 As String
+        Dim Raport_godzinC1, Raport_godzinC2, Raport_godzinC3, Raport_godzinC4, Raport_godzinC5, Raport_godzinC6, Raport_godzinC7 As String
+
+        ' Each value is "HHMM", or "HHMM" followed by "s", so it is four or five characters long.
+        ' Empty means no record of that kind for that day.
+        Dim Raport_godzinW_poP1, Raport_godzinW_poP2, Raport_godzinW_poP3, Raport_godzinW_poP4, Raport_godzinW_poP5, Raport_godzinW_poP6, Raport_godzinW_poP7, Raport_godzinW_poP8 As String
+        Dim Raport_godzinW_poW1, Raport_godzinW_poW2, Raport_godzinW_poW3, Raport_godzinW_poW4, Raport_godzinW_poW5, Raport_godzinW_poW6, Raport_godzinW_poW7, Raport_godzinW_poW8 As String
+        Dim Raport_godzinW_poS1, Raport_godzinW_poS2, Raport_godzinW_poS3, Raport_godzinW_poS4, Raport_godzinW_poS5, Raport_godzinW_poS6, Raport_godzinW_poS7, Raport_godzinW_poS8 As String
+        Dim Raport_godzinW_poC1, Raport_godzinW_poC2, Raport_godzinW_poC3, Raport_godzinW_poC4, Raport_godzinW_poC5, Raport_godzinW_poC6, Raport_godzinW_poC7 As String
+
+        ' An empty string is the "nothing found yet" state the scan tests for. Each run starts
+        ' every day from it.
+        Raport_godzinP1 = ""
+        Raport_godzinP2 = ""
+        Raport_godzinP3 = ""
+        Raport_godzinP4 = ""
+        Raport_godzinP5 = ""
+        Raport_godzinP6 = ""
+        Raport_godzinP7 = ""
+        Raport_godzinP8 = ""
+
+        Raport_godzinW1 = ""
+        Raport_godzinW2 = ""
+        Raport_godzinW3 = ""
+        Raport_godzinW4 = ""
+        Raport_godzinW5 = ""
+        Raport_godzinW6 = ""
+        Raport_godzinW7 = ""
+        Raport_godzinW8 = ""
+
+        Raport_godzinS1 = ""
+        Raport_godzinS2 = ""
+        Raport_godzinS3 = ""
+        Raport_godzinS4 = ""
+        Raport_godzinS5 = ""
+        Raport_godzinS6 = ""
+        Raport_godzinS7 = ""
+        Raport_godzinS8 = ""
+
+        Raport_godzinC1 = ""
+        Raport_godzinC2 = ""
+        Raport_godzinC3 = ""
+        Raport_godzinC4 = ""
+        Raport_godzinC5 = ""
+        Raport_godzinC6 = ""
+        Raport_godzinC7 = ""
+
+        Raport_godzinW_poP1 = ""
+        Raport_godzinW_poP2 = ""
+        Raport_godzinW_poP3 = ""
+        Raport_godzinW_poP4 = ""
+        Raport_godzinW_poP5 = ""
+        Raport_godzinW_poP6 = ""
+        Raport_godzinW_poP7 = ""
+        Raport_godzinW_poP8 = ""
+
+        Raport_godzinW_poW1 = ""
+        Raport_godzinW_poW2 = ""
+        Raport_godzinW_poW3 = ""
+        Raport_godzinW_poW4 = ""
+        Raport_godzinW_poW5 = ""
+        Raport_godzinW_poW6 = ""
+        Raport_godzinW_poW7 = ""
+        Raport_godzinW_poW8 = ""
+
+        Raport_godzinW_poS1 = ""
+        Raport_godzinW_poS2 = ""
+        Raport_godzinW_poS3 = ""
+        Raport_godzinW_poS4 = ""
+        Raport_godzinW_poS5 = ""
+        Raport_godzinW_poS6 = ""
+        Raport_godzinW_poS7 = ""
+        Raport_godzinW_poS8 = ""
+
+        Raport_godzinW_poC1 = ""
+        Raport_godzinW_poC2 = ""
+        Raport_godzinW_poC3 = ""
+        Raport_godzinW_poC4 = ""
+        Raport_godzinW_poC5 = ""
+        Raport_godzinW_poC6 = ""
+        Raport_godzinW_poC7 = ""
+
+        Praca_1 = ""
+        Praca_2 = ""
+        Praca_3 = ""
+        Praca_4 = ""
+        Praca_5 = ""
+        Praca_6 = ""
+        Praca_7 = ""
+        Praca_8 = ""
+        Praca_9 = ""
+        Praca_10 = ""
+        Praca_11 = ""
+        Praca_12 = ""
+        Praca_13 = ""
+        Praca_14 = ""
+        Praca_15 = ""
+        Praca_16 = ""
+        Praca_17 = ""
+        Praca_18 = ""
+        Praca_19 = ""
+        Praca_20 = ""
+        Praca_21 = ""
+        Praca_22 = ""
+        Praca_23 = ""
+        Praca_24 = ""
+        Praca_25 = ""
+        Praca_26 = ""
+        Praca_27 = ""
+        Praca_28 = ""
+        Praca_29 = ""
+        Praca_30 = ""
+        Praca_31 = ""
+        ' Stage 3: reading the month file.
+        Tasma.Value = "3"
+        Me.Refresh()
+        ' One file per month holds records for every card, at a fixed path. Without it the grid
+        ' keeps only the date rows and the total shows 0:00.
+        If My.Computer.FileSystem.FileExists("C:\Zalvanix\RCP_X\" & Raport_rok.Text & Raport_miesiac.Text & ".txt") Then
+            Dim Wiersz As String
+            ' File number 6 stays open until FileClose below; opening number 6 again in between
+            ' would fail.
+            FileOpen(6, "C:\Zalvanix\RCP_X\" & Raport_rok.Text & Raport_miesiac.Text & ".txt", OpenMode.Input)
+            Do
+                ' Wiersz is emptied before every read because this is how the loop ends. At end of
+                ' file Input raises an error and On Error Resume Next passes over it. Wiersz then
+                ' stays empty and the length test below leaves the loop. Without this reset Wiersz
+                ' would keep the last record and the loop would repeat it with no end.
+                Wiersz = ""
+                ' Input reads one comma- or line-delimited field, not a whole line. A record
+                ' containing a comma arrives as two shorter reads.
+                Input(6, Wiersz)
+                ' Any record shorter than 10 characters ends the scan of the whole file, not just
+                ' that record. Records after a blank or short line are never read.
+                If Len(Wiersz) < 10 Then Exit Do
+
+                ' Record layout as read here, by 1-based character position: 13 to 20 card number,
+                ' 31 to 32 day of month, 33 to 34 hour, 35 to 36 minute, 39 to 40 event code. The
+                ' card field is compared as text, so it has to equal the text box contents
+                ' exactly, leading zeros and padding included. Only the day comes from the record;
+                ' the year and month come from the file name.
+                If Mid(Wiersz, 13, 8) = Raport_karta.Text Then
+
+                    ' Codes "01" and "21" feed the entry values and keep the earliest time of the
+                    ' day. Codes "00" and "20" feed the exit values and keep the latest. A record
+                    ' with any other code, or with a day outside 01 to 31, changes nothing.
+                    If Mid(Wiersz, 39, 2) = "01" Then
+                        If Mid(Wiersz, 31, 2) = "01" Then
+                            ' The test "a" & X = "a" holds only while X is still empty. After
+                            ' that, the first four characters of the stored text are compared
+                            ' numerically with the new HHMM, which drops any trailing "s".
+                            ' Example: stored "0805" and a record at 07:45 give 805 > 745, so 0745
+                            ' replaces it. An equal time keeps what is already stored.
+                            If "a" & Raport_godzinP1 = "a" Or Mid(Raport_godzinP1, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "02" Then
+                            If "a" & Raport_godzinW1 = "a" Or Mid(Raport_godzinW1, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "03" Then
+                            If "a" & Raport_godzinP2 = "a" Or Mid(Raport_godzinP2, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "04" Then
+                            If "a" & Raport_godzinW2 = "a" Or Mid(Raport_godzinW2, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "05" Then
+                            If "a" & Raport_godzinP3 = "a" Or Mid(Raport_godzinP3, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "06" Then
+                            If "a" & Raport_godzinW3 = "a" Or Mid(Raport_godzinW3, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "07" Then
+                            If "a" & Raport_godzinP4 = "a" Or Mid(Raport_godzinP4, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "08" Then
+                            If "a" & Raport_godzinW4 = "a" Or Mid(Raport_godzinW4, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "09" Then
+                            If "a" & Raport_godzinP5 = "a" Or Mid(Raport_godzinP5, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "10" Then
+                            If "a" & Raport_godzinW5 = "a" Or Mid(Raport_godzinW5, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "11" Then
+                            If "a" & Raport_godzinP6 = "a" Or Mid(Raport_godzinP6, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "12" Then
+                            If "a" & Raport_godzinW6 = "a" Or Mid(Raport_godzinW6, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "13" Then
+                            If "a" & Raport_godzinP7 = "a" Or Mid(Raport_godzinP7, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "14" Then
+                            If "a" & Raport_godzinW7 = "a" Or Mid(Raport_godzinW7, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "15" Then
+                            If "a" & Raport_godzinP8 = "a" Or Mid(Raport_godzinP8, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "16" Then
+                            If "a" & Raport_godzinW8 = "a" Or Mid(Raport_godzinW8, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "17" Then
+                            ' From day 17 the names switch to S and C, still alternating: S1 day
+                            ' 17, C1 day 18, up to S8 day 31.
+                            If "a" & Raport_godzinS1 = "a" Or Mid(Raport_godzinS1, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "18" Then
+                            If "a" & Raport_godzinC1 = "a" Or Mid(Raport_godzinC1, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "19" Then
+                            If "a" & Raport_godzinS2 = "a" Or Mid(Raport_godzinS2, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "20" Then
+                            If "a" & Raport_godzinC2 = "a" Or Mid(Raport_godzinC2, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "21" Then
+                            If "a" & Raport_godzinS3 = "a" Or Mid(Raport_godzinS3, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "22" Then
+                            If "a" & Raport_godzinC3 = "a" Or Mid(Raport_godzinC3, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "23" Then
+                            If "a" & Raport_godzinS4 = "a" Or Mid(Raport_godzinS4, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "24" Then
+                            If "a" & Raport_godzinC4 = "a" Or Mid(Raport_godzinC4, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "25" Then
+                            If "a" & Raport_godzinS5 = "a" Or Mid(Raport_godzinS5, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "26" Then
+                            If "a" & Raport_godzinC5 = "a" Or Mid(Raport_godzinC5, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "27" Then
+                            If "a" & Raport_godzinS6 = "a" Or Mid(Raport_godzinS6, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "28" Then
+                            If "a" & Raport_godzinC6 = "a" Or Mid(Raport_godzinC6, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "29" Then
+                            If "a" & Raport_godzinS7 = "a" Or Mid(Raport_godzinS7, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "30" Then
+                            If "a" & Raport_godzinC7 = "a" Or Mid(Raport_godzinC7, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "31" Then
+                            If "a" & Raport_godzinS8 = "a" Or Mid(Raport_godzinS8, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        End If
+                    ElseIf Mid(Wiersz, 39, 2) = "21" Then
+                        If Mid(Wiersz, 31, 2) = "01" Then
+                            ' Code "21" is stored the same way as "01" but with "s" appended to
+                            ' the time. The marker shows in the grid after the minutes and is
+                            ' dropped wherever only the first four characters are read.
+                            If "a" & Raport_godzinP1 = "a" Or Mid(Raport_godzinP1, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "02" Then
+                            If "a" & Raport_godzinW1 = "a" Or Mid(Raport_godzinW1, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "03" Then
+                            If "a" & Raport_godzinP2 = "a" Or Mid(Raport_godzinP2, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "04" Then
+                            If "a" & Raport_godzinW2 = "a" Or Mid(Raport_godzinW2, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "05" Then
+                            If "a" & Raport_godzinP3 = "a" Or Mid(Raport_godzinP3, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "06" Then
+                            If "a" & Raport_godzinW3 = "a" Or Mid(Raport_godzinW3, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "07" Then
+                            If "a" & Raport_godzinP4 = "a" Or Mid(Raport_godzinP4, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "08" Then
+                            If "a" & Raport_godzinW4 = "a" Or Mid(Raport_godzinW4, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "09" Then
+                            If "a" & Raport_godzinP5 = "a" Or Mid(Raport_godzinP5, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "10" Then
+                            If "a" & Raport_godzinW5 = "a" Or Mid(Raport_godzinW5, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "11" Then
+                            If "a" & Raport_godzinP6 = "a" Or Mid(Raport_godzinP6, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "12" Then
+                            If "a" & Raport_godzinW6 = "a" Or Mid(Raport_godzinW6, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "13" Then
+                            If "a" & Raport_godzinP7 = "a" Or Mid(Raport_godzinP7, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "14" Then
+                            If "a" & Raport_godzinW7 = "a" Or Mid(Raport_godzinW7, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "15" Then
+                            If "a" & Raport_godzinP8 = "a" Or Mid(Raport_godzinP8, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "16" Then
+                            If "a" & Raport_godzinW8 = "a" Or Mid(Raport_godzinW8, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "17" Then
+                            If "a" & Raport_godzinS1 = "a" Or Mid(Raport_godzinS1, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "18" Then
+                            If "a" & Raport_godzinC1 = "a" Or Mid(Raport_godzinC1, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "19" Then
+                            If "a" & Raport_godzinS2 = "a" Or Mid(Raport_godzinS2, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "20" Then
+                            If "a" & Raport_godzinC2 = "a" Or Mid(Raport_godzinC2, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "21" Then
+                            If "a" & Raport_godzinS3 = "a" Or Mid(Raport_godzinS3, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "22" Then
+                            If "a" & Raport_godzinC3 = "a" Or Mid(Raport_godzinC3, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "23" Then
+                            If "a" & Raport_godzinS4 = "a" Or Mid(Raport_godzinS4, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "24" Then
+                            If "a" & Raport_godzinC4 = "a" Or Mid(Raport_godzinC4, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "25" Then
+                            If "a" & Raport_godzinS5 = "a" Or Mid(Raport_godzinS5, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "26" Then
+                            If "a" & Raport_godzinC5 = "a" Or Mid(Raport_godzinC5, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "27" Then
+                            If "a" & Raport_godzinS6 = "a" Or Mid(Raport_godzinS6, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "28" Then
+                            If "a" & Raport_godzinC6 = "a" Or Mid(Raport_godzinC6, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "29" Then
+                            If "a" & Raport_godzinS7 = "a" Or Mid(Raport_godzinS7, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "30" Then
+                            If "a" & Raport_godzinC7 = "a" Or Mid(Raport_godzinC7, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "31" Then
+                            If "a" & Raport_godzinS8 = "a" Or Mid(Raport_godzinS8, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        End If
+
+                    ElseIf Mid(Wiersz, 39, 2) = "00" Then
+                        If Mid(Wiersz, 31, 2) = "01" Then
+                            ' For exits the comparison is reversed, so a later HHMM replaces the
+                            ' stored one. Example: stored "1530" and a record at 16:10 give 1530 <
+                            ' 1610, and 1610 is kept.
+                            If "a" & Raport_godzinW_poP1 = "a" Or Mid(Raport_godzinW_poP1, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "02" Then
+                            If "a" & Raport_godzinW_poW1 = "a" Or Mid(Raport_godzinW_poW1, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "03" Then
+                            If "a" & Raport_godzinW_poP2 = "a" Or Mid(Raport_godzinW_poP2, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "04" Then
+                            If "a" & Raport_godzinW_poW2 = "a" Or Mid(Raport_godzinW_poW2, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "05" Then
+                            If "a" & Raport_godzinW_poP3 = "a" Or Mid(Raport_godzinW_poP3, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "06" Then
+                            If "a" & Raport_godzinW_poW3 = "a" Or Mid(Raport_godzinW_poW3, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "07" Then
+                            If "a" & Raport_godzinW_poP4 = "a" Or Mid(Raport_godzinW_poP4, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "08" Then
+                            If "a" & Raport_godzinW_poW4 = "a" Or Mid(Raport_godzinW_poW4, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "09" Then
+                            If "a" & Raport_godzinW_poP5 = "a" Or Mid(Raport_godzinW_poP5, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "10" Then
+                            If "a" & Raport_godzinW_poW5 = "a" Or Mid(Raport_godzinW_poW5, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "11" Then
+                            If "a" & Raport_godzinW_poP6 = "a" Or Mid(Raport_godzinW_poP6, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "12" Then
+                            If "a" & Raport_godzinW_poW6 = "a" Or Mid(Raport_godzinW_poW6, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "13" Then
+                            If "a" & Raport_godzinW_poP7 = "a" Or Mid(Raport_godzinW_poP7, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "14" Then
+                            If "a" & Raport_godzinW_poW7 = "a" Or Mid(Raport_godzinW_poW7, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "15" Then
+                            If "a" & Raport_godzinW_poP8 = "a" Or Mid(Raport_godzinW_poP8, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "16" Then
+                            If "a" & Raport_godzinW_poW8 = "a" Or Mid(Raport_godzinW_poW8, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "17" Then
+                            ' Exit values follow the same switch: W_poS1 day 17, W_poC1 day 18, up
+                            ' to W_poS8 day 31.
+                            If "a" & Raport_godzinW_poS1 = "a" Or Mid(Raport_godzinW_poS1, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "18" Then
+                            If "a" & Raport_godzinW_poC1 = "a" Or Mid(Raport_godzinW_poC1, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "19" Then
+                            If "a" & Raport_godzinW_poS2 = "a" Or Mid(Raport_godzinW_poS2, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "20" Then
+                            If "a" & Raport_godzinW_poC2 = "a" Or Mid(Raport_godzinW_poC2, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "21" Then
+                            If "a" & Raport_godzinW_poS3 = "a" Or Mid(Raport_godzinW_poS3, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "22" Then
+                            If "a" & Raport_godzinW_poC3 = "a" Or Mid(Raport_godzinW_poC3, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "23" Then
+                            If "a" & Raport_godzinW_poS4 = "a" Or Mid(Raport_godzinW_poS4, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "24" Then
+                            If "a" & Raport_godzinW_poC4 = "a" Or Mid(Raport_godzinW_poC4, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "25" Then
+                            If "a" & Raport_godzinW_poS5 = "a" Or Mid(Raport_godzinW_poS5, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "26" Then
+                            If "a" & Raport_godzinW_poC5 = "a" Or Mid(Raport_godzinW_poC5, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "27" Then
+                            If "a" & Raport_godzinW_poS6 = "a" Or Mid(Raport_godzinW_poS6, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "28" Then
+                            If "a" & Raport_godzinW_poC6 = "a" Or Mid(Raport_godzinW_poC6, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "29" Then
+                            If "a" & Raport_godzinW_poS7 = "a" Or Mid(Raport_godzinW_poS7, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "30" Then
+                            If "a" & Raport_godzinW_poC7 = "a" Or Mid(Raport_godzinW_poC7, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        ElseIf Mid(Wiersz, 31, 2) = "31" Then
+                            If "a" & Raport_godzinW_poS8 = "a" Or Mid(Raport_godzinW_poS8, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+
+                        End If
+                    ElseIf Mid(Wiersz, 39, 2) = "20" Then
+                        If Mid(Wiersz, 31, 2) = "01" Then
+                            ' Code "20" is stored like "00" with "s" appended.
+                            If "a" & Raport_godzinW_poP1 = "a" Or Mid(Raport_godzinW_poP1, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "02" Then
+                            If "a" & Raport_godzinW_poW1 = "a" Or Mid(Raport_godzinW_poW1, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "03" Then
+                            If "a" & Raport_godzinW_poP2 = "a" Or Mid(Raport_godzinW_poP2, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "04" Then
+                            If "a" & Raport_godzinW_poW2 = "a" Or Mid(Raport_godzinW_poW2, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "05" Then
+                            If "a" & Raport_godzinW_poP3 = "a" Or Mid(Raport_godzinW_poP3, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "06" Then
+                            If "a" & Raport_godzinW_poW3 = "a" Or Mid(Raport_godzinW_poW3, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "07" Then
+                            If "a" & Raport_godzinW_poP4 = "a" Or Mid(Raport_godzinW_poP4, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "08" Then
+                            If "a" & Raport_godzinW_poW4 = "a" Or Mid(Raport_godzinW_poW4, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "09" Then
+                            If "a" & Raport_godzinW_poP5 = "a" Or Mid(Raport_godzinW_poP5, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "10" Then
+                            If "a" & Raport_godzinW_poW5 = "a" Or Mid(Raport_godzinW_poW5, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "11" Then
+                            If "a" & Raport_godzinW_poP6 = "a" Or Mid(Raport_godzinW_poP6, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "12" Then
+                            If "a" & Raport_godzinW_poW6 = "a" Or Mid(Raport_godzinW_poW6, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "13" Then
+                            If "a" & Raport_godzinW_poP7 = "a" Or Mid(Raport_godzinW_poP7, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "14" Then
+                            If "a" & Raport_godzinW_poW7 = "a" Or Mid(Raport_godzinW_poW7, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "15" Then
+                            If "a" & Raport_godzinW_poP8 = "a" Or Mid(Raport_godzinW_poP8, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "16" Then
+                            If "a" & Raport_godzinW_poW8 = "a" Or Mid(Raport_godzinW_poW8, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "17" Then
+                            If "a" & Raport_godzinW_poS1 = "a" Or Mid(Raport_godzinW_poS1, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "18" Then
+                            If "a" & Raport_godzinW_poC1 = "a" Or Mid(Raport_godzinW_poC1, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "19" Then
+                            If "a" & Raport_godzinW_poS2 = "a" Or Mid(Raport_godzinW_poS2, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "20" Then
+                            If "a" & Raport_godzinW_poC2 = "a" Or Mid(Raport_godzinW_poC2, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "21" Then
+                            If "a" & Raport_godzinW_poS3 = "a" Or Mid(Raport_godzinW_poS3, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "22" Then
+                            If "a" & Raport_godzinW_poC3 = "a" Or Mid(Raport_godzinW_poC3, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "23" Then
+                            If "a" & Raport_godzinW_poS4 = "a" Or Mid(Raport_godzinW_poS4, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "24" Then
+                            If "a" & Raport_godzinW_poC4 = "a" Or Mid(Raport_godzinW_poC4, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "25" Then
+                            If "a" & Raport_godzinW_poS5 = "a" Or Mid(Raport_godzinW_poS5, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "26" Then
+                            If "a" & Raport_godzinW_poC5 = "a" Or Mid(Raport_godzinW_poC5, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "27" Then
+                            If "a" & Raport_godzinW_poS6 = "a" Or Mid(Raport_godzinW_poS6, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "28" Then
+                            If "a" & Raport_godzinW_poC6 = "a" Or Mid(Raport_godzinW_poC6, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "29" Then
+                            If "a" & Raport_godzinW_poS7 = "a" Or Mid(Raport_godzinW_poS7, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "30" Then
+                            If "a" & Raport_godzinW_poC7 = "a" Or Mid(Raport_godzinW_poC7, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        ElseIf Mid(Wiersz, 31, 2) = "31" Then
+                            If "a" & Raport_godzinW_poS8 = "a" Or Mid(Raport_godzinW_poS8, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+
+                        End If
+                    End If
+                End If
+            Loop
+            ' Release file number 6 so the next search can open it again.
+            FileClose(6)
+        Else
+            ' Shown when the chosen month has no file; the date rows stay on screen.
+            MsgBox("Brak raportu " & Raport_rok.Text & "-" & Raport_miesiac.Text, MsgBoxStyle.Critical, "Zalvanix")
+        End If
+        ' Godziny robocze
+        If Len(Raport_godzinP1) > 3 Then Tabela_Raport.Rows(0).Cells(2).Value = Mid(Raport_godzinP1, 1, 2) & ":" & Mid(Raport_godzinP1, 3, 2) & Mid(Raport_godzinP1, 5)
+        If Len(Raport_godzinW_poP1) > 3 Then Tabela_Raport.Rows(0).Cells(3).Value = Mid(Raport_godzinW_poP1, 1, 2) & ":" & Mid(Raport_godzinW_poP1, 3, 2) & Mid(Raport_godzinW_poP1, 5)
+        ' Each stored value is 4 or 5 characters, so a combined length above 6 happens only when
+        ' both the entry and the exit for the day exist. A day with only one of them shows that
+        ' time but adds nothing to the total.
+        If Len(Raport_godzinP1 & Raport_godzinW_poP1) > 6 Then
+            ' The exit must be later than the entry as a plain clock reading. An exit at or before
+            ' the entry, such as a shift running past midnight, leaves the hours cell blank and
+            ' that day's minutes at 0.
+            If CInt(Mid(Raport_godzinW_poP1, 1, 4)) > CInt(Mid(Raport_godzinP1, 1, 4)) Then
+                ' Minutes worked is exit minus entry, each turned into minutes since midnight.
+                ' Example: entry 0745 and exit 1610 give 16*60+10 - 7*60 - 45 = 970 - 465 = 505.
+                Praca_1 = (CInt(Mid(Raport_godzinW_poP1, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poP1, 3, 2)) - (CInt(Mid(Raport_godzinP1, 1, 2)) * 60) - (CInt(Mid(Raport_godzinP1, 3, 2)))
+                ' Shown as hours and two-digit minutes. Example: 505 \ 60 = 8 and 505 Mod 60 = 25,
+                ' and Mid(100 + 25, 2) gives "25", so the cell reads 8:25. A remainder of 5
+                ' becomes "105" and then "05".
+                Tabela_Raport.Rows(0).Cells(4).Value = Praca_1 \ 60 & ":" & Mid(100 + Praca_1 Mod 60, 2)
+            End If
+        End If
+        If Len(Raport_godzinW1) > 3 Then Tabela_Raport.Rows(1).Cells(2).Value = Mid(Raport_godzinW1, 1, 2) & ":" & Mid(Raport_godzinW1, 3, 2) & Mid(Raport_godzinW1, 5)
+        If Len(Raport_godzinW_poW1) > 3 Then Tabela_Raport.Rows(1).Cells(3).Value = Mid(Raport_godzinW_poW1, 1, 2) & ":" & Mid(Raport_godzinW_poW1, 3, 2) & Mid(Raport_godzinW_poW1, 5)
+        If Len(Raport_godzinW1 & Raport_godzinW_poW1) > 6 Then
+            If CInt(Mid(Raport_godzinW_poW1, 1, 4)) > CInt(Mid(Raport_godzinW1, 1, 4)) Then
+                Praca_2 = (CInt(Mid(Raport_godzinW_poW1, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poW1, 3, 2)) - (CInt(Mid(Raport_godzinW1, 1, 2)) * 60) - (CInt(Mid(Raport_godzinW1, 3, 2)))
+                Tabela_Raport.Rows(1).Cells(4).Value = Praca_2 \ 60 & ":" & Mid(100 + Praca_2 Mod 60, 2)
+            End If
+        End If
+        If Len(Raport_godzinP2) > 3 Then Tabela_Raport.Rows(2).Cells(2).Value = Mid(Raport_godzinP2, 1, 2) & ":" & Mid(Raport_godzinP2, 3, 2) & Mid(Raport_godzinP2, 5)
+        If Len(Raport_godzinW_poP2) > 3 Then Tabela_Raport.Rows(2).Cells(3).Value = Mid(Raport_godzinW_poP2, 1, 2) & ":" & Mid(Raport_godzinW_poP2, 3, 2) & Mid(Raport_godzinW_poP2, 5)
+        If Len(Raport_godzinP2 & Raport_godzinW_poP2) > 6 Then
+            If CInt(Mid(Raport_godzinW_poP2, 1, 4)) > CInt(Mid(Raport_godzinP2, 1, 4)) Then
+                Praca_3 = (CInt(Mid(Raport_godzinW_poP2, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poP2, 3, 2)) - (CInt(Mid(Raport_godzinP2, 1, 2)) * 60) - (CInt(Mid(Raport_godzinP2, 3, 2)))
+                Tabela_Raport.Rows(2).Cells(4).Value = Praca_3 \ 60 & ":" & Mid(100 + Praca_3 Mod 60, 2)
+            End If
+        End If
+
+        If Len(Raport_godzinW2) > 3 Then Tabela_Raport.Rows(3).Cells(2).Value = Mid(Raport_godzinW2, 1, 2) & ":" & Mid(Raport_godzinW2, 3, 2) & Mid(Raport_godzinW2, 5)
+        If Len(Raport_godzinW_poW2) > 3 Then Tabela_Raport.Rows(3).Cells(3).Value = Mid(Raport_godzinW_poW2, 1, 2) & ":" & Mid(Raport_godzinW_poW2, 3, 2) & Mid(Raport_godzinW_poW2, 5)
+        If Len(Raport_godzinW2 & Raport_godzinW_poW2) > 6 Then
+            If CInt(Mid(Raport_godzinW_poW2, 1, 4)) > CInt(Mid(Raport_godzinW2, 1, 4)) Then
+                Praca_4 = (CInt(Mid(Raport_godzinW_poW2, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poW2, 3, 2)) - (CInt(Mid(Raport_godzinW2, 1, 2)) * 60) - (CInt(Mid(Raport_godzinW2, 3, 2)))
+                Tabela_Raport.Rows(3).Cells(4).Value = Praca_4 \ 60 & ":" & Mid(100 + Praca_4 Mod 60, 2)
+            End If
+        End If
+
+        If Len(Raport_godzinP3) > 3 Then Tabela_Raport.Rows(4).Cells(2).Value = Mid(Raport_godzinP3, 1, 2) & ":" & Mid(Raport_godzinP3, 3, 2) & Mid(Raport_godzinP3, 5)
+        If Len(Raport_godzinW_poP3) > 3 Then Tabela_Raport.Rows(4).Cells(3).Value = Mid(Raport_godzinW_poP3, 1, 2) & ":" & Mid(Raport_godzinW_poP3, 3, 2) & Mid(Raport_godzinW_poP3, 5)
+        If Len(Raport_godzinP3 & Raport_godzinW_poP3) > 6 Then
+            If CInt(Mid(Raport_godzinW_poP3, 1, 4)) > CInt(Mid(Raport_godzinP3, 1, 4)) Then
+                Praca_5 = (CInt(Mid(Raport_godzinW_poP3, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poP3, 3, 2)) - (CInt(Mid(Raport_godzinP3, 1, 2)) * 60) - (CInt(Mid(Raport_godzinP3, 3, 2)))
+                Tabela_Raport.Rows(4).Cells(4).Value = Praca_5 \ 60 & ":" & Mid(100 + Praca_5 Mod 60, 2)
+            End If
+        End If
+        If Len(Raport_godzinW3) > 3 Then Tabela_Raport.Rows(5).Cells(2).Value = Mid(Raport_godzinW3, 1, 2) & ":" & Mid(Raport_godzinW3, 3, 2) & Mid(Raport_godzinW3, 5)
+        If Len(Raport_godzinW_poW3) > 3 Then Tabela_Raport.Rows(5).Cells(3).Value = Mid(Raport_godzinW_poW3, 1, 2) & ":" & Mid(Raport_godzinW_poW3, 3, 2) & Mid(Raport_godzinW_poW3, 5)
+        If Len(Raport_godzinW3 & Raport_godzinW_poW3) > 6 Then
+            If CInt(Mid(Raport_godzinW_poW3, 1, 4)) > CInt(Mid(Raport_godzinW3, 1, 4)) Then
+                Praca_6 = (CInt(Mid(Raport_godzinW_poW3, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poW3, 3, 2)) - (CInt(Mid(Raport_godzinW3, 1, 2)) * 60) - (CInt(Mid(Raport_godzinW3, 3, 2)))
+                Tabela_Raport.Rows(5).Cells(4).Value = Praca_6 \ 60 & ":" & Mid(100 + Praca_6 Mod 60, 2)
+            End If
+        End If
+
+        If Len(Raport_godzinP4) > 3 Then Tabela_Raport.Rows(6).Cells(2).Value = Mid(Raport_godzinP4, 1, 2) & ":" & Mid(Raport_godzinP4, 3, 2) & Mid(Raport_godzinP4, 5)
+        If Len(Raport_godzinW_poP4) > 3 Then Tabela_Raport.Rows(6).Cells(3).Value = Mid(Raport_godzinW_poP4, 1, 2) & ":" & Mid(Raport_godzinW_poP4, 3, 2) & Mid(Raport_godzinW_poP4, 5)
+        If Len(Raport_godzinP4 & Raport_godzinW_poP4) > 6 Then
+            If CInt(Mid(Raport_godzinW_poP4, 1, 4)) > CInt(Mid(Raport_godzinP4, 1, 4)) Then
+                Praca_7 = (CInt(Mid(Raport_godzinW_poP4, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poP4, 3, 2)) - (CInt(Mid(Raport_godzinP4, 1, 2)) * 60) - (CInt(Mid(Raport_godzinP4, 3, 2)))
+                Tabela_Raport.Rows(6).Cells(4).Value = Praca_7 \ 60 & ":" & Mid(100 + Praca_7 Mod 60, 2)
+            End If
+        End If
+        If Len(Raport_godzinW4) > 3 Then Tabela_Raport.Rows(7).Cells(2).Value = Mid(Raport_godzinW4, 1, 2) & ":" & Mid(Raport_godzinW4, 3, 2) & Mid(Raport_godzinW4, 5)
+        If Len(Raport_godzinW_poW4) > 3 Then Tabela_Raport.Rows(7).Cells(3).Value = Mid(Raport_godzinW_poW4, 1, 2) & ":" & Mid(Raport_godzinW_poW4, 3, 2) & Mid(Raport_godzinW_poW4, 5)
+        If Len(Raport_godzinW4 & Raport_godzinW_poW4) > 6 Then
+            If CInt(Mid(Raport_godzinW_poW4, 1, 4)) > CInt(Mid(Raport_godzinW4, 1, 4)) Then
+                Praca_8 = (CInt(Mid(Raport_godzinW_poW4, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poW4, 3, 2)) - (CInt(Mid(Raport_godzinW4, 1, 2)) * 60) - (CInt(Mid(Raport_godzinW4, 3, 2)))
+                Tabela_Raport.Rows(7).Cells(4).Value = Praca_8 \ 60 & ":" & Mid(100 + Praca_8 Mod 60, 2)
+            End If
+        End If
+
+        If Len(Raport_godzinP5) > 3 Then Tabela_Raport.Rows(8).Cells(2).Value = Mid(Raport_godzinP5, 1, 2) & ":" & Mid(Raport_godzinP5, 3, 2) & Mid(Raport_godzinP5, 5)
+        If Len(Raport_godzinW_poP5) > 3 Then Tabela_Raport.Rows(8).Cells(3).Value = Mid(Raport_godzinW_poP5, 1, 2) & ":" & Mid(Raport_godzinW_poP5, 3, 2) & Mid(Raport_godzinW_poP5, 5)
+        If Len(Raport_godzinP5 & Raport_godzinW_poP5) > 6 Then
+            If CInt(Mid(Raport_godzinW_poP5, 1, 4)) > CInt(Mid(Raport_godzinP5, 1, 4)) Then
+                Praca_9 = (CInt(Mid(Raport_godzinW_poP5, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poP5, 3, 2)) - (CInt(Mid(Raport_godzinP5, 1, 2)) * 60) - (CInt(Mid(Raport_godzinP5, 3, 2)))
+                Tabela_Raport.Rows(8).Cells(4).Value = Praca_9 \ 60 & ":" & Mid(100 + Praca_9 Mod 60, 2)
+            End If
+        End If
+        If Len(Raport_godzinW5) > 3 Then Tabela_Raport.Rows(9).Cells(2).Value = Mid(Raport_godzinW5, 1, 2) & ":" & Mid(Raport_godzinW5, 3, 2) & Mid(Raport_godzinW5, 5)
+        If Len(Raport_godzinW_poW5) > 3 Then Tabela_Raport.Rows(9).Cells(3).Value = Mid(Raport_godzinW_poW5, 1, 2) & ":" & Mid(Raport_godzinW_poW5, 3, 2) & Mid(Raport_godzinW_poW5, 5)
+        If Len(Raport_godzinW5 & Raport_godzinW_poW5) > 6 Then
+            If CInt(Mid(Raport_godzinW_poW5, 1, 4)) > CInt(Mid(Raport_godzinW5, 1, 4)) Then
+                Praca_10 = (CInt(Mid(Raport_godzinW_poW5, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poW5, 3, 2)) - (CInt(Mid(Raport_godzinW5, 1, 2)) * 60) - (CInt(Mid(Raport_godzinW5, 3, 2)))
+                Tabela_Raport.Rows(9).Cells(4).Value = Praca_10 \ 60 & ":" & Mid(100 + Praca_10 Mod 60, 2)
+            End If
+        End If
+
+        If Len(Raport_godzinP6) > 3 Then Tabela_Raport.Rows(10).Cells(2).Value = Mid(Raport_godzinP6, 1, 2) & ":" & Mid(Raport_godzinP6, 3, 2) & Mid(Raport_godzinP6, 5)
+        If Len(Raport_godzinW_poP6) > 3 Then Tabela_Raport.Rows(10).Cells(3).Value = Mid(Raport_godzinW_poP6, 1, 2) & ":" & Mid(Raport_godzinW_poP6, 3, 2) & Mid(Raport_godzinW_poP6, 5)
+        If Len(Raport_godzinP6 & Raport_godzinW_poP6) > 6 Then
+            If CInt(Mid(Raport_godzinW_poP6, 1, 4)) > CInt(Mid(Raport_godzinP6, 1, 4)) Then
+                Praca_11 = (CInt(Mid(Raport_godzinW_poP6, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poP6, 3, 2)) - (CInt(Mid(Raport_godzinP6, 1, 2)) * 60) - (CInt(Mid(Raport_godzinP6, 3, 2)))
+                Tabela_Raport.Rows(10).Cells(4).Value = Praca_11 \ 60 & ":" & Mid(100 + Praca_11 Mod 60, 2)
+            End If
+        End If
+        If Len(Raport_godzinW6) > 3 Then Tabela_Raport.Rows(11).Cells(2).Value = Mid(Raport_godzinW6, 1, 2) & ":" & Mid(Raport_godzinW6, 3, 2) & Mid(Raport_godzinW6, 5)
+        If Len(Raport_godzinW_poW6) > 3 Then Tabela_Raport.Rows(11).Cells(3).Value = Mid(Raport_godzinW_poW6, 1, 2) & ":" & Mid(Raport_godzinW_poW6, 3, 2) & Mid(Raport_godzinW_poW6, 5)
+        If Len(Raport_godzinW6 & Raport_godzinW_poW6) > 6 Then
+            If CInt(Mid(Raport_godzinW_poW6, 1, 4)) > CInt(Mid(Raport_godzinW6, 1, 4)) Then
+                Praca_12 = (CInt(Mid(Raport_godzinW_poW6, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poW6, 3, 2)) - (CInt(Mid(Raport_godzinW6, 1, 2)) * 60) - (CInt(Mid(Raport_godzinW6, 3, 2)))
+                Tabela_Raport.Rows(11).Cells(4).Value = Praca_12 \ 60 & ":" & Mid(100 + Praca_12 Mod 60, 2)
+            End If
+        End If
+
+        If Len(Raport_godzinP7) > 3 Then Tabela_Raport.Rows(12).Cells(2).Value = Mid(Raport_godzinP7, 1, 2) & ":" & Mid(Raport_godzinP7, 3, 2) & Mid(Raport_godzinP7, 5)
+        If Len(Raport_godzinW_poP7) > 3 Then Tabela_Raport.Rows(12).Cells(3).Value = Mid(Raport_godzinW_poP7, 1, 2) & ":" & Mid(Raport_godzinW_poP7, 3, 2) & Mid(Raport_godzinW_poP7, 5)
+        If Len(Raport_godzinP7 & Raport_godzinW_poP7) > 6 Then
+            If CInt(Mid(Raport_godzinW_poP7, 1, 4)) > CInt(Mid(Raport_godzinP7, 1, 4)) Then
+                Praca_13 = (CInt(Mid(Raport_godzinW_poP7, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poP7, 3, 2)) - (CInt(Mid(Raport_godzinP7, 1, 2)) * 60) - (CInt(Mid(Raport_godzinP7, 3, 2)))
+                Tabela_Raport.Rows(12).Cells(4).Value = Praca_13 \ 60 & ":" & Mid(100 + Praca_13 Mod 60, 2)
+            End If
+        End If
+        If Len(Raport_godzinW7) > 3 Then Tabela_Raport.Rows(13).Cells(2).Value = Mid(Raport_godzinW7, 1, 2) & ":" & Mid(Raport_godzinW7, 3, 2) & Mid(Raport_godzinW7, 5)
+        If Len(Raport_godzinW_poW7) > 3 Then Tabela_Raport.Rows(13).Cells(3).Value = Mid(Raport_godzinW_poW7, 1, 2) & ":" & Mid(Raport_godzinW_poW7, 3, 2) & Mid(Raport_godzinW_poW7, 5)
+        If Len(Raport_godzinW7 & Raport_godzinW_poW7) > 6 Then
+            If CInt(Mid(Raport_godzinW_poW7, 1, 4)) > CInt(Mid(Raport_godzinW7, 1, 4)) Then
+                Praca_14 = (CInt(Mid(Raport_godzinW_poW7, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poW7, 3, 2)) - (CInt(Mid(Raport_godzinW7, 1, 2)) * 60) - (CInt(Mid(Raport_godzinW7, 3, 2)))
+                Tabela_Raport.Rows(13).Cells(4).Value = Praca_14 \ 60 & ":" & Mid(100 + Praca_14 Mod 60, 2)
+            End If
+        End If
+
+        If Len(Raport_godzinP8) > 3 Then Tabela_Raport.Rows(14).Cells(2).Value = Mid(Raport_godzinP8, 1, 2) & ":" & Mid(Raport_godzinP8, 3, 2) & Mid(Raport_godzinP8, 5)
+        If Len(Raport_godzinW_poP8) > 3 Then Tabela_Raport.Rows(14).Cells(3).Value = Mid(Raport_godzinW_poP8, 1, 2) & ":" & Mid(Raport_godzinW_poP8, 3, 2) & Mid(Raport_godzinW_poP8, 5)
+        If Len(Raport_godzinP8 & Raport_godzinW_poP8) > 6 Then
+            If CInt(Mid(Raport_godzinW_poP8, 1, 4)) > CInt(Mid(Raport_godzinP8, 1, 4)) Then
+                Praca_15 = (CInt(Mid(Raport_godzinW_poP8, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poP8, 3, 2)) - (CInt(Mid(Raport_godzinP8, 1, 2)) * 60) - (CInt(Mid(Raport_godzinP8, 3, 2)))
+                Tabela_Raport.Rows(14).Cells(4).Value = Praca_15 \ 60 & ":" & Mid(100 + Praca_15 Mod 60, 2)
+            End If
+        End If
+        If Len(Raport_godzinW8) > 3 Then Tabela_Raport.Rows(15).Cells(2).Value = Mid(Raport_godzinW8, 1, 2) & ":" & Mid(Raport_godzinW8, 3, 2) & Mid(Raport_godzinW8, 5)
+        If Len(Raport_godzinW_poW8) > 3 Then Tabela_Raport.Rows(15).Cells(3).Value = Mid(Raport_godzinW_poW8, 1, 2) & ":" & Mid(Raport_godzinW_poW8, 3, 2) & Mid(Raport_godzinW_poW8, 5)
+        If Len(Raport_godzinW8 & Raport_godzinW_poW8) > 6 Then
+            If CInt(Mid(Raport_godzinW_poW8, 1, 4)) > CInt(Mid(Raport_godzinW8, 1, 4)) Then
+                Praca_16 = (CInt(Mid(Raport_godzinW_poW8, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poW8, 3, 2)) - (CInt(Mid(Raport_godzinW8, 1, 2)) * 60) - (CInt(Mid(Raport_godzinW8, 3, 2)))
+                Tabela_Raport.Rows(15).Cells(4).Value = Praca_16 \ 60 & ":" & Mid(100 + Praca_16 Mod 60, 2)
+            End If
+        End If
+
+        If Len(Raport_godzinS1) > 3 Then Tabela_Raport.Rows(16).Cells(2).Value = Mid(Raport_godzinS1, 1, 2) & ":" & Mid(Raport_godzinS1, 3, 2) & Mid(Raport_godzinS1, 5)
+        If Len(Raport_godzinW_poS1) > 3 Then Tabela_Raport.Rows(16).Cells(3).Value = Mid(Raport_godzinW_poS1, 1, 2) & ":" & Mid(Raport_godzinW_poS1, 3, 2) & Mid(Raport_godzinW_poS1, 5)
+        If Len(Raport_godzinS1 & Raport_godzinW_poS1) > 6 Then
+            If CInt(Mid(Raport_godzinW_poS1, 1, 4)) > CInt(Mid(Raport_godzinS1, 1, 4)) Then
+                Praca_17 = (CInt(Mid(Raport_godzinW_poS1, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poS1, 3, 2)) - (CInt(Mid(Raport_godzinS1, 1, 2)) * 60) - (CInt(Mid(Raport_godzinS1, 3, 2)))
+                Tabela_Raport.Rows(16).Cells(4).Value = Praca_17 \ 60 & ":" & Mid(100 + Praca_17 Mod 60, 2)
+            End If
+        End If
+        If Len(Raport_godzinC1) > 3 Then Tabela_Raport.Rows(17).Cells(2).Value = Mid(Raport_godzinC1, 1, 2) & ":" & Mid(Raport_godzinC1, 3, 2) & Mid(Raport_godzinC1, 5)
+        If Len(Raport_godzinW_poC1) > 3 Then Tabela_Raport.Rows(17).Cells(3).Value = Mid(Raport_godzinW_poC1, 1, 2) & ":" & Mid(Raport_godzinW_poC1, 3, 2) & Mid(Raport_godzinW_poC1, 5)
+        If Len(Raport_godzinC1 & Raport_godzinW_poC1) > 6 Then
+            If CInt(Mid(Raport_godzinW_poC1, 1, 4)) > CInt(Mid(Raport_godzinC1, 1, 4)) Then
+                Praca_18 = (CInt(Mid(Raport_godzinW_poC1, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poC1, 3, 2)) - (CInt(Mid(Raport_godzinC1, 1, 2)) * 60) - (CInt(Mid(Raport_godzinC1, 3, 2)))
+                Tabela_Raport.Rows(17).Cells(4).Value = Praca_18 \ 60 & ":" & Mid(100 + Praca_18 Mod 60, 2)
+            End If
+        End If
+
+        If Len(Raport_godzinS2) > 3 Then Tabela_Raport.Rows(18).Cells(2).Value = Mid(Raport_godzinS2, 1, 2) & ":" & Mid(Raport_godzinS2, 3, 2) & Mid(Raport_godzinS2, 5)
+        If Len(Raport_godzinW_poS2) > 3 Then Tabela_Raport.Rows(18).Cells(3).Value = Mid(Raport_godzinW_poS2, 1, 2) & ":" & Mid(Raport_godzinW_poS2, 3, 2) & Mid(Raport_godzinW_poS2, 5)
+        If Len(Raport_godzinS2 & Raport_godzinW_poS2) > 6 Then
+            If CInt(Mid(Raport_godzinW_poS2, 1, 4)) > CInt(Mid(Raport_godzinS2, 1, 4)) Then
+                Praca_19 = (CInt(Mid(Raport_godzinW_poS2, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poS2, 3, 2)) - (CInt(Mid(Raport_godzinS2, 1, 2)) * 60) - (CInt(Mid(Raport_godzinS2, 3, 2)))
+                Tabela_Raport.Rows(18).Cells(4).Value = Praca_19 \ 60 & ":" & Mid(100 + Praca_19 Mod 60, 2)
+            End If
+        End If
+        If Len(Raport_godzinC2) > 3 Then Tabela_Raport.Rows(19).Cells(2).Value = Mid(Raport_godzinC2, 1, 2) & ":" & Mid(Raport_godzinC2, 3, 2) & Mid(Raport_godzinC2, 5)
+        If Len(Raport_godzinW_poC2) > 3 Then Tabela_Raport.Rows(19).Cells(3).Value = Mid(Raport_godzinW_poC2, 1, 2) & ":" & Mid(Raport_godzinW_poC2, 3, 2) & Mid(Raport_godzinW_poC2, 5)
+        If Len(Raport_godzinC2 & Raport_godzinW_poC2) > 6 Then
+            If CInt(Mid(Raport_godzinW_poC2, 1, 4)) > CInt(Mid(Raport_godzinC2, 1, 4)) Then
+                Praca_20 = (CInt(Mid(Raport_godzinW_poC2, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poC2, 3, 2)) - (CInt(Mid(Raport_godzinC2, 1, 2)) * 60) - (CInt(Mid(Raport_godzinC2, 3, 2)))
+                Tabela_Raport.Rows(19).Cells(4).Value = Praca_20 \ 60 & ":" & Mid(100 + Praca_20 Mod 60, 2)
+            End If
+        End If
+        If Len(Raport_godzinS3) > 3 Then Tabela_Raport.Rows(20).Cells(2).Value = Mid(Raport_godzinS3, 1, 2) & ":" & Mid(Raport_godzinS3, 3, 2) & Mid(Raport_godzinS3, 5)
+        If Len(Raport_godzinW_poS3) > 3 Then Tabela_Raport.Rows(20).Cells(3).Value = Mid(Raport_godzinW_poS3, 1, 2) & ":" & Mid(Raport_godzinW_poS3, 3, 2) & Mid(Raport_godzinW_poS3, 5)
+        If Len(Raport_godzinS3 & Raport_godzinW_poS3) > 6 Then
+            If CInt(Mid(Raport_godzinW_poS3, 1, 4)) > CInt(Mid(Raport_godzinS3, 1, 4)) Then
+                Praca_21 = (CInt(Mid(Raport_godzinW_poS3, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poS3, 3, 2)) - (CInt(Mid(Raport_godzinS3, 1, 2)) * 60) - (CInt(Mid(Raport_godzinS3, 3, 2)))
+                Tabela_Raport.Rows(20).Cells(4).Value = Praca_21 \ 60 & ":" & Mid(100 + Praca_21 Mod 60, 2)
+            End If
+        End If
+
+        If Len(Raport_godzinC3) > 3 Then Tabela_Raport.Rows(21).Cells(2).Value = Mid(Raport_godzinC3, 1, 2) & ":" & Mid(Raport_godzinC3, 3, 2) & Mid(Raport_godzinC3, 5)
+        If Len(Raport_godzinW_poC3) > 3 Then Tabela_Raport.Rows(21).Cells(3).Value = Mid(Raport_godzinW_poC3, 1, 2) & ":" & Mid(Raport_godzinW_poC3, 3, 2) & Mid(Raport_godzinW_poC3, 5)
+        If Len(Raport_godzinC3 & Raport_godzinW_poC3) > 6 Then
+            If CInt(Mid(Raport_godzinW_poC3, 1, 4)) > CInt(Mid(Raport_godzinC3, 1, 4)) Then
+                Praca_22 = (CInt(Mid(Raport_godzinW_poC3, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poC3, 3, 2)) - (CInt(Mid(Raport_godzinC3, 1, 2)) * 60) - (CInt(Mid(Raport_godzinC3, 3, 2)))
+                Tabela_Raport.Rows(21).Cells(4).Value = Praca_22 \ 60 & ":" & Mid(100 + Praca_22 Mod 60, 2)
+            End If
+        End If
+        If Len(Raport_godzinS4) > 3 Then Tabela_Raport.Rows(22).Cells(2).Value = Mid(Raport_godzinS4, 1, 2) & ":" & Mid(Raport_godzinS4, 3, 2) & Mid(Raport_godzinS4, 5)
+        If Len(Raport_godzinW_poS4) > 3 Then Tabela_Raport.Rows(22).Cells(3).Value = Mid(Raport_godzinW_poS4, 1, 2) & ":" & Mid(Raport_godzinW_poS4, 3, 2) & Mid(Raport_godzinW_poS4, 5)
+        If Len(Raport_godzinS4 & Raport_godzinW_poS4) > 6 Then
+            If CInt(Mid(Raport_godzinW_poS4, 1, 4)) > CInt(Mid(Raport_godzinS4, 1, 4)) Then
+                Praca_23 = (CInt(Mid(Raport_godzinW_poS4, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poS4, 3, 2)) - (CInt(Mid(Raport_godzinS4, 1, 2)) * 60) - (CInt(Mid(Raport_godzinS4, 3, 2)))
+                Tabela_Raport.Rows(22).Cells(4).Value = Praca_23 \ 60 & ":" & Mid(100 + Praca_23 Mod 60, 2)
+            End If
+        End If
+
+        If Len(Raport_godzinC4) > 3 Then Tabela_Raport.Rows(23).Cells(2).Value = Mid(Raport_godzinC4, 1, 2) & ":" & Mid(Raport_godzinC4, 3, 2) & Mid(Raport_godzinC4, 5)
+        If Len(Raport_godzinW_poC4) > 3 Then Tabela_Raport.Rows(23).Cells(3).Value = Mid(Raport_godzinW_poC4, 1, 2) & ":" & Mid(Raport_godzinW_poC4, 3, 2) & Mid(Raport_godzinW_poC4, 5)
+        If Len(Raport_godzinC4 & Raport_godzinW_poC4) > 6 Then
+            If CInt(Mid(Raport_godzinW_poC4, 1, 4)) > CInt(Mid(Raport_godzinC4, 1, 4)) Then
+                Praca_24 = (CInt(Mid(Raport_godzinW_poC4, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poC4, 3, 2)) - (CInt(Mid(Raport_godzinC4, 1, 2)) * 60) - (CInt(Mid(Raport_godzinC4, 3, 2)))
+                Tabela_Raport.Rows(23).Cells(4).Value = Praca_24 \ 60 & ":" & Mid(100 + Praca_24 Mod 60, 2)
+            End If
+        End If
+        If Len(Raport_godzinS5) > 3 Then Tabela_Raport.Rows(24).Cells(2).Value = Mid(Raport_godzinS5, 1, 2) & ":" & Mid(Raport_godzinS5, 3, 2) & Mid(Raport_godzinS5, 5)
+        If Len(Raport_godzinW_poS5) > 3 Then Tabela_Raport.Rows(24).Cells(3).Value = Mid(Raport_godzinW_poS5, 1, 2) & ":" & Mid(Raport_godzinW_poS5, 3, 2) & Mid(Raport_godzinW_poS5, 5)
+        If Len(Raport_godzinS5 & Raport_godzinW_poS5) > 6 Then
+            If CInt(Mid(Raport_godzinW_poS5, 1, 4)) > CInt(Mid(Raport_godzinS5, 1, 4)) Then
+                Praca_25 = (CInt(Mid(Raport_godzinW_poS5, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poS5, 3, 2)) - (CInt(Mid(Raport_godzinS5, 1, 2)) * 60) - (CInt(Mid(Raport_godzinS5, 3, 2)))
+                Tabela_Raport.Rows(24).Cells(4).Value = Praca_25 \ 60 & ":" & Mid(100 + Praca_25 Mod 60, 2)
+            End If
+        End If
+
+        If Len(Raport_godzinC5) > 3 Then Tabela_Raport.Rows(25).Cells(2).Value = Mid(Raport_godzinC5, 1, 2) & ":" & Mid(Raport_godzinC5, 3, 2) & Mid(Raport_godzinC5, 5)
+        If Len(Raport_godzinW_poC5) > 3 Then Tabela_Raport.Rows(25).Cells(3).Value = Mid(Raport_godzinW_poC5, 1, 2) & ":" & Mid(Raport_godzinW_poC5, 3, 2) & Mid(Raport_godzinW_poC5, 5)
+        If Len(Raport_godzinC5 & Raport_godzinW_poC5) > 6 Then
+            If CInt(Mid(Raport_godzinW_poC5, 1, 4)) > CInt(Mid(Raport_godzinC5, 1, 4)) Then
+                Praca_26 = (CInt(Mid(Raport_godzinW_poC5, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poC5, 3, 2)) - (CInt(Mid(Raport_godzinC5, 1, 2)) * 60) - (CInt(Mid(Raport_godzinC5, 3, 2)))
+                Tabela_Raport.Rows(25).Cells(4).Value = Praca_26 \ 60 & ":" & Mid(100 + Praca_26 Mod 60, 2)
+            End If
+        End If
+        If Len(Raport_godzinS6) > 3 Then Tabela_Raport.Rows(26).Cells(2).Value = Mid(Raport_godzinS6, 1, 2) & ":" & Mid(Raport_godzinS6, 3, 2) & Mid(Raport_godzinS6, 5)
+        If Len(Raport_godzinW_poS6) > 3 Then Tabela_Raport.Rows(26).Cells(3).Value = Mid(Raport_godzinW_poS6, 1, 2) & ":" & Mid(Raport_godzinW_poS6, 3, 2) & Mid(Raport_godzinW_poS6, 5)
+        If Len(Raport_godzinS6 & Raport_godzinW_poS6) > 6 Then
+            If CInt(Mid(Raport_godzinW_poS6, 1, 4)) > CInt(Mid(Raport_godzinS6, 1, 4)) Then
+                Praca_27 = (CInt(Mid(Raport_godzinW_poS6, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poS6, 3, 2)) - (CInt(Mid(Raport_godzinS6, 1, 2)) * 60) - (CInt(Mid(Raport_godzinS6, 3, 2)))
+                Tabela_Raport.Rows(26).Cells(4).Value = Praca_27 \ 60 & ":" & Mid(100 + Praca_27 Mod 60, 2)
+            End If
+        End If
+        If Len(Raport_godzinC6) > 3 Then Tabela_Raport.Rows(27).Cells(2).Value = Mid(Raport_godzinC6, 1, 2) & ":" & Mid(Raport_godzinC6, 3, 2) & Mid(Raport_godzinC6, 5)
+        If Len(Raport_godzinW_poC6) > 3 Then Tabela_Raport.Rows(27).Cells(3).Value = Mid(Raport_godzinW_poC6, 1, 2) & ":" & Mid(Raport_godzinW_poC6, 3, 2) & Mid(Raport_godzinW_poC6, 5)
+        If Len(Raport_godzinC6 & Raport_godzinW_poC6) > 6 Then
+            If CInt(Mid(Raport_godzinW_poC6, 1, 4)) > CInt(Mid(Raport_godzinC6, 1, 4)) Then
+                Praca_28 = (CInt(Mid(Raport_godzinW_poC6, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poC6, 3, 2)) - (CInt(Mid(Raport_godzinC6, 1, 2)) * 60) - (CInt(Mid(Raport_godzinC6, 3, 2)))
+                Tabela_Raport.Rows(27).Cells(4).Value = Praca_28 \ 60 & ":" & Mid(100 + Praca_28 Mod 60, 2)
+            End If
+        End If
+
+        If Len(Raport_godzinS7) > 3 Then Tabela_Raport.Rows(28).Cells(2).Value = Mid(Raport_godzinS7, 1, 2) & ":" & Mid(Raport_godzinS7, 3, 2) & Mid(Raport_godzinS7, 5)
+        If Len(Raport_godzinW_poS7) > 3 Then Tabela_Raport.Rows(28).Cells(3).Value = Mid(Raport_godzinW_poS7, 1, 2) & ":" & Mid(Raport_godzinW_poS7, 3, 2) & Mid(Raport_godzinW_poS7, 5)
+        If Len(Raport_godzinS7 & Raport_godzinW_poS7) > 6 Then
+            If CInt(Mid(Raport_godzinW_poS7, 1, 4)) > CInt(Mid(Raport_godzinS7, 1, 4)) Then
+                Praca_29 = (CInt(Mid(Raport_godzinW_poS7, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poS7, 3, 2)) - (CInt(Mid(Raport_godzinS7, 1, 2)) * 60) - (CInt(Mid(Raport_godzinS7, 3, 2)))
+                Tabela_Raport.Rows(28).Cells(4).Value = Praca_29 \ 60 & ":" & Mid(100 + Praca_29 Mod 60, 2)
+            End If
+        End If
+        If Len(Raport_godzinC7) > 3 Then Tabela_Raport.Rows(29).Cells(2).Value = Mid(Raport_godzinC7, 1, 2) & ":" & Mid(Raport_godzinC7, 3, 2) & Mid(Raport_godzinC7, 5)
+        If Len(Raport_godzinW_poC7) > 3 Then Tabela_Raport.Rows(29).Cells(3).Value = Mid(Raport_godzinW_poC7, 1, 2) & ":" & Mid(Raport_godzinW_poC7, 3, 2) & Mid(Raport_godzinW_poC7, 5)
+        If Len(Raport_godzinC7 & Raport_godzinW_poC7) > 6 Then
+            If CInt(Mid(Raport_godzinW_poC7, 1, 4)) > CInt(Mid(Raport_godzinC7, 1, 4)) Then
+                Praca_30 = (CInt(Mid(Raport_godzinW_poC7, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poC7, 3, 2)) - (CInt(Mid(Raport_godzinC7, 1, 2)) * 60) - (CInt(Mid(Raport_godzinC7, 3, 2)))
+                Tabela_Raport.Rows(29).Cells(4).Value = Praca_30 \ 60 & ":" & Mid(100 + Praca_30 Mod 60, 2)
+            End If
+        End If
+
+        If Len(Raport_godzinS8) > 3 Then Tabela_Raport.Rows(30).Cells(2).Value = Mid(Raport_godzinS8, 1, 2) & ":" & Mid(Raport_godzinS8, 3, 2) & Mid(Raport_godzinS8, 5)
+        If Len(Raport_godzinW_poS8) > 3 Then Tabela_Raport.Rows(30).Cells(3).Value = Mid(Raport_godzinW_poS8, 1, 2) & ":" & Mid(Raport_godzinW_poS8, 3, 2) & Mid(Raport_godzinW_poS8, 5)
+        If Len(Raport_godzinS8 & Raport_godzinW_poS8) > 6 Then
+            If CInt(Mid(Raport_godzinW_poS8, 1, 4)) > CInt(Mid(Raport_godzinS8, 1, 4)) Then
+                Praca_31 = (CInt(Mid(Raport_godzinW_poS8, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poS8, 3, 2)) - (CInt(Mid(Raport_godzinS8, 1, 2)) * 60) - (CInt(Mid(Raport_godzinS8, 3, 2)))
+                Tabela_Raport.Rows(30).Cells(4).Value = Praca_31 \ 60 & ":" & Mid(100 + Praca_31 Mod 60, 2)
+            End If
+        End If
+
+        ' The total adds the minutes of all 31 days; days without a computed span hold 0. Example:
+        ' two days of 505 and 480 minutes give 985, shown as 16:25. Hours are not wrapped at 24.
+        Praca_suma = Praca_1 + Praca_2 + Praca_3 + Praca_4 + Praca_5 + Praca_6 + Praca_7 + Praca_8 + Praca_9 + Praca_10 + Praca_11 + Praca_12 + Praca_13 + Praca_14 + Praca_15 + Praca_16 + Praca_17 + Praca_18 + Praca_19 + Praca_20 + Praca_21 + Praca_22 + Praca_23 + Praca_24 + Praca_25 + Praca_26 + Praca_27 + Praca_28 + Praca_29 + Praca_30 + Praca_31
+        ' Row 31 is the shaded total row that the padding above keeps free.
+        Tabela_Raport.Rows(31).Cells(4).Value = Praca_suma \ 60 & ":" & Mid(100 + Praca_suma Mod 60, 2)
+        ' The same total text also goes into the label below the grid.
+        Suma_godzin.Text = Praca_suma \ 60 & ":" & Mid(100 + Praca_suma Mod 60, 2)
+
+        ' Reset the progress bar once the report is complete; the next run counts up from 0.
+        Tasma.Value = "0"
+        Me.Refresh()
+
+    End Sub
+#End Region
+
+
+End Class
