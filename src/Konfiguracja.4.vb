@@ -144,7 +144,7 @@ Czytaj_Jeszcze_Raz_RCP:
         LiczbaCCITTdoPoliczenia = U_World & Dot & X1 & X2 & X3 & X4 & X5 & X6 & X7 & X8 & X9 & X10 & X11 & X12 & X13 & X14 & X15 & X16 & X17 & X18 & X19 & X20 & X21 & X22 & X23
 
         'Liczenie CCITT
-        LICZENIE_CCITT_ELARM()
+        LICZENIE_CCITT_ZALVANIX()
         X22 = Dec_Hex(CRC_H)
         X23 = Dec_Hex(CRC_L)
         Me.Refresh()
@@ -254,7 +254,7 @@ Czytaj_Jeszcze_Raz_RCP:
                     ' with reply bytes 24 and 25.
                     LiczbaCCITTdoPoliczenia = Od1A & Od2A & Od3A & Od4A & Od5A & Od6A & Od7A & Od8A & Od9A & Od10A & Od11A & Od12A & Od13A & Od14A & Od15A & Od16A & Od17A & Od18A & Od19A & Od20A & Od21A & Od22A & Od23A & "0000"
                     'Liczenie CCITT
-                    LICZENIE_CCITT_ELARM()
+                    LICZENIE_CCITT_ZALVANIX()
                     Exit While
                 End If
             End If

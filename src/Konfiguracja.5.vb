@@ -6,7 +6,6 @@ Partial Public Class Konfiguracja
 
 
 
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
 
     ''' <summary>
     ''' Sends one 25-byte query frame to the terminal, waits for a 25-byte reply and checks its
@@ -135,10 +134,10 @@ Ponow:
         Przyszlo_LAN = ""
         ' CInt rounds Timer to the nearest second, so the wait is about 1.5 to 2.5 seconds; for
         ' example, a start at 10.6 rounds to 11 and waiting stops at 13.
-        CzasStart = CInt(Timer)
+        CzasStart = CInt(DateAndTime.Timer)
 
 
-        Do While CzasStart + 2 > Timer
+        Do While CzasStart + 2 > DateAndTime.Timer
             Application.DoEvents()
             ' A reply is only parsed once at least 25 characters are present; any extra characters
             ' are ignored.

@@ -57,10 +57,10 @@ Partial Public Class Konfiguracja
             Client.Send(BytesToSend, BytesToSend.Length, myEndPoint)
             'po wyslaniu czeka na odebranie danych z odpytywanej przez LAN elektroniki
             Przyszlo_LAN = ""
-            CzasStart = Timer
+            CzasStart = DateAndTime.Timer
             ' CzasStart is an Integer, so Timer is rounded to whole seconds when stored and the
             ' real wait is roughly 1.5 to 2.5 seconds.
-            While (CzasStart + 2) > Timer '2 sekundy czekania na odpowiedz LAN razem z wykonaniem program i protokole nadawczym
+            While (CzasStart + 2) > DateAndTime.Timer '2 sekundy czekania na odpowiedz LAN razem z wykonaniem program i protokole nadawczym
                 Application.DoEvents()                                      'zeby dzialal ThreadReadData 
                 ' More than 24 characters means the whole 25-byte reply frame has arrived.
                 If Len(Przyszlo_LAN) > 24 Then

@@ -4,7 +4,6 @@ Imports ADODB
 Partial Public Class Konfiguracja
 	Inherits System.Windows.Forms.Form
 
-	Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
 
     ''' <summary>
     ''' Asks the recorder at AdresBR:PortBR for its user parameters and copies them into Par1 to
@@ -121,8 +120,8 @@ Partial Public Class Konfiguracja
             Przyszlo_LAN = ""
             ' Timer gives seconds since midnight; storing it in an Integer rounds it, so the wait
             ' lasts roughly 1.5 to 2.5 seconds.
-            CzasStart = Timer
-            Do While CzasStart + 2 > Timer
+            CzasStart = DateAndTime.Timer
+            Do While CzasStart + 2 > DateAndTime.Timer
                 ' Keeps the form responsive while Przyszlo_LAN is polled.
                 System.Windows.Forms.Application.DoEvents()
                 ' A reply is examined only once at least 25 characters are present and it starts

@@ -112,7 +112,7 @@ Partial Public Class Konfiguracja
             ' positions as "00". The header and all 20 parameters are therefore covered.
             LiczbaCCITTdoPoliczenia = start_zn & ID & prostokąt & A1 & A2 & A3 & A4 & A5 & A6 & A7 & A8 & A9 & A10 & A11 & A12 & A13 & A14 & A15 & A16 & A17 & A18 & A19 & A20 & len1 & len2
 
-            LICZENIE_CCITT_ELARM()
+            LICZENIE_CCITT_ZALVANIX()
 
             len1 = Dec_Hex(CRC_H)
             len2 = Dec_Hex(CRC_L)
@@ -212,7 +212,7 @@ Partial Public Class Konfiguracja
                         & Od13A & Od14A & Od15A & Od16A & Od17A & Od18A _
                         & Od19A & Od20A & Od21A & Od22A & Od23A & "0000"
 
-                        LICZENIE_CCITT_ELARM()
+                        LICZENIE_CCITT_ZALVANIX()
 
                         Exit Do
 

@@ -148,7 +148,7 @@ Partial Public Class Start
 
         If DB_daneRcp_stan = 0 Then
             ' NumKarty holds at most 14 characters, and the sample card numbers use 8.
-            NowaTabela_string = "CREATE TABLE karty (Lp int IDENTITY,NazwiskoImie NVarChar(60) NULL,NumKarty NVarChar(14) NULL)"
+            NowaTabela_string = "CREATE TABLE karty (Lp int IDENTITY,NazwiskoImie NVarChar(60) NULL,NumKarty NVarChar(14) NULL,PopKarta NVarChar(14) NULL)"
             BazaDanychDaneRcp.Execute(NowaTabela_string)
         End If
 

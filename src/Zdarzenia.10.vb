@@ -2,7 +2,6 @@ Option Strict Off
 Option Explicit On
 Partial Public Class Zdarzenia
     Inherits System.Windows.Forms.Form
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
     Private Sub RCP_X_Kasowanie_Zdarzen_RAM()
         ' Errors from binding, parsing or sending are ignored. A failed attempt then simply finds
         ' no valid reply and is counted as a retry.
@@ -54,7 +53,7 @@ Partial Public Class Zdarzenia
             ' The checksum is calculated over all 25 bytes while Pomoc21A and Pomoc22A still hold
             ' "00". The two checksum bytes are filled in only after this.
             LiczbaCCITTdoPoliczenia = Pomoc01 & Pomoc02 & Pomoc03 & Pomoc04 & Pomoc05 & Pomoc06 & Pomoc07 & Pomoc08 & Pomoc09 & Pomoc10 & Pomoc11 & Pomoc12 & Pomoc13 & Pomoc14 & Pomoc15 & Pomoc16 & Pomoc17 & Pomoc18 & Pomoc19 & Pomoc20 & Pomoc21 & Pomoc22 & Pomoc23 & Pomoc21A & Pomoc22A
-            LICZENIE_CCITT_ELARM()
+            LICZENIE_CCITT_ZALVANIX()
             Pomoc21A = Zmienne_publiczne.Dec_Hex(CRC_H)
             Pomoc22A = Zmienne_publiczne.Dec_Hex(CRC_L)
             Refresh()
@@ -134,7 +133,7 @@ Partial Public Class Zdarzenia
                         ' The reply checksum is computed the same way as the request's: the first
                         ' 23 bytes followed by two zero bytes in place of the checksum.
                         LiczbaCCITTdoPoliczenia = Od1A & Od2A & Od3A & Od4A & Od5A & Od6A & Od7A & Od8A & Od9A & Od10A & Od11A & Od12A & Od13A & Od14A & Od15A & Od16A & Od17A & Od18A & Od19A & Od20A & Od21A & Od22A & Od23A & "0000"
-                        LICZENIE_CCITT_ELARM()
+                        LICZENIE_CCITT_ZALVANIX()
                         Exit Do
                     End If
                 End If

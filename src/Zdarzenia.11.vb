@@ -5,7 +5,6 @@ Imports System.Threading
 Partial Public Class Zdarzenia
     Inherits System.Windows.Forms.Form
 
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Int32)
 
     ' Wysyła i odbiera końcówki kart z danej linni w jednym pakiecie. 
     Private Sub RCP_X_Czytanie_linii_RAM()
@@ -153,8 +152,8 @@ CAPTURE:
 PONOWNIE:
         ' Timer counts seconds, so each request waits about three seconds. DoEvents keeps the form
         ' responsive meanwhile.
-        CzasStart = Timer
-        While CzasStart + 3 > Timer
+        CzasStart = DateAndTime.Timer
+        While CzasStart + 3 > DateAndTime.Timer
             Application.DoEvents()
             ' A reply shorter than 25 bytes is never accepted, and the loop then waits out the
             ' full three seconds.

@@ -33,18 +33,18 @@ Partial Public Class Zdarzenia
         ' Pen widths are in the same millimetre units as the coordinates. The 0.3 pen draws the
         ' heavy rules above and below the table. The 0.1 pen draws the thin rule under the header
         ' row.
-        Dim szululki_b As New System.Drawing.Pen(System.Drawing.Color.Black, 0.3F)
-        Dim szululki_k As New System.Drawing.Pen(System.Drawing.Color.Black, 0.1F)
+        Dim szululki_b As New XPen(XColors.Black, 0.3)
+        Dim szululki_k As New XPen(XColors.Black, 0.1)
 
         ' Unicode encoding lets Polish letters such as "ś" in "Wyjście", and any in the employee
         ' name, be drawn as typed.
         Dim font_pdf_00_035 As New XPdfFontOptions(PdfFontEncoding.Unicode, PdfFontEmbedding.Default)
 
         ' Create a font
-        Dim font_00_03 As New XFont("Arial", 3, XFontStyle.Regular, font_pdf_00_035)
+        Dim font_00_03 As New XFont("Arial", 3, XFontStyleEx.Regular, font_pdf_00_035)
         ' Size 4 is for the two heading lines; the table uses size 3 so each row fits within the 5
         ' mm row pitch.
-        Dim font_00_04 As New XFont("Arial", 4, XFontStyle.Regular, font_pdf_00_035)
+        Dim font_00_04 As New XFont("Arial", 4, XFontStyleEx.Regular, font_pdf_00_035)
 
         ' wiersz is the y position in millimetres from the top edge of the page. Each text call
         ' takes it as the top of the text, and each rule call as the y of the line.

@@ -4,7 +4,6 @@ Imports System.Text
 Partial Public Class Zdarzenia
     Inherits System.Windows.Forms.Form
 
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
 
     Private Sub RCP_X_Test_linii()
         ' Any failing step is skipped, so the routine still runs to the end and reports through
@@ -75,7 +74,7 @@ Partial Public Class Zdarzenia
         LiczbaCCITTdoPoliczenia = ID_A & ID_B & Rozkaz_A & Rozkaz_B & Polecenie_A & Polecenie_B & Polecenie_C & Polecenie_D & Polecenie_E _
                                 & Dane_A & Dane_B & Dane_C & Dane_D & Dane_E & Dane_F & Dane_G & Dane_H & Dane_I & Dane_J _
                                 & Dane_K & Dane_L & Dane_M & Dane_N & CRC_H_Str & CRC_L_Str
-        LICZENIE_CCITT_ELARM()
+        LICZENIE_CCITT_ZALVANIX()
         CRC_H_Str = Dec_Hex(CRC_H)
         CRC_L_Str = Dec_Hex(CRC_L)
         Me.Refresh()
@@ -119,8 +118,8 @@ Partial Public Class Zdarzenia
         Przyszlo_LAN = ""
         ' Timer counts seconds since midnight and is stored here as an Integer, so the wait is
         ' about two seconds, not exact.
-        CzasStart = Timer
-        While (CzasStart + 2) > Timer
+        CzasStart = DateAndTime.Timer
+        While (CzasStart + 2) > DateAndTime.Timer
             ' Keeps the form responsive and the bar painted while waiting.
             Application.DoEvents()
             If Len(Przyszlo_LAN) > 24 Then 'Odebrano 25 znaków 
@@ -186,7 +185,7 @@ Partial Public Class Zdarzenia
                                             & Od11A & Od12A & Od13A & Od14A & Od15A & Od16A & Od17A & Od18A & Od19A & Od20A _
                                             & Od21A & Od22A & Od23A & "0000"
 
-                    LICZENIE_CCITT_ELARM()
+                    LICZENIE_CCITT_ZALVANIX()
                     Exit While
                 End If
             End If

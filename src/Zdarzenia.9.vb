@@ -11,7 +11,6 @@ Imports PdfSharp.Pdf
 Partial Public Class Zdarzenia
     Inherits System.Windows.Forms.Form
 
-    Private Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
 
     Private Sub RCP_X_Ustaw_Czas()
         ' Any failing statement is skipped and execution carries on. This includes closing a
@@ -119,10 +118,10 @@ Partial Public Class Zdarzenia
             Dim Bajt24_r As String = "00"
             Dim Bajt25_r As String = "00"
 
-            ' LiczbaCCITTdoPoliczenia must hold the full frame text before LICZENIE_CCITT_ELARM is
+            ' LiczbaCCITTdoPoliczenia must hold the full frame text before LICZENIE_CCITT_ZALVANIX is
             ' called, because CRC_H and CRC_L are read right after it.
             LiczbaCCITTdoPoliczenia = Bajt1 + Bajt2 + Bajt3 + adres_kontrolera + Bajt5s + Bajt6m + Bajt7h + Bajt8dn + Bajt9d + Bajt10mo + Bajt11y + Bajt12 + Bajt13 + Bajt14 + Bajt15 + Bajt16 + Bajt17 + Bajt18 + Bajt19 + Bajt20 + Bajt21 + Bajt22 + Bajt23 + Bajt24_r + Bajt25_r
-            LICZENIE_CCITT_ELARM()
+            LICZENIE_CCITT_ZALVANIX()
             Bajt24_r = Dec_Hex(CRC_H)
             Bajt25_r = Dec_Hex(CRC_L)
             Me.Refresh()
@@ -140,9 +139,9 @@ Partial Public Class Zdarzenia
             Client.Send(SendBytes, SendBytes.Length, e)
             ' CzasStart is an Integer, so the fraction of Timer (seconds since midnight) is
             ' rounded away, and each wait for a reply lasts roughly 1.5 to 2.5 seconds.
-            CzasStart = Timer
+            CzasStart = DateAndTime.Timer
 
-            Do While CzasStart + 2 > Timer
+            Do While CzasStart + 2 > DateAndTime.Timer
                 ' DoEvents keeps the form and its progress bar painting while the UI thread polls
                 ' for the reply.
                 Application.DoEvents()
@@ -206,7 +205,7 @@ Partial Public Class Zdarzenia
                         ' 25 are then compared with the result.
                         LiczbaCCITTdoPoliczenia = Od1A + Od2A + Od3A + Od4A + Od5A + Od6A + Od7A + Od8A + Od9A + Od10A + Od11A + Od12A + Od13A + Od14A + Od15A + Od16A + Od17A + Od18A + Od19A + Od20A + Od21A + Od22A + Od23A + "0000"
 
-                        LICZENIE_CCITT_ELARM()
+                        LICZENIE_CCITT_ZALVANIX()
                         Exit Do
                     End If
                 End If
