@@ -1,0 +1,74 @@
+Imports Mono.Data.Sqlite
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+' Wspólne przygotowanie testów: katalog roboczy programu i odpowiedzi na jego okna komunikatów.
+Friend Module Pomocnik
+
+    Friend ReadOnly Komunikaty As New List(Of String)
+    Private ReadOnly Odpowiedzi As New Queue(Of DialogResult)
+    Private Zegar As Timer
+
+    ' Katalog roboczy jak folder programu: Wz.mdb, raport.xls i C:/Zalvanix/RCP_X.
+    Friend Function NowyKatalog() As String
+        Dim Katalog As String = Path.Combine(Path.GetTempPath(), "rcpx-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(Path.Combine(Katalog, "C:/Zalvanix/RCP_X"))
+        For Each Plik As String In {"Wz.mdb", "raport.xls"}
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, Plik), Path.Combine(Katalog, Plik))
+        Next
+        Environment.CurrentDirectory = Katalog
+        Komunikaty.Clear()
+        Odpowiedzi.Clear()
+        Return Katalog
+    End Function
+
+    ' Nowy katalog z bazą, na której okno Start wykonało swoje sprawdzenie przy otwarciu.
+    Friend Function Uruchom() As Start
+        NowyKatalog()
+        File.Copy("Wz.mdb", "C:/Zalvanix/zalvanix_rcp.mdb")
+        Dim Okno As New Start()
+        Okno.Show()
+        Czekaj(Function() Not Okno.Timer_otwieranie_formy.Enabled)
+        Return Okno
+    End Function
+
+    ' Kolejne okna komunikatów dostają te odpowiedzi, a gdy ich zabraknie: OK.
+    Friend Sub Odpowiadaj(ParamArray Kolejne As DialogResult())
+        For Each Odpowiedz As DialogResult In Kolejne
+            Odpowiedzi.Enqueue(Odpowiedz)
+        Next
+        If Zegar Is Nothing Then
+            Zegar = New Timer With {.Interval = 50}
+            AddHandler Zegar.Tick, AddressOf Zamknij_komunikat
+            Zegar.Start()
+        End If
+    End Sub
+
+    Private Sub Zamknij_komunikat(ByVal sender As Object, ByVal e As EventArgs)
+        For Each Okno As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            If Okno.GetType().Name = "MessageBoxForm" AndAlso Okno.Visible Then
+                Komunikaty.Add(CStr(Okno.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Okno)))
+                Okno.DialogResult = If(Odpowiedzi.Count > 0, Odpowiedzi.Dequeue(), DialogResult.OK)
+            End If
+        Next
+    End Sub
+
+    ' Obsługuje zdarzenia okien, aż warunek się spełni (najwyżej przez podany czas).
+    Friend Sub Czekaj(ByVal Warunek As Func(Of Boolean), Optional ByVal Sekundy As Integer = 20)
+        Dim Koniec As DateTime = DateTime.Now.AddSeconds(Sekundy)
+        While Not Warunek() AndAlso DateTime.Now < Koniec
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+    End Sub
+
+    Friend Function Zapytaj(ByVal Polecenie As String) As Object
+        Using Baza As New SqliteConnection("Data Source=C:/Zalvanix/zalvanix_rcp.mdb")
+            Baza.Open()
+            Using Komenda As New SqliteCommand(Polecenie, Baza)
+                Return Komenda.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+End Module
