@@ -62,6 +62,28 @@ Friend Module Pomocnik
         End While
     End Sub
 
+    ' Klik w wiersz tabeli, tak jak myszą: wiersz staje się bieżący i tabela dostaje Click.
+    Friend Sub Kliknij(ByVal Tabela As DataGridView, ByVal Wiersz As Integer)
+        Tabela.CurrentCell = Tabela.Rows(Wiersz).Cells(0)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Tabela, {EventArgs.Empty})
+    End Sub
+
+    Friend Sub Wykonaj(ByVal Polecenie As String, ParamArray Wartosci As Object())
+        Using Baza As New SqliteConnection("Data Source=C:/Zalvanix/zalvanix_rcp.mdb")
+            Baza.Open()
+            Using Komenda As New SqliteCommand(Polecenie, Baza)
+                For Numer As Integer = 0 To Wartosci.Length - 1
+                    Komenda.Parameters.AddWithValue("@" & Numer, Wartosci(Numer))
+                Next
+                Komenda.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
+    Friend Sub DodajLinie(ByVal Num As String, ByVal Nazwa As String, ByVal Adres As String)
+        Wykonaj("INSERT INTO gate (Num, Nazwa, Adres, Port) VALUES (@0, @1, @2, '1007')", Num, Nazwa, Adres)
+    End Sub
+
     Friend Function Zapytaj(ByVal Polecenie As String) As Object
         Using Baza As New SqliteConnection("Data Source=C:/Zalvanix/zalvanix_rcp.mdb")
             Baza.Open()
