@@ -434,8 +434,10 @@ Koniec_pobierania:
                             MsgBox("Dopuszczalne znaki 0,1,2,3,4,5,6,7,8,9,A,B,C,D,E,F", MsgBoxStyle.Critical, "Zalvanix")
                             Exit Sub
                     End Select
+                    Numer_do_wprowadzenia = Karta
                     X = X + 1
                 End While
+                Me.edycjaKarta.Text = Karta
 
             Case 14
                 ' sprawdzanie czy w numerze karty nie ma błędnych znaków
@@ -464,46 +466,48 @@ Koniec_pobierania:
                         Case Is = "F"
                         Case Is = "a"
                             If X > 1 Then
-                                Karta = Mid(Numer_do_wprowadzenia, 1, X - 1) & "A" & Mid(Numer_do_wprowadzenia, X + 1, 8 - X)
+                                Karta = Mid(Numer_do_wprowadzenia, 1, X - 1) & "A" & Mid(Numer_do_wprowadzenia, X + 1, 14 - X)
                             Else
-                                Karta = "A" & Mid(Numer_do_wprowadzenia, X + 1, 8 - X)
+                                Karta = "A" & Mid(Numer_do_wprowadzenia, X + 1, 14 - X)
                             End If
                         Case Is = "b"
                             If X > 1 Then
-                                Karta = Mid(Numer_do_wprowadzenia, 1, X - 1) & "B" & Mid(Numer_do_wprowadzenia, X + 1, 8 - X)
+                                Karta = Mid(Numer_do_wprowadzenia, 1, X - 1) & "B" & Mid(Numer_do_wprowadzenia, X + 1, 14 - X)
                             Else
-                                Karta = "B" & Mid(Numer_do_wprowadzenia, X + 1, 8 - X)
+                                Karta = "B" & Mid(Numer_do_wprowadzenia, X + 1, 14 - X)
                             End If
                         Case Is = "c"
                             If X > 1 Then
-                                Karta = Mid(Numer_do_wprowadzenia, 1, X - 1) & "C" & Mid(Numer_do_wprowadzenia, X + 1, 8 - X)
+                                Karta = Mid(Numer_do_wprowadzenia, 1, X - 1) & "C" & Mid(Numer_do_wprowadzenia, X + 1, 14 - X)
                             Else
-                                Karta = "C" & Mid(Numer_do_wprowadzenia, X + 1, 8 - X)
+                                Karta = "C" & Mid(Numer_do_wprowadzenia, X + 1, 14 - X)
                             End If
                         Case Is = "d"
                             If X > 1 Then
-                                Karta = Mid(Numer_do_wprowadzenia, 1, X - 1) & "D" & Mid(Numer_do_wprowadzenia, X + 1, 8 - X)
+                                Karta = Mid(Numer_do_wprowadzenia, 1, X - 1) & "D" & Mid(Numer_do_wprowadzenia, X + 1, 14 - X)
                             Else
-                                Karta = "D" & Mid(Numer_do_wprowadzenia, X + 1, 8 - X)
+                                Karta = "D" & Mid(Numer_do_wprowadzenia, X + 1, 14 - X)
                             End If
                         Case Is = "e"
                             If X > 1 Then
-                                Karta = Mid(Numer_do_wprowadzenia, 1, X - 1) & "E" & Mid(Numer_do_wprowadzenia, X + 1, 8 - X)
+                                Karta = Mid(Numer_do_wprowadzenia, 1, X - 1) & "E" & Mid(Numer_do_wprowadzenia, X + 1, 14 - X)
                             Else
-                                Karta = "E" & Mid(Numer_do_wprowadzenia, X + 1, 8 - X)
+                                Karta = "E" & Mid(Numer_do_wprowadzenia, X + 1, 14 - X)
                             End If
                         Case Is = "f"
                             If X > 1 Then
-                                Karta = Mid(Numer_do_wprowadzenia, 1, X - 1) & "F" & Mid(Numer_do_wprowadzenia, X + 1, 8 - X)
+                                Karta = Mid(Numer_do_wprowadzenia, 1, X - 1) & "F" & Mid(Numer_do_wprowadzenia, X + 1, 14 - X)
                             Else
-                                Karta = "F" & Mid(Numer_do_wprowadzenia, X + 1, 8 - X)
+                                Karta = "F" & Mid(Numer_do_wprowadzenia, X + 1, 14 - X)
                             End If
                         Case Else
                             MsgBox("Dopuszczalne znaki 0,1,2,3,4,5,6,7,8,9,A,B,C,D,E,F", MsgBoxStyle.Critical, "Zalvanix")
                             Exit Sub
                     End Select
+                    Numer_do_wprowadzenia = Karta
                     X = X + 1
                 End While
+                Me.edycjaKarta.Text = Karta
 
             Case Else
                 Me.edycjaKarta.Text = "FFFFFFFF"
