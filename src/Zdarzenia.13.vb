@@ -5,7 +5,7 @@ Partial Public Class Zdarzenia
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub demo_Telraro_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub demo_Telraro_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles demo_Telraro.Click, Klawisz_tworzenie_txt.Click
         ' Any error is skipped, so Kill on a missing file does not stop the method, and the
         ' message box at the end appears even if a step before it failed.
         On Error Resume Next

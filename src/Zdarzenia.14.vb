@@ -5,7 +5,7 @@ Imports VB = Microsoft.VisualBasic
 Partial Public Class Zdarzenia
 	Inherits System.Windows.Forms.Form
 
-    Private Sub Klawisz_export_XLS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Klawisz_export_XLS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Klawisz_export_XLS.Click
         On Error Resume Next
         Dim Plik As Object
         Dim Wybor_pliku As SaveFileDialog

@@ -5,7 +5,7 @@ Imports PdfSharp.Pdf
 Partial Public Class Zdarzenia
     Inherits System.Windows.Forms.Form
 
-    Private Sub Klawisz_Ustaw_czas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Klawisz_Ustaw_czas.Click
+    Private Sub Klawisz_Ustaw_czas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Klawisz_Ustaw_czas.Click, Klawisz_Sprawdz.Click
         ' Any failing statement is skipped and the loop carries on. With an empty grid, Rows(0)
         ' fails, a becomes 1 and the loop ends.
         On Error Resume Next
@@ -29,9 +29,9 @@ Ponow:
 
         ' Rows of other types are only highlighted and keep their old values.
         If TypBR = "E3" Then
-            ' The time is set before the line test, and the row is filled from the Od fields only
-            ' after both calls.
-            RCP_X_Ustaw_Czas()
+            ' Ustaw czas sets the time before the line test, Sprawdź only tests; the row is filled
+            ' from the Od fields after the calls.
+            If sender Is Klawisz_Ustaw_czas Then RCP_X_Ustaw_Czas()
             RCP_X_Test_linii()
             If Od1A = "EB" And Blad_Odczytu_Danych = "nie" Then
                 Tabela_Rejestratory.Rows(a).Cells("Status").Value = "OK"

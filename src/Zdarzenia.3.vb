@@ -8,7 +8,7 @@ Partial Public Class Zdarzenia
     ''' Next covers the whole method. Any statement that fails, such as CInt on a non-numeric time
     ''' field, is passed over and the method carries on with the next statement.
     ''' </summary>
-    Private Sub Klawisz_szukaj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Klawisz_szukaj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Klawisz_raport_miesiaca.Click
         On Error Resume Next
         ' Clear the grid first, so that a second search, or one stopped by the check below, never
         ' shows the previous person's rows.

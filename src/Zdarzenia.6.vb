@@ -48,13 +48,13 @@ Partial Public Class Zdarzenia
         Me.Refresh()
 
     End Sub
-    Private Sub Klawisz_zamknij_rejestracje_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Klawisz_zamknij_rejestracje_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Klawisz_zamknij_rejestracje.Click
         On Error Resume Next
         ramka_odczyty.Visible = False
         Me.Refresh()
     End Sub
 
-    Private Sub Klawisz_raport_dnia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Klawisz_raport_dnia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Klawisz_raport_dnia.Click
         On Error Resume Next
         ramka_odczyty.Location = New Point((intX / 2) - 200, 115)
         Dim linia As String

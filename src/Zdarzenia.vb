@@ -146,4 +146,93 @@ Partial Public Class Zdarzenia
         End Try
     End Sub
 
+    Private Sub Zdarzenia_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+        On Error Resume Next
+        Me.Location = New System.Drawing.Point(0, 0)
+        Ekran.Location = New System.Drawing.Point(CInt(intX / 2 - 430), 0)
+        If Jaki_Rodzaj_programu = "DEMO" Then
+            ramka_TEST.Location = New System.Drawing.Point(CInt(intX / 2 + 450), 0)
+            ramka_TEST.Visible = True
+            Me.Refresh()
+        End If
+
+        ' Plik miesiąca nazywa się rokiem i dwucyfrowym miesiącem, np. 202612.txt.
+        Raport_rok.Items.Clear()
+        For Rok As Integer = 2018 To Date.Now.Year
+            Raport_rok.Items.Add(CStr(Rok))
+        Next
+        Raport_miesiac.Items.Clear()
+        For Miesiac As Integer = 1 To 12
+            Raport_miesiac.Items.Add(Mid(CStr(Miesiac + 100), 2, 2))
+        Next
+        Raport_rok.Text = CStr(Date.Now.Year)
+        Raport_miesiac.Text = Mid(CStr(Date.Now.Month + 100), 2, 2)
+
+        Tabela_Rejestratory.Rows.Clear()
+        Tabela_Karty.Rows.Clear()
+        Dim Polaczenie As New ADODB.Connection
+        Polaczenie.Open(string_bazy)
+        Dim Rejestratory As New ADODB.Recordset
+        Rejestratory.ActiveConnection = Polaczenie
+        Rejestratory.Open("SELECT * FROM gate ORDER BY Lp", Polaczenie, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
+        Do Until Rejestratory.EOF
+            ' Typ jest tekstem także w linii jeszcze nie sprawdzonej, bo od niego zależy odpytywanie.
+            Tabela_Rejestratory.Rows.Add(Rejestratory.Fields("Num").Value, Rejestratory.Fields("Nazwa").Value, "", "", "", "", "", _
+                                         "" & Rejestratory.Fields("Typ").Value, Rejestratory.Fields("Adres").Value, Rejestratory.Fields("Port").Value)
+            Rejestratory.MoveNext()
+        Loop
+        Rejestratory.Close()
+        Dim Osoby As New ADODB.Recordset
+        Osoby.ActiveConnection = Polaczenie
+        Osoby.Open("SELECT * FROM karty ORDER BY Lp", Polaczenie, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
+        Do Until Osoby.EOF
+            Tabela_Karty.Rows.Add(Osoby.Fields("Lp").Value, Osoby.Fields("NazwiskoImie").Value, Osoby.Fields("NumKarty").Value, Osoby.Fields("Lp").Value)
+            Osoby.MoveNext()
+        Loop
+        Osoby.Close()
+        Polaczenie.Close()
+    End Sub
+
+    Private Sub Tabela_Karty_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Tabela_Karty.Click
+        On Error Resume Next
+        ' Żółte zaznaczenie znaczy, że osoba do raportu jest wskazana.
+        Tabela_Karty.RowsDefaultCellStyle.SelectionBackColor = Color.Yellow
+        Tabela_Karty.RowsDefaultCellStyle.SelectionForeColor = Color.Black
+        Raport_karta.Text = Tabela_Karty.CurrentRow.Cells("NumKarty").Value
+        Raport_nazwisko.Text = Tabela_Karty.CurrentRow.Cells("Nazwisko").Value
+    End Sub
+
+    Private Sub Tabela_Raport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Tabela_Raport.Click
+        On Error Resume Next
+        Tabela_Raport.RowsDefaultCellStyle.SelectionBackColor = Color.Yellow
+        Tabela_Raport.RowsDefaultCellStyle.SelectionForeColor = Color.Black
+        ' Data dnia jako dd.mm.rrrr, do raportu dnia.
+        Jaka_data.Text = Tabela_Raport.CurrentRow.Cells("Dt").Value
+    End Sub
+
+    Private Sub Klawisz_Czytaj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Klawisz_Czytaj.Click
+        On Error Resume Next
+        ' Każdy rejestrator E3: test podaje liczbę zdarzeń, pamięć zdarzeń trafia do plików
+        ' miesięcy, a kasowana jest tylko po odczycie bez błędu.
+        For a As Integer = 0 To Tabela_Rejestratory.Rows.Count - 1
+            If Tabela_Rejestratory.Rows(a).Cells("Typ").Value = "E3" Then
+                Tabela_Rejestratory.Rows(a).DefaultCellStyle.BackColor = Color.Yellow
+                Tabela_Rejestratory.Refresh()
+                Ktora = Tabela_Rejestratory.Rows(a).Cells("Num").Value
+                TypBR = "E3"
+                AdresBR = Tabela_Rejestratory.Rows(a).Cells("Adres").Value
+                PortBR = Tabela_Rejestratory.Rows(a).Cells("Port").Value
+                RCP_X_Test_linii()
+                If Od1A = "EB" And Blad_Odczytu_Danych = "nie" Then
+                    DoOdczytania.Text = CStr((Od12 * 256 * 256 + Od13 * 256 + Od14) \ 16)
+                    Odczytanych.Text = "0"
+                    RCP_X_Czytanie_linii_RAM()
+                    If Blad_Odczytu_Danych = "nie" Then RCP_X_Kasowanie_Zdarzen_RAM()
+                End If
+                Tabela_Rejestratory.Rows(a).DefaultCellStyle.BackColor = Color.White
+                Tabela_Rejestratory.Refresh()
+            End If
+        Next
+    End Sub
+
 End Class

@@ -2,7 +2,8 @@ Namespace My
 
     ' Mono (MONO_IOMAP=all) maps the program's Windows paths, C:\Zalvanix\... to C:/Zalvanix/...
     ' under the working directory, when a file is opened, copied or deleted, but not when a relative
-    ' path is only checked or a folder is made. My.Computer.FileSystem hands these on mapped.
+    ' path is only checked: My.Computer.FileSystem maps that check. Folders are left as Mono makes
+    ' them, for a mapped C:\Zalvanix\Rcp_X would stand beside RCP_X, where the month files are.
     Partial Friend Class MyComputer
         Public Shadows ReadOnly Property FileSystem As New SystemPlikow
     End Class
@@ -20,11 +21,11 @@ Namespace My
         End Function
 
         Public Function DirectoryExists(ByVal Katalog As String) As Boolean
-            Return IO.Directory.Exists(Katalog.Replace("\"c, "/"c))
+            Return IO.Directory.Exists(Katalog)
         End Function
 
         Public Sub CreateDirectory(ByVal Katalog As String)
-            IO.Directory.CreateDirectory(Katalog.Replace("\"c, "/"c))
+            IO.Directory.CreateDirectory(Katalog)
         End Sub
 
     End Class
