@@ -155,6 +155,7 @@ Partial Public Class Zdarzenia
             ramka_TEST.Visible = True
             Me.Refresh()
         End If
+        If PdfSharp.Fonts.GlobalFontSettings.FontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FontResolver = New Czcionka_PDF
 
         ' Plik miesiąca nazywa się rokiem i dwucyfrowym miesiącem, np. 202612.txt.
         Raport_rok.Items.Clear()

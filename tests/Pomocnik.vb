@@ -7,6 +7,7 @@ Friend Module Pomocnik
 
     Friend ReadOnly Komunikaty As New List(Of String)
     Private ReadOnly Odpowiedzi As New Queue(Of DialogResult)
+    Private ReadOnly Pliki As New Queue(Of String)
     Private Zegar As Timer
 
     ' Katalog roboczy jak folder programu: Wz.mdb, raport.xls i C:/Zalvanix/RCP_X.
@@ -19,6 +20,7 @@ Friend Module Pomocnik
         Environment.CurrentDirectory = Katalog
         Komunikaty.Clear()
         Odpowiedzi.Clear()
+        Pliki.Clear()
         Return Katalog
     End Function
 
@@ -44,11 +46,29 @@ Friend Module Pomocnik
         End If
     End Sub
 
+    ' Następne okno zapisu pliku dostaje tę ścieżkę i Save.
+    Friend Sub Zapisuj(ByVal Plik As String)
+        Pliki.Enqueue(Plik)
+        Odpowiadaj()
+    End Sub
+
+    Private Function Kontrolki(ByVal Okno As Control) As IEnumerable(Of Control)
+        Return Okno.Controls.Cast(Of Control)().SelectMany(Function(Kontrolka) {Kontrolka}.Concat(Kontrolki(Kontrolka)))
+    End Function
+
     Private Sub Zamknij_komunikat(ByVal sender As Object, ByVal e As EventArgs)
         For Each Okno As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If Okno.GetType().Name = "MessageBoxForm" AndAlso Okno.Visible Then
                 Komunikaty.Add(CStr(Okno.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Okno)))
                 Okno.DialogResult = If(Odpowiedzi.Count > 0, Odpowiedzi.Dequeue(), DialogResult.OK)
+            ElseIf Okno.GetType().Name = "DialogForm" AndAlso Okno.Visible Then
+                ' Okno zapisu pliku dostaje ścieżkę i Save, okno drukowania OK.
+                If Okno.Text = "Print" Then
+                    Kontrolki(Okno).OfType(Of Button)().First(Function(Klawisz) Klawisz.Text = "OK").PerformClick()
+                ElseIf Pliki.Count > 0 Then
+                    Kontrolki(Okno).First(Function(Pole) Pole.GetType() Is GetType(ComboBox) AndAlso CType(Pole, ComboBox).DropDownStyle = ComboBoxStyle.DropDown).Text = Pliki.Dequeue()
+                    Kontrolki(Okno).OfType(Of Button)().First(Function(Klawisz) Klawisz.Text = "Save").PerformClick()
+                End If
             End If
         Next
     End Sub

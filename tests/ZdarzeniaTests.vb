@@ -1,3 +1,5 @@
+Imports System.Text.RegularExpressions
+
 Public Class ZdarzeniaTests
 
     ' Dwie osoby odbijają karty w czerwcu 2026: wejście 01, wyjście 00, służbowe 21 i 20.
@@ -26,6 +28,12 @@ Public Class ZdarzeniaTests
         Okno.Raport_rok.Text = "2026"
         Okno.Raport_miesiac.Text = "06"
         Return Okno
+    End Function
+
+    Private Shared Function PdfNaTekst(ByVal Plik As String) As String
+        Dim Program As Process = Process.Start(New ProcessStartInfo("pdftotext", "-layout """ & Plik & """ -") With {
+            .UseShellExecute = False, .RedirectStandardOutput = True, .StandardOutputEncoding = Text.Encoding.UTF8})
+        Return Program.StandardOutput.ReadToEnd()
     End Function
 
     Private Sub Przygotuj()
@@ -155,6 +163,70 @@ Public Class ZdarzeniaTests
             Assert.Equal({"07:45 wejście", "08:05 wejście", "12:00 wyjście", "16:10 wyjście"}, Rejestracje())
             Okno.Klawisz_zamknij_rejestracje.PerformClick()
             Assert.False(Okno.ramka_odczyty.Visible)
+            Okno.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Export_PDF_zapisuje_raport_miesiaca()
+        Przygotuj()
+        Using Rejestrator As New Czytnik("127.0.0.2")
+            Dim Okno As Zdarzenia = Odczytaj(Rejestrator)
+            Okno.Klawisz_raport_miesiaca.PerformClick()
+            Dim Plik As String = Path.GetFullPath("raport.pdf")
+            Zapisuj(Plik)
+            Okno.Klawisz_export_PDF.PerformClick()
+            Assert.Equal({"Raport został zapisany"}, Komunikaty.ToArray())
+            Dim Strona As String = PdfNaTekst(Plik)
+            For Each Fragment As String In {"Lis Magdalena - karta 009C697D", "zestawienie czasu pracy 2026-06", "Wyjście", "01.06.2026", "07:45", "16:10", "8:25", "14:10s", "12:45"}
+                Assert.Contains(Fragment, Regex.Replace(Strona, " +", " "))
+            Next
+            Okno.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Export_XLS_zapisuje_raport_miesiaca_w_arkuszu_Arkusz1()
+        Przygotuj()
+        Using Rejestrator As New Czytnik("127.0.0.2")
+            Dim Okno As Zdarzenia = Odczytaj(Rejestrator)
+            Okno.Klawisz_raport_miesiaca.PerformClick()
+            Dim Plik As String = Path.GetFullPath("raport miesiąca.xls")
+            Zapisuj(Plik)
+            Okno.Klawisz_export_XLS.PerformClick()
+            Assert.Equal({"Dane zostały zapisane"}, Komunikaty.ToArray())
+            Using Strumien As New FileStream(Plik, FileMode.Open)
+                Dim Arkusz As NPOI.SS.UserModel.ISheet = New NPOI.HSSF.UserModel.HSSFWorkbook(Strumien).GetSheet("Arkusz1")
+                Dim Wiersz = Function(Numer As Integer) Enumerable.Range(0, 6).Select(Function(Kolumna) If(Arkusz.GetRow(Numer).GetCell(Kolumna) Is Nothing, "", Arkusz.GetRow(Numer).GetCell(Kolumna).ToString()))
+                Assert.Equal({"Data", "Dz_tyg", "Wejscie", "Wyjscie", "Czas", "Czas_pracy"}, Wiersz(0))
+                Assert.Equal(32, Arkusz.LastRowNum)
+                Assert.Equal({"01.06.2026", "pn", "07:45", "16:10", "8:25", ""}, Wiersz(1))
+                Assert.Equal("12:45", Wiersz(32)(4))
+            End Using
+            Okno.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Drukowanie_drukuje_raport_miesiaca_w_dwoch_kopiach()
+        Przygotuj()
+        Using Rejestrator As New Czytnik("127.0.0.2")
+            Dim Okno As Zdarzenia = Odczytaj(Rejestrator)
+            Okno.Klawisz_raport_miesiaca.PerformClick()
+            ' Drukarka zastępcza cups-pdf kładzie wydruki jako PDF w ~/PDF.
+            Dim Wydruki As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+            Directory.CreateDirectory(Wydruki)
+            Dim Przed As String() = Directory.GetFiles(Wydruki)
+            Okno.Klawisz_drukowanie.PerformClick()
+            Dim Tekst As String = ""
+            Czekaj(Function()
+                       Tekst = String.Join(vbLf, Directory.GetFiles(Wydruki).Except(Przed).Select(Function(Plik) PdfNaTekst(Plik)))
+                       Return Regex.Matches(Tekst, "Lis Magdalena - karta 009C697D").Count = 2
+                   End Function, 60)
+            Assert.Equal(2, Regex.Matches(Tekst, "Lis Magdalena - karta 009C697D").Count)
+            For Each Fragment As String In {"zestawienie czasu pracy 2026-06", "01.06.2026", "30.06.2026", "12:45"}
+                Assert.Contains(Fragment, Tekst)
+            Next
             Okno.Close()
         End Using
     End Sub
