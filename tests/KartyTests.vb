@@ -1,9 +1,7 @@
 Public Class KartyTests
 
     Private Function Otworz() As Karty
-        Dim Okno As New Karty()
-        Okno.Show()
-        Odpowiadaj()
+        Dim Okno As Karty = Pokaz(Of Karty)()
         Czekaj(Function() Not Okno.Timer_otwieranie_formy.Enabled)
         Return Okno
     End Function

@@ -3,19 +3,12 @@ Imports System.Net.Sockets
 
 Public Class KonfiguracjaTests
 
-    Private Function Otworz() As Konfiguracja
-        Dim Okno As New Konfiguracja()
-        Okno.Show()
-        Odpowiadaj()
-        Return Okno
-    End Function
-
     <Fact>
     Public Sub Otwarcie_pokazuje_linie_z_tabeli_gate()
         Uruchom()
         DodajLinie("0", "Wejście", "127.0.0.2")
         DodajLinie("1", "Brama", "127.0.0.3")
-        Dim Okno As Konfiguracja = Otworz()
+        Dim Okno As Konfiguracja = Pokaz(Of Konfiguracja)()
         Assert.Equal(2, Okno.Tabela_Kontrolery.Rows.Count)
         Assert.Equal("1", Okno.Tabela_Kontrolery.Rows(1).Cells("Linia").Value)
         Assert.Equal("Brama", Okno.Tabela_Kontrolery.Rows(1).Cells("Nazwa").Value)
@@ -26,7 +19,7 @@ Public Class KonfiguracjaTests
     Public Sub Dodaj_i_Zapisz_dopisuje_linie_z_kolejnym_numerem()
         Uruchom()
         DodajLinie("0", "Wejście", "127.0.0.2")
-        Dim Okno As Konfiguracja = Otworz()
+        Dim Okno As Konfiguracja = Pokaz(Of Konfiguracja)()
         Okno.Klawisz_Dodaj_linie.PerformClick()
         Okno.txt_Nazwa_urzadzenia.Text = "Brama"
         Okno.txt_Adres_IP.Text = "127.0.0.3"
@@ -40,7 +33,7 @@ Public Class KonfiguracjaTests
     <Fact>
     Public Sub Zapisz_nowej_linii_bez_nazwy_albo_adresu_niczego_nie_dopisuje()
         Uruchom()
-        Dim Okno As Konfiguracja = Otworz()
+        Dim Okno As Konfiguracja = Pokaz(Of Konfiguracja)()
         Okno.Klawisz_Dodaj_linie.PerformClick()
         Okno.txt_Adres_IP.Text = "127.0.0.3"
         Okno.Klawisz_Zapisz.PerformClick()
@@ -57,7 +50,7 @@ Public Class KonfiguracjaTests
         Uruchom()
         DodajLinie("0", "Wejście", "127.0.0.2")
         DodajLinie("1", "Brama", "127.0.0.3")
-        Dim Okno As Konfiguracja = Otworz()
+        Dim Okno As Konfiguracja = Pokaz(Of Konfiguracja)()
         Okno.Klawisz_usun_linie.PerformClick()
         Assert.Equal("Wejście", Zapytaj("SELECT group_concat(Nazwa) FROM gate"))
         Assert.Equal(1, Okno.Tabela_Kontrolery.Rows.Count)
@@ -69,7 +62,7 @@ Public Class KonfiguracjaTests
         Uruchom()
         DodajLinie("0", "Wejście", "127.0.0.2")
         Using Rejestrator As New Czytnik("127.0.0.2", "2018-06-01 08:00")
-            Dim Okno As Konfiguracja = Otworz()
+            Dim Okno As Konfiguracja = Pokaz(Of Konfiguracja)()
             Kliknij(Okno.Tabela_Kontrolery, 0)
             Dim Wiersz As DataGridViewRow = Okno.Tabela_Kontrolery.Rows(0)
             Assert.Equal({"OK", "01-06-2018", "08:00", "DS-2430"}, {"Status", "Data", "Godzina", "Urzadzenie"}.Select(Function(Kolumna) Wiersz.Cells(Kolumna).Value))
@@ -84,7 +77,7 @@ Public Class KonfiguracjaTests
         Uruchom()
         DodajLinie("0", "Wejście", "127.0.0.2")
         Using Rejestrator As New Czytnik("127.0.0.2")
-            Dim Okno As Konfiguracja = Otworz()
+            Dim Okno As Konfiguracja = Pokaz(Of Konfiguracja)()
             Kliknij(Okno.Tabela_Kontrolery, 0)
             Assert.False(Okno.DS2430_przekazniki.Checked)
             Okno.txt_Nazwa_urzadzenia.Text = "Brama"
@@ -108,7 +101,7 @@ Public Class KonfiguracjaTests
         Uruchom()
         DodajLinie("0", "Wejście", "127.0.0.2")
         Using Rejestrator As New Czytnik("127.0.0.2", "2018-06-01 08:00")
-            Dim Okno As Konfiguracja = Otworz()
+            Dim Okno As Konfiguracja = Pokaz(Of Konfiguracja)()
             Okno.Klawisz_Ustaw_czas.PerformClick()
             Assert.Equal({"Proszę wskazać linie"}, Komunikaty.ToArray())
             Kliknij(Okno.Tabela_Kontrolery, 0)
@@ -125,7 +118,7 @@ Public Class KonfiguracjaTests
         Using Rejestrator As New Czytnik("127.0.0.2")
             Rejestrator.Odbij("009C697D 01")
             Rejestrator.Odbij("009C697D 00")
-            Dim Okno As Konfiguracja = Otworz()
+            Dim Okno As Konfiguracja = Pokaz(Of Konfiguracja)()
             Kliknij(Okno.Tabela_Kontrolery, 0)
             Okno.DS2430_kasowanie_zdarzen.PerformClick()
             Assert.Equal("Pamięć zdarzeń została skasowana", Komunikaty.Last())
@@ -140,12 +133,11 @@ Public Class KonfiguracjaTests
         DodajLinie("0", "Wejście", "127.0.0.2")
         Wykonaj("INSERT INTO karty (NazwiskoImie, NumKarty) VALUES ('Lis Magdalena', '009C697D')")
         Using Rejestrator As New Czytnik("127.0.0.2")
-            Dim Wykaz As New Karty()
-            Wykaz.Show()
+            Dim Wykaz As Karty = Pokaz(Of Karty)()
             Czekaj(Function() Wykaz.Tabela_Rejestratory.Rows.Count = 1)
             Kliknij(Wykaz.Tabela_Rejestratory, 0)
             Wykaz.Klawisz_wpisywanie_kart.PerformClick()
-            Dim Okno As Konfiguracja = Otworz()
+            Dim Okno As Konfiguracja = Pokaz(Of Konfiguracja)()
             Kliknij(Okno.Tabela_Kontrolery, 0)
             Okno.DS2430_kasowanie_kart.PerformClick()
             Assert.Equal("Polecenie wykonane", Komunikaty.Last())
@@ -178,7 +170,7 @@ Public Class KonfiguracjaTests
                         Odpowiedz(0) = &HEB
                         Odpowiedz(1) = If(Ramka(2) = &H53, CByte(&HAB), CByte(&HE3))
                         Odpowiedz(2) = If(Ramka(2) = &H53, CByte(&HCD), CByte(0))
-                        Dim Suma As Integer = SumaKontrolna(Odpowiedz) Xor If(Ramka(2) = &H50 OrElse Ramka(2) = &H53, 0, 1)
+                        Dim Suma As Integer = Rejestrator.Checksum(Odpowiedz) Xor If(Ramka(2) = &H50 OrElse Ramka(2) = &H53, 0, 1)
                         Odpowiedz(23) = CByte(Suma >> 8)
                         Odpowiedz(24) = CByte(Suma And &HFF)
                         Gniazdo.Send(Odpowiedz, 25, Nadawca)
@@ -187,7 +179,7 @@ Public Class KonfiguracjaTests
                 End Try
             End Sub) With {.IsBackground = True}
         Odpowiadanie.Start()
-        Dim Okno As Konfiguracja = Otworz()
+        Dim Okno As Konfiguracja = Pokaz(Of Konfiguracja)()
         Kliknij(Okno.Tabela_Kontrolery, 0)
         Assert.Equal("OK", Okno.Tabela_Kontrolery.Rows(0).Cells("Status").Value)
         Okno.DS2430_kasowanie_kart.PerformClick()
@@ -196,19 +188,5 @@ Public Class KonfiguracjaTests
         Assert.Equal(5, Polecenia.Where(Function(Polecenie) Polecenie = &H55).Count())
         Okno.Close()
     End Sub
-
-    ' CCITT (1021) od FFFF po bajtach 1-23 i dwóch bajtach zerowych, jak liczy program.
-    Private Shared Function SumaKontrolna(ByVal Ramka As Byte()) As Integer
-        Dim Rejestr As Integer = &HFFFF
-        For Numer As Integer = 0 To 24
-            Dim Bajt As Integer = If(Numer < 23, Ramka(Numer), 0)
-            For Bit As Integer = 7 To 0 Step -1
-                Dim Najstarszy As Boolean = (Rejestr And &H8000) <> 0
-                Rejestr = ((Rejestr << 1) And &HFFFF) Or ((Bajt >> Bit) And 1)
-                If Najstarszy Then Rejestr = Rejestr Xor &H1021
-            Next
-        Next
-        Return Rejestr
-    End Function
 
 End Class

@@ -34,6 +34,13 @@ Friend Module Pomocnik
         Return Okno
     End Function
 
+    Friend Function Pokaz(Of T As {Form, New})() As T
+        Dim Okno As New T()
+        Okno.Show()
+        Odpowiadaj()
+        Return Okno
+    End Function
+
     ' Kolejne okna komunikatów dostają te odpowiedzi, a gdy ich zabraknie: OK.
     Friend Sub Odpowiadaj(ParamArray Kolejne As DialogResult())
         For Each Odpowiedz As DialogResult In Kolejne

@@ -9,7 +9,7 @@ Imports System.Globalization
 Imports System.Net
 Imports System.Net.Sockets
 
-Module Rejestrator
+Public Module Rejestrator
 
     Private ReadOnly Memory As New Object
     Private ClockOffset As TimeSpan
@@ -140,7 +140,7 @@ Module Rejestrator
     End Function
 
     ' The program's checksum: CCITT (1021) from FFFF over bytes 1 to 23 and two zero bytes.
-    Private Function Checksum(ByVal Frame As Byte()) As Integer
+    Public Function Checksum(ByVal Frame As Byte()) As Integer
         Dim Register As Integer = &HFFFF
         For Index As Integer = 0 To 24
             Dim Value As Integer = If(Index < 23, Frame(Index), 0)
