@@ -10,5 +10,6 @@ DEBIAN_FRONTEND=noninteractive apt-get install -y mono-complete libmono-sqlite4.
 zcat /usr/share/i18n/charmaps/CP1250.gz | sed 's/^<code_set_name> CP1250/<code_set_name> WINDOWS-1250/' > /tmp/WINDOWS-1250
 localedef -i pl_PL -f /tmp/WINDOWS-1250 pl_PL.WINDOWS-1250
 pgrep -x cupsd > /dev/null || cupsd
+for _ in $(seq 20); do lpstat -r > /dev/null 2>&1 && break; sleep 0.5; done
 lpadmin -p PDF -E -v cups-pdf:/ -P /usr/share/ppd/cups-pdf/CUPS-PDF_opt.ppd
 lpadmin -d PDF
