@@ -21,13 +21,9 @@ Public Class Connection
     Friend Database As SqliteConnection
     Friend Workbook As HSSFWorkbook
     Friend WorkbookPath As String
-    Private OpenState As Integer
 
-    Public ReadOnly Property State As Integer
-        Get
-            Return OpenState
-        End Get
-    End Property
+    ' 1 open, 0 closed.
+    Public Property State As Integer
 
     Public Sub Open(ByVal ConnectionString As String)
         Dim Path As String = MapPath(Regex.Match(ConnectionString, "Data Source=([^;]*)", RegexOptions.IgnoreCase).Groups(1).Value)
@@ -40,7 +36,7 @@ Public Class Connection
             Database = New SqliteConnection("Data Source=" & Path & ";FailIfMissing=True")
             Database.Open()
         End If
-        OpenState = 1
+        State = 1
     End Sub
 
     Public Function Execute(ByVal CommandText As String) As Object
@@ -68,7 +64,7 @@ Public Class Connection
         If Database IsNot Nothing Then Database.Close()
         Database = Nothing
         Workbook = Nothing
-        OpenState = 0
+        State = 0
     End Sub
 
     Friend Sub SaveWorkbook()
@@ -97,13 +93,9 @@ Public Class Recordset
     Private Sheet As ISheet
     Private Position As Integer
     Private AddedRow As Boolean
-    Private OpenState As Integer
 
-    Public ReadOnly Property State As Integer
-        Get
-            Return OpenState
-        End Get
-    End Property
+    ' 1 open, 0 closed.
+    Public Property State As Integer
 
     Public ReadOnly Property EOF As Boolean
         Get
@@ -144,7 +136,7 @@ Public Class Recordset
             End Using
         End If
         Position = 0
-        OpenState = 1
+        State = 1
     End Sub
 
     Private Sub OpenSheet(ByVal Found As ISheet)
@@ -238,7 +230,7 @@ Public Class Recordset
     End Sub
 
     Public Sub Close()
-        OpenState = 0
+        State = 0
     End Sub
 
     Friend Function ColumnIndex(ByVal Index As Object) As Integer
