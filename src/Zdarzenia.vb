@@ -220,7 +220,6 @@ Partial Public Class Zdarzenia
                 Tabela_Rejestratory.Rows(a).DefaultCellStyle.BackColor = Color.Yellow
                 Tabela_Rejestratory.Refresh()
                 Ktora = Tabela_Rejestratory.Rows(a).Cells("Num").Value
-                TypBR = "E3"
                 AdresBR = Tabela_Rejestratory.Rows(a).Cells("Adres").Value
                 PortBR = Tabela_Rejestratory.Rows(a).Cells("Port").Value
                 RCP_X_Test_linii()
