@@ -1,3 +1,5 @@
+Imports System.Net
+Imports System.Net.Sockets
 Imports System.Text.RegularExpressions
 
 Public Class ZdarzeniaTests
@@ -61,9 +63,12 @@ Public Class ZdarzeniaTests
     <Fact>
     Public Sub Sprawdz_pokazuje_stan_kazdego_rejestratora()
         Przygotuj()
-        DodajLinie("1", "Brama", "192.0.2.1")
+        DodajLinie("1", "Brama", "127.0.0.4")
         Wykonaj("UPDATE gate SET Typ = 'E3'")
-        Using Rejestrator As New Czytnik("127.0.0.2", "2026-06-01 08:00")
+        ' Czytnik, który nie odpowiada: gniazdo testu przyjmuje jego polecenia i milczy.
+        Using Milczacy As New UdpClient(), Rejestrator As New Czytnik("127.0.0.2", "2026-06-01 08:00")
+            Milczacy.Client.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
+            Milczacy.Client.Bind(New IPEndPoint(IPAddress.Parse("127.0.0.4"), 1007))
             Rejestrator.Odbij("009C697D 01")
             Dim Okno As Zdarzenia = Pokaz(Of Zdarzenia)()
             Okno.Klawisz_Sprawdz.PerformClick()
