@@ -154,9 +154,7 @@ Public Class KonfiguracjaTests
         Uruchom()
         DodajLinie("0", "Zepsuty", "127.0.0.5")
         Dim Polecenia As New List(Of Byte)
-        Dim Gniazdo As New UdpClient()
-        Gniazdo.Client.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
-        Gniazdo.Client.Bind(New IPEndPoint(IPAddress.Parse("127.0.0.5"), 1007))
+        Dim Gniazdo As UdpClient = Gniazdo_czytnika("127.0.0.5")
         Dim Odpowiadanie As New Threading.Thread(
             Sub()
                 Try

@@ -1,3 +1,5 @@
+Imports System.Net
+Imports System.Net.Sockets
 Imports Mono.Data.Sqlite
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -110,6 +112,14 @@ Friend Module Pomocnik
     Friend Sub DodajLinie(ByVal Num As String, ByVal Nazwa As String, ByVal Adres As String)
         Wykonaj("INSERT INTO gate (Num, Nazwa, Adres, Port) VALUES (@0, @1, @2, '1007')", Num, Nazwa, Adres)
     End Sub
+
+    ' Gniazdo testu na porcie czytnika pod adresem Adres: przyjmuje polecenia programu zamiast niego.
+    Friend Function Gniazdo_czytnika(ByVal Adres As String) As UdpClient
+        Dim Klient As New UdpClient()
+        Klient.Client.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
+        Klient.Client.Bind(New IPEndPoint(IPAddress.Parse(Adres), 1007))
+        Return Klient
+    End Function
 
     Friend Function Zapytaj(ByVal Polecenie As String) As Object
         Using Baza As New SqliteConnection("Data Source=C:/Zalvanix/zalvanix_rcp.mdb")

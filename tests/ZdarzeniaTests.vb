@@ -1,5 +1,3 @@
-Imports System.Net
-Imports System.Net.Sockets
 Imports System.Text.RegularExpressions
 
 Public Class ZdarzeniaTests
@@ -66,9 +64,7 @@ Public Class ZdarzeniaTests
         DodajLinie("1", "Brama", "127.0.0.4")
         Wykonaj("UPDATE gate SET Typ = 'E3'")
         ' Czytnik, który nie odpowiada: gniazdo testu przyjmuje jego polecenia i milczy.
-        Using Milczacy As New UdpClient(), Rejestrator As New Czytnik("127.0.0.2", "2026-06-01 08:00")
-            Milczacy.Client.SetSocketOption(SocketOptionLevel.Socket, SocketOptionName.ReuseAddress, True)
-            Milczacy.Client.Bind(New IPEndPoint(IPAddress.Parse("127.0.0.4"), 1007))
+        Using Milczacy As Net.Sockets.UdpClient = Gniazdo_czytnika("127.0.0.4"), Rejestrator As New Czytnik("127.0.0.2", "2026-06-01 08:00")
             Rejestrator.Odbij("009C697D 01")
             Dim Okno As Zdarzenia = Pokaz(Of Zdarzenia)()
             Okno.Klawisz_Sprawdz.PerformClick()
