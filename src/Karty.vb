@@ -185,6 +185,7 @@ Public Class Karty
         Me.Refresh()
 
         Me.Tabela_Karty.RowsDefaultCellStyle.SelectionBackColor = Color.White
+        Autonumer = "99999"
 
         Ramka_edycja.BackColor = Color.LightGreen
         Tabela_Karty.Enabled = False
@@ -219,6 +220,10 @@ Public Class Karty
 
         ' otwarcie pliku eksportu 
         FileOpen(1, "C:\Zalvanix\osoby " & Mid(data, 1, 10) & ".txt", OpenMode.Append)
+        If Err.Number <> 0 Then
+            MsgBox("Nie można zapisać pliku kopii", MsgBoxStyle.Critical, "Zalvanix")
+            Exit Sub
+        End If
 
         Dim PoleczeniaKarty As String
         PoleczeniaKarty = "SELECT * FROM karty ORDER BY Lp"
@@ -320,8 +325,8 @@ Pobieraj_dantnych:
             End If
 
             Recordset10.AddNew()
-            Recordset10.Fields("NumKarty").Value = Mid(Dane_linia, 1, 8)
-            Recordset10.Fields("NazwiskoImie").Value = Mid(Dane_linia, 10)
+            Recordset10.Fields("NumKarty").Value = Mid(Dane_linia, 1, InStr(Dane_linia & " ", " ") - 1)
+            Recordset10.Fields("NazwiskoImie").Value = Mid(Dane_linia, InStr(Dane_linia & " ", " ") + 1)
             Recordset10.Update()
 
             GoTo Pobieraj_dantnych
@@ -578,6 +583,7 @@ Koniec_pobierania:
             PoleczeniaKarty = "SELECT * FROM karty ORDER BY Lp"
         End If
 
+        ConnectionKarty.Close()
         ConnectionKarty = New ADODB.Connection
         ConnectionKarty.Open(string_bazy)
 
@@ -677,6 +683,7 @@ Wpisuj_karty_w_petli:
 
         Application.DoEvents()
         If Koniec = "tak" Then
+            Connection5.Close()
             Exit Sub
         End If
 
@@ -798,6 +805,7 @@ Sprawdz_karty_w_petli:
 
         System.Windows.Forms.Application.DoEvents()
         If Koniec = "tak" Then
+            Connection7.Close()
             Exit Sub
         End If
 
@@ -846,7 +854,7 @@ Sprawdz_karty_w_petli:
 
 Pomin_brak_zwiekszania:
 
-        If Od1A = "0" Then
+        If Od1A = "" Then
             Sprawdzanie_kolejnej_karty = "nie"
             GoTo Zakoncz_Sprawdzanie
         End If
@@ -1422,7 +1430,7 @@ Zakoncz:
         Recordset3.ActiveConnection = Connection3
         Recordset3.Open("karty", Connection3, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
 
-        Do While ile_rekordow < 1001
+        Do While ile_rekordow < 1000
             Recordset3.AddNew()
             Recordset3.Fields("NazwiskoImie").Value = "Karta " & ile_rekordow
             Recordset3.Fields("NumKarty").Value = CStr(10000000 + ile_rekordow)
