@@ -162,7 +162,7 @@ Public Class Karty
         Recordset4.ActiveConnection = Connection4
         Recordset4.Open(PoleczeniaGate, Connection4, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
 
-        Do Until Recordset4.EOF
+        Do Until Recordset4.State <> 1 OrElse Recordset4.EOF
             Tabela_Rejestratory.Rows.Add(New Object() {Recordset4.Fields("Num").Value, _
                                                              Recordset4.Fields("Nazwa").Value, _
                                                              Recordset4.Fields("Adres").Value, _
@@ -1108,7 +1108,8 @@ Powtarzaj:
         CzasStart = DateAndTime.Timer
 Pomin_powtarzanie:
 
-        If (CzasStart + 2) > DateAndTime.Timer Then
+        ' Timer starts again from 0 at midnight, and a wait that reaches midnight ends there.
+        If (CzasStart + 2) > DateAndTime.Timer AndAlso DateAndTime.Timer > CzasStart - 1 Then
             System.Windows.Forms.Application.DoEvents()
 
             If Len(Przyszlo_LAN) > 24 Then   ' jeżeli przyszło więcej niż 24 bajty to sprawdza
@@ -1329,7 +1330,8 @@ Powtarzaj:
         CzasStart = DateAndTime.Timer
 Pomin_powtarzanie:
 
-        If (CzasStart + 2) > DateAndTime.Timer Then
+        ' Timer starts again from 0 at midnight, and a wait that reaches midnight ends there.
+        If (CzasStart + 2) > DateAndTime.Timer AndAlso DateAndTime.Timer > CzasStart - 1 Then
             System.Windows.Forms.Application.DoEvents()
 
             If Len(Przyszlo_LAN) > 24 Then   ' jeżeli przyszło więcej niż 24 bajty to sprawdza

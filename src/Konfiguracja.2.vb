@@ -52,7 +52,8 @@ Partial Public Class Konfiguracja
         With RS
             .ActiveConnection = myConn
             .Open(polecenie, myConn, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
-            While .EOF = False
+            ' A recordset that did not open has no EOF to read: the loop then ends at once.
+            While .State = 1 AndAlso .EOF = False
 
                 ' Values go into the first two grid columns in this order: number, then name.
                 Tabela_Kontrolery.Rows.Add(.Fields("Num").Value, .Fields("Nazwa").Value)

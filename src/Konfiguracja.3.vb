@@ -181,6 +181,7 @@ Partial Public Class Konfiguracja
         Else
             'zapis zmian
             'zapis informacji do tabeli  gate
+            If Not (Ktora < 0 Or Ktora > 250) Then Else MsgBox("Proszę wskazać linie", MsgBoxStyle.Critical, "Zalvanix") : Exit Sub
             Tasma.Maximum = 10 : Tasma.Value = 0
             If TypBR = "E3" Then
                 Dim Polozenie As String
@@ -320,8 +321,8 @@ Partial Public Class Konfiguracja
             Exit Sub
         End If
         Frame2430.Visible = False
-        ' After a successful set, a row must be clicked again before the time can be set once
-        ' more. On the failure path above, Ktora is kept.
+        ' After a successful set, a row must be clicked again before the time can be set or the
+        ' line saved once more. On the failure path above, Ktora is kept.
         Ktora = "999"
     End Sub
 

@@ -190,7 +190,8 @@ Czytaj_Jeszcze_Raz_RCP:
         ' Integer rounds it, so the wait lasts about 1.5 to 2.5 seconds; for example 100.6 becomes
         ' 101 and the loop runs until Timer reaches 103.
         CzasStart = DateAndTime.Timer
-        While (CzasStart + 2) > DateAndTime.Timer
+        ' Timer starts again from 0 at midnight, and a wait that reaches midnight ends there.
+        While (CzasStart + 2) > DateAndTime.Timer AndAlso DateAndTime.Timer > CzasStart - 1
             Application.DoEvents()
             ' More than 24 characters means a full 25-byte reply; anything past byte 25 is
             ' ignored.

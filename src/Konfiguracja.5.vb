@@ -125,19 +125,21 @@ Ponow:
 
 
         receivePoint = New IPEndPoint(IPAddress.Parse(AdresBR), PortBR)
+        ' Cleared before the receiver starts, so a reply that comes at once is kept.
+        Przyszlo_LAN = ""
         Receivethread = New System.Threading.Thread(AddressOf Receivedata)
         Receivethread.IsBackground = True
         Receivethread.Start()
         sendData2 = System.Text.Encoding.Default.GetBytes(Komenda)
         Client.Send(sendData2, sendData2.Length, receivePoint)
 
-        Przyszlo_LAN = ""
         ' CInt rounds Timer to the nearest second, so the wait is about 1.5 to 2.5 seconds; for
         ' example, a start at 10.6 rounds to 11 and waiting stops at 13.
         CzasStart = CInt(DateAndTime.Timer)
 
 
-        Do While CzasStart + 2 > DateAndTime.Timer
+        ' Timer starts again from 0 at midnight, and a wait that reaches midnight ends there.
+        Do While CzasStart + 2 > DateAndTime.Timer AndAlso DateAndTime.Timer > CzasStart - 1
             Application.DoEvents()
             ' A reply is only parsed once at least 25 characters are present; any extra characters
             ' are ignored.

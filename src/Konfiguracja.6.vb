@@ -25,6 +25,7 @@ Partial Public Class Konfiguracja
             Od1A = "" : Od2A = "" : Od3A = "" : Od4A = "" : Od5A = "" : Od6A = "" : Od7A = "" : Od8A = ""
             Od9A = "" : Od10A = "" : Od11A = "" : Od12A = "" : Od13A = "" : Od14A = "" : Od15A = ""
             Od16A = "" : Od17A = "" : Od18A = "" : Przyszlo_LAN = ""
+            Od19A = "" : Od20A = "" : Od21A = "" : Od22A = "" : Od23A = "" : Od24A = "" : Od25A = ""
             Dim PPV0, PPV1, PPV2, PPV3, PPV4, PPV5, PPV6, PPV7, PPV8, PPV9 As String
             Dim LGC, LN1, LN2, LN3, LN4, LN5, LN6, LN7, LN8, LN9, LN10, LN11, LN12, CRCH, CRCL, Polecenie As String
             Dim ThreadReadData As Threading.Thread                            'czytanie danych odebranych
@@ -50,17 +51,18 @@ Partial Public Class Konfiguracja
             myEndPoint = New System.Net.IPEndPoint(iAddress, PortBR)
 
             ' The receiver thread starts before the send, so a fast reply is not missed.
+            Przyszlo_LAN = ""
             ThreadReadData = New Threading.Thread(AddressOf Receivedata)    'uruchamia rownolegly model obslugi receive LAN
             ThreadReadData.IsBackground = True                                       'nie konczy pracy w tle
             ThreadReadData.Start()
             BytesToSend = System.Text.Encoding.Default.GetBytes(Polecenie)
             Client.Send(BytesToSend, BytesToSend.Length, myEndPoint)
             'po wyslaniu czeka na odebranie danych z odpytywanej przez LAN elektroniki
-            Przyszlo_LAN = ""
             CzasStart = DateAndTime.Timer
             ' CzasStart is an Integer, so Timer is rounded to whole seconds when stored and the
             ' real wait is roughly 1.5 to 2.5 seconds.
-            While (CzasStart + 2) > DateAndTime.Timer '2 sekundy czekania na odpowiedz LAN razem z wykonaniem program i protokole nadawczym
+            ' Timer starts again from 0 at midnight, and a wait that reaches midnight ends there.
+            While (CzasStart + 2) > DateAndTime.Timer AndAlso DateAndTime.Timer > CzasStart - 1 '2 sekundy czekania na odpowiedz LAN razem z wykonaniem program i protokole nadawczym
                 Application.DoEvents()                                      'zeby dzialal ThreadReadData 
                 ' More than 24 characters means the whole 25-byte reply frame has arrived.
                 If Len(Przyszlo_LAN) > 24 Then

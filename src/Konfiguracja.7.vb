@@ -61,6 +61,7 @@ Partial Public Class Konfiguracja
             Od16A = ""
             Od17A = ""
             Od18A = ""
+            Od19A = "" : Od20A = "" : Od21A = "" : Od22A = "" : Od23A = "" : Od24A = "" : Od25A = ""
 
             '****************************************************************************************
             Przyszlo_LAN = ""
@@ -96,6 +97,8 @@ Partial Public Class Konfiguracja
             '******************************************************************************************************************************
             Dim ClientEP As New IPEndPoint(IPAddress.Parse(AdresBR), PortBR)
             '******************************************************************************************************************************
+            ' Cleared before the receiver starts, so the wait loop sees only this attempt's reply.
+            Przyszlo_LAN = ""
             Dim Receive As New System.Threading.Thread(AddressOf Receivedata)
             ' As a background thread, the receiver does not keep the process running after the
             ' form's thread ends.
@@ -105,12 +108,11 @@ Partial Public Class Konfiguracja
             Data = System.Text.Encoding.Default.GetBytes(ramka)
             '******************************************************************************************************************************
             Client.Send(Data, Data.Length, ClientEP)
-            ' Cleared after sending, so the wait loop starts with an empty reply buffer.
-            Przyszlo_LAN = ""
             ' Timer returns seconds as a Double. Storing it in an Integer rounds it, so the wait
             ' below lasts between about 1.5 and 2.5 seconds.
             CzasStart = DateAndTime.Timer
-            Do While CzasStart + 2 > DateAndTime.Timer
+            ' Timer starts again from 0 at midnight, and a wait that reaches midnight ends there.
+            Do While CzasStart + 2 > DateAndTime.Timer AndAlso DateAndTime.Timer > CzasStart - 1
                 ' Keeps the window responding while this loop waits without blocking.
                 Application.DoEvents()
                 ' Each character stands for one byte, so more than 24 means a full 25-byte reply

@@ -66,6 +66,7 @@ Partial Public Class Konfiguracja
             Od16A = ""
             Od17A = ""
             Od18A = ""
+            Od19A = "" : Od20A = "" : Od21A = "" : Od22A = "" : Od23A = "" : Od24A = "" : Od25A = ""
 
             Przyszlo_LAN = ""
 
@@ -110,6 +111,8 @@ Partial Public Class Konfiguracja
             Sprawdzane_parametry = Chr(Hex_Dec(Bajt1)) & Chr(Hex_Dec(Bajt2)) & Chr(Hex_Dec(Bajt3)) & Chr(Hex_Dec(Bajt4)) & Chr(Hex_Dec(Bajt5)) & Chr(Hex_Dec(Bajt6)) & Chr(Hex_Dec(Bajt7)) & Chr(Hex_Dec(Bajt8)) & Chr(Hex_Dec(Bajt9)) & Chr(Hex_Dec(Bajt10)) & Chr(Hex_Dec(Bajt11)) & Chr(Hex_Dec(Bajt12)) & Chr(Hex_Dec(Bajt13)) & Chr(Hex_Dec(Bajt14)) & Chr(Hex_Dec(Bajt15)) & Chr(Hex_Dec(Bajt16)) & Chr(Hex_Dec(Bajt17)) & Chr(Hex_Dec(Bajt18)) & Chr(Hex_Dec(Bajt19)) & Chr(Hex_Dec(Bajt20)) & Chr(Hex_Dec(Bajt21)) & Chr(Hex_Dec(Bajt22)) & Chr(Hex_Dec(Bajt23)) & Chr(Hex_Dec(Bajt24)) & Chr(Hex_Dec(Bajt25))
 
             remoteEP = New Net.IPEndPoint(Net.IPAddress.Parse(AdresBR), PortBR)
+            ' Cleared before the receiver starts, so a reply that comes at once is kept.
+            Przyszlo_LAN = ""
             tt = New System.Threading.Thread(AddressOf Receivedata)
             tt.IsBackground = True
             tt.Start()
@@ -117,11 +120,11 @@ Partial Public Class Konfiguracja
             ' both must use the same code page so each value stays one byte.
             Blok_do_wyslania = System.Text.Encoding.Default.GetBytes(Sprawdzane_parametry) 'Blok do wysłania
             Client.Send(Blok_do_wyslania, Blok_do_wyslania.Length, remoteEP) 'Wysyła zapytanie po LAN
-            Przyszlo_LAN = ""
             ' Timer gives seconds since midnight; storing it in an Integer rounds it, so the wait
             ' lasts roughly 1.5 to 2.5 seconds.
             CzasStart = DateAndTime.Timer
-            Do While CzasStart + 2 > DateAndTime.Timer
+            ' Timer starts again from 0 at midnight, and a wait that reaches midnight ends there.
+            Do While CzasStart + 2 > DateAndTime.Timer AndAlso DateAndTime.Timer > CzasStart - 1
                 ' Keeps the form responsive while Przyszlo_LAN is polled.
                 System.Windows.Forms.Application.DoEvents()
                 ' A reply is examined only once at least 25 characters are present and it starts

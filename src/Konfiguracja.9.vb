@@ -73,6 +73,7 @@ Partial Public Class Konfiguracja
             Od16A = ""
             Od17A = ""
             Od18A = ""
+            Od19A = "" : Od20A = "" : Od21A = "" : Od22A = "" : Od23A = "" : Od24A = "" : Od25A = ""
 
             Przyszlo_LAN = ""
 
@@ -128,6 +129,7 @@ Partial Public Class Konfiguracja
 
             ' The receiver is started before Send, so a fast reply is not missed. As a background
             ' thread it does not keep the process alive on exit.
+            Przyszlo_LAN = ""
             Client_receive = New Threading.Thread(AddressOf Receivedata)
             Client_receive.IsBackground = True 'True = Osobny nieprzerywany wątek
             Client_receive.Start() ' Odczyt
@@ -136,13 +138,13 @@ Partial Public Class Konfiguracja
             netStream = Encoding.Default.GetBytes(sSend)
 
             Client.Send(netStream, netStream.Length, MobileEP) 'wysyłamy dane
-            Przyszlo_LAN = ""
 
             CzasStart = Microsoft.VisualBasic.Timer
 
 
             ' 2 sekundy do stracenia. Jeżeli coś wróci to koniec.
-            Do While CzasStart + 2 > Microsoft.VisualBasic.Timer
+            ' Timer starts again from 0 at midnight, and a wait that reaches midnight ends there.
+            Do While CzasStart + 2 > Microsoft.VisualBasic.Timer AndAlso Microsoft.VisualBasic.Timer > CzasStart - 1
                 ' Keeps the form painting and lets the received text arrive while polling.
                 Application.DoEvents()
 
@@ -287,6 +289,7 @@ Partial Public Class Konfiguracja
         datagate.Update()
         datagate.Close()
         Przypisz.Close()
+        If Err.Number <> 0 Then MsgBox("Nie udało się zapisać linii", MsgBoxStyle.Critical, "Zalvanix")
 
         ' Runs after the connection is closed, so it sees the rows just added.
         Wpisz_nazwy_Kontrolerow() ' Wpisuje  w zmienne publiczne nazwy kontrolerów

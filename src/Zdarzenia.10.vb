@@ -23,6 +23,7 @@ Partial Public Class Zdarzenia
             Od12 = 0 : Od13 = 0 : Od14 = 0 : Od15 = 0 : Od16 = 0 : Od17 = 0 : Od18 = 0
             Od1A = "" : Od2A = "" : Od3A = "" : Od4A = "" : Od5A = "" : Od6A = "" : Od7A = "" : Od8A = "" : Od9A = "" : Od10A = "" : Od11A = ""
             Od12A = "" : Od13A = "" : Od14A = "" : Od15A = "" : Od16A = "" : Od17A = "" : Od18A = ""
+            Od19A = "" : Od20A = "" : Od21A = "" : Od22A = "" : Od23A = "" : Od24A = "" : Od25A = ""
             Przyszlo_LAN = ""
             Dim Pomoc01 As String = "EB"
             Dim Pomoc02 As String = "BB"
@@ -63,15 +64,16 @@ Partial Public Class Zdarzenia
             Dim endPt As New System.Net.IPEndPoint(System.Net.IPAddress.Parse(Zmienne_publiczne.AdresBR), PortBR)
             ' A new background receiver thread is started for every attempt. IsBackground keeps
             ' these threads from holding the process open.
+            Przyszlo_LAN = ""
             Dim receiveThread As New System.Threading.Thread(AddressOf Receivedata)
             receiveThread.IsBackground = True : receiveThread.Start()
             tab = System.Text.Encoding.Default.GetBytes(tekst11)
             Zmienne_publiczne.Client.Send(tab, tab.Length, endPt)
-            Przyszlo_LAN = ""
             CzasStart = CInt(Microsoft.VisualBasic.DateAndTime.Timer)
             ' CInt rounds Timer to whole seconds, so each wait lasts about 1.5 to 2.5 seconds.
             ' Timer counts seconds since midnight.
-            Do While (CzasStart + 2 > Microsoft.VisualBasic.DateAndTime.Timer)
+            ' Timer starts again from 0 at midnight, and a wait that reaches midnight ends there.
+            Do While (CzasStart + 2 > Microsoft.VisualBasic.DateAndTime.Timer AndAlso Microsoft.VisualBasic.DateAndTime.Timer > CzasStart - 1)
                 ' DoEvents keeps the form responsive while this loop polls Przyszlo_LAN.
                 Application.DoEvents()
                 ' At least 25 characters must have arrived before the frame is parsed. Shorter

@@ -68,6 +68,7 @@ CAPTURE:
         Od16A = ""
         Od17A = ""
         Od18A = ""
+        Od19A = "" : Od20A = "" : Od21A = "" : Od22A = "" : Od23A = "" : Od24A = "" : Od25A = ""
         Przyszlo_LAN = ""
         ' ***************************************************************************
         ' *******   T[BAKI DO LICZENIA SUMY KONTROLNEJ CCITT        *****
@@ -153,7 +154,8 @@ PONOWNIE:
         ' Timer counts seconds, so each request waits about three seconds. DoEvents keeps the form
         ' responsive meanwhile.
         CzasStart = DateAndTime.Timer
-        While CzasStart + 3 > DateAndTime.Timer
+        ' Timer starts again from 0 at midnight, and a wait that reaches midnight ends there.
+        While CzasStart + 3 > DateAndTime.Timer AndAlso DateAndTime.Timer > CzasStart - 1
             Application.DoEvents()
             ' A reply shorter than 25 bytes is never accepted, and the loop then waits out the
             ' full three seconds.

@@ -39,6 +39,7 @@ Partial Public Class Zdarzenia
         Od16A = ""
         Od17A = ""
         Od18A = ""
+        Od19A = "" : Od20A = "" : Od21A = "" : Od22A = "" : Od23A = "" : Od24A = "" : Od25A = ""
         Przyszlo_LAN = ""
 
         Dim Packets As System.Threading.Thread
@@ -110,16 +111,17 @@ Partial Public Class Zdarzenia
         EndPoint = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(AdresBR), PortBR)
         ' The receiving thread is started before the query is sent so an early reply is not lost;
         ' as a background thread it does not keep the application running.
+        Przyszlo_LAN = ""
         Packets = New System.Threading.Thread(AddressOf Receivedata)
         Packets.IsBackground = True
         Packets.Start()
         DaneLAN = System.Text.Encoding.Default.GetBytes(TXserialPort)
         Client.Send(DaneLAN, DaneLAN.Length, EndPoint)
-        Przyszlo_LAN = ""
         ' Timer counts seconds since midnight and is stored here as an Integer, so the wait is
         ' about two seconds, not exact.
         CzasStart = DateAndTime.Timer
-        While (CzasStart + 2) > DateAndTime.Timer
+        ' Timer starts again from 0 at midnight, and a wait that reaches midnight ends there.
+        While (CzasStart + 2) > DateAndTime.Timer AndAlso DateAndTime.Timer > CzasStart - 1
             ' Keeps the form responsive and the bar painted while waiting.
             Application.DoEvents()
             If Len(Przyszlo_LAN) > 24 Then 'Odebrano 25 znaków 

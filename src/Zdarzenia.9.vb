@@ -141,7 +141,8 @@ Partial Public Class Zdarzenia
             ' rounded away, and each wait for a reply lasts roughly 1.5 to 2.5 seconds.
             CzasStart = DateAndTime.Timer
 
-            Do While CzasStart + 2 > DateAndTime.Timer
+            ' Timer starts again from 0 at midnight, and a wait that reaches midnight ends there.
+            Do While CzasStart + 2 > DateAndTime.Timer AndAlso DateAndTime.Timer > CzasStart - 1
                 ' DoEvents keeps the form and its progress bar painting while the UI thread polls
                 ' for the reply.
                 Application.DoEvents()

@@ -176,7 +176,7 @@ Partial Public Class Zdarzenia
         Dim Rejestratory As New ADODB.Recordset
         Rejestratory.ActiveConnection = Polaczenie
         Rejestratory.Open("SELECT * FROM gate ORDER BY Lp", Polaczenie, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
-        Do Until Rejestratory.EOF
+        Do Until Rejestratory.State <> 1 OrElse Rejestratory.EOF
             ' Typ jest tekstem także w linii jeszcze nie sprawdzonej, bo od niego zależy odpytywanie.
             Tabela_Rejestratory.Rows.Add(Rejestratory.Fields("Num").Value, Rejestratory.Fields("Nazwa").Value, "", "", "", "", "", _
                                          "" & Rejestratory.Fields("Typ").Value, Rejestratory.Fields("Adres").Value, Rejestratory.Fields("Port").Value)
@@ -186,7 +186,7 @@ Partial Public Class Zdarzenia
         Dim Osoby As New ADODB.Recordset
         Osoby.ActiveConnection = Polaczenie
         Osoby.Open("SELECT * FROM karty ORDER BY Lp", Polaczenie, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
-        Do Until Osoby.EOF
+        Do Until Osoby.State <> 1 OrElse Osoby.EOF
             Tabela_Karty.Rows.Add(Osoby.Fields("Lp").Value, Osoby.Fields("NazwiskoImie").Value, Osoby.Fields("NumKarty").Value, Osoby.Fields("Lp").Value)
             Osoby.MoveNext()
         Loop

@@ -15,6 +15,26 @@ Public Class KonfiguracjaTests
         Okno.Close()
     End Sub
 
+    ' Bazy nie da się otworzyć: okna otwierają się z pustymi tabelami (strażnik kończy zawieszony test).
+    <Fact>
+    Public Sub Otwarcie_okien_bez_bazy_pokazuje_puste_tabele()
+        Uruchom()
+        DodajLinie("0", "Wejście", "127.0.0.2")
+        File.Delete("C:/Zalvanix/zalvanix_rcp.mdb")
+        Using Straznik As New Threading.Timer(Sub(Stan) Environment.Exit(1), Nothing, 60000, Threading.Timeout.Infinite)
+            Dim Okno As Konfiguracja = Pokaz(Of Konfiguracja)()
+            Assert.Equal(0, Okno.Tabela_Kontrolery.Rows.Count)
+            Okno.Close()
+            Dim Wykaz As Karty = Pokaz(Of Karty)()
+            Czekaj(Function() Not Wykaz.Timer_otwieranie_formy.Enabled)
+            Assert.Equal(0, Wykaz.Tabela_Rejestratory.Rows.Count)
+            Wykaz.Close()
+            Dim Zestawienie As Zdarzenia = Pokaz(Of Zdarzenia)()
+            Assert.Equal(0, Zestawienie.Tabela_Rejestratory.Rows.Count + Zestawienie.Tabela_Karty.Rows.Count)
+            Zestawienie.Close()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Dodaj_i_Zapisz_dopisuje_linie_z_kolejnym_numerem()
         Uruchom()
@@ -107,6 +127,10 @@ Public Class KonfiguracjaTests
             Kliknij(Okno.Tabela_Kontrolery, 0)
             Okno.Klawisz_Ustaw_czas.PerformClick()
             Assert.Equal(DateTime.Now.ToString("dd-MM-yyyy"), Okno.Tabela_Kontrolery.Rows(0).Cells("Data").Value)
+            ' Po ustawieniu czasu linia nie jest już wskazana: Zapisz prosi o jej wskazanie.
+            Okno.txt_Nazwa_urzadzenia.Text = "Brama"
+            Okno.Klawisz_Zapisz.PerformClick()
+            Assert.Equal({"Proszę wskazać linie", "Proszę wskazać linie"}, Komunikaty.ToArray())
             Okno.Close()
         End Using
     End Sub

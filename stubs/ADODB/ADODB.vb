@@ -99,6 +99,8 @@ Public Class Recordset
 
     Public ReadOnly Property EOF As Boolean
         Get
+            ' As in ADO, a recordset that is not open has no position to read.
+            If State <> 1 Then Throw New InvalidOperationException("Recordset nie jest otwarty")
             Return Position >= Rows.Count
         End Get
     End Property
