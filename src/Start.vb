@@ -100,14 +100,21 @@ Partial Public Class Start
         DB_message = 0
 
         ' Any failed open counts as a missing database, whether the file is absent or unreadable.
-        ' The Wz.mdb copy then serves as the new database and the program exits for a restart.
+        ' The Wz.mdb copy then serves as the new database and the program exits for a restart; a
+        ' database file that stands there but does not open is kept, and no new one is made.
         If DB_daneRcp_stan = 0 Then
             DB_message = MsgBox("Brak dostępu do bazy danych", MsgBoxStyle.Critical, "Zalvanix")
             DB_message = MsgBox("Czy chcesz otworzyć nową bazę?", MsgBoxStyle.YesNo, "Zalvanix")
             ' 6 is the Yes answer of a YesNo message box.
             If DB_message = 6 Then
-                FileCopy(My.Computer.FileSystem.CurrentDirectory & "\" & "Wz.mdb", "C:\Zalvanix\zalvanix_rcp.mdb")
+                Err.Clear()
+                IO.File.Copy(My.Computer.FileSystem.CurrentDirectory & "\" & "Wz.mdb", "C:\Zalvanix\zalvanix_rcp.mdb")
             Else
+                Me.Close()
+                End
+            End If
+            If Err.Number <> 0 Then
+                DB_message = MsgBox("Nie udało się utworzyć bazy: plik bazy już istnieje albo nie można go zapisać", MsgBoxStyle.Critical, "Zalvanix")
                 Me.Close()
                 End
             End If
@@ -247,7 +254,7 @@ Partial Public Class Start
 
         DB_CardServer_recordset.Close()
         bazadanych.Close()
-        MsgBox("polecenie wykonane", MsgBoxStyle.Information, "Zalvanix")
+        If Err.Number = 0 Then MsgBox("polecenie wykonane", MsgBoxStyle.Information, "Zalvanix") Else MsgBox("Nie udało się wpisać wszystkich kart", MsgBoxStyle.Critical, "Zalvanix")
 
     End Sub
 

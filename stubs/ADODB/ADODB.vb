@@ -35,6 +35,10 @@ Public Class Connection
         Else
             Database = New SqliteConnection("Data Source=" & Path & ";FailIfMissing=True")
             Database.Open()
+            ' As with Jet, a file that is not a database does not open.
+            Using Check As New SqliteCommand("SELECT COUNT(*) FROM sqlite_master", Database)
+                Check.ExecuteScalar()
+            End Using
         End If
         State = 1
     End Sub
