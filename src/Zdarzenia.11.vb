@@ -32,6 +32,10 @@ ZAPYTAJ_PONOWNIE2:
         Adres_HI = "0"
         Adres_LO = "0"
 CAPTURE:
+        ' Every request gets a new socket: receivers still waiting from an earlier request end
+        ' with the old one, and a reply left over for them is not taken for this request's.
+        Client.Close()
+        Client = New UdpClient(PortBR)
         Od1 = 0
         Od2 = 0
         Od3 = 0
@@ -140,6 +144,7 @@ CAPTURE:
         ' Each attempt, retries included, starts its own receiver before sending, and that
         ' receiver takes one datagram. IsBackground stops a still-blocked Receive from holding the
         ' process open.
+        Przyszlo_LAN = ""
         t = New System.Threading.Thread(AddressOf Receivedata)
         t.IsBackground = True
         t.Start()
@@ -149,7 +154,6 @@ CAPTURE:
         CiagDoWyslania = System.Text.Encoding.Default.GetBytes(wysylka_CCITT)
         Client.Send(CiagDoWyslania, CiagDoWyslania.Length, ep)
  
-        Przyszlo_LAN = ""
 PONOWNIE:
         ' Timer counts seconds, so each request waits about three seconds. DoEvents keeps the form
         ' responsive meanwhile.
@@ -254,9 +258,12 @@ OK2:
         Odczytanych.Refresh()
         ' The name is "20" plus the hex of reply bytes 14 and 15; for example, bytes 24 and 05
         ' give 202405.txt. Append creates the file if it is missing.
+        ' A record that cannot be written fails the read, so the reader's memory is not cleared.
+        Err.Clear()
         FileOpen(1, "C:\Zalvanix\RCP_X\" & "20" & Od14A & Od15A & ".txt", OpenMode.Append)
         PrintLine(1, Od1A & Od2A & Od3A & Od4A & Od5A & Od6A & Od7A & Od8A & Od9A & Od10A & Od11A & Od12A & Od13A & Od14A & Od15A & Od16A & Od17A & Od18A & Od19A & Od20A & Od21A & Od22A & Od23A & Od24A & Od25A)
         FileClose(1)
+        If Err.Number <> 0 Then Blad_Odczytu_Danych = "tak" : Exit Sub
 
         ' The three bytes form one 24-bit address. LO carries into HI, and HI into HHI, at 256.
         Adres_LO = Adres_LO + 16

@@ -6,8 +6,8 @@ Partial Public Class Zdarzenia
 
 
     Private Sub demo_Telraro_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles demo_Telraro.Click, Klawisz_tworzenie_txt.Click
-        ' Any error is skipped, so Kill on a missing file does not stop the method, and the
-        ' message box at the end appears even if a step before it failed.
+        ' Any error is skipped, so Kill on a missing file does not stop the method; a file that
+        ' cannot be opened or written gets a message of its own at the end.
         On Error Resume Next
         Dim czas_pocz As DateTime = DateTime.Now
         Dim str As String = ""
@@ -25,6 +25,7 @@ Partial Public Class Zdarzenia
         Kill("C:\Zalvanix\RCP_X\" & rok & miesiac & ".txt")
         Sleep(1000)
         ' File number 1 must not already be open elsewhere when this runs.
+        Err.Clear()
         FileOpen(1, "C:\Zalvanix\RCP_X\" & rok & miesiac & ".txt", OpenMode.Append)
         ' The two digits after the month are the day, as the day 30 and 31 checks below show. Days
         ' 02 and 03 get eight records each, and the later days get two.
@@ -94,6 +95,7 @@ Partial Public Class Zdarzenia
         ' The file is closed before the message, so the records are written out by the time the
         ' user is told.
         FileClose(1)
+        If Err.Number <> 0 Then MsgBox("Nie udało się zapisać danych", MsgBoxStyle.Critical, "Zalvanix") : Exit Sub
         MsgBox("dane zostały zapisane")
     End Sub
 

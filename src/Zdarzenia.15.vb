@@ -10,8 +10,8 @@ Partial Public Class Zdarzenia
     ''' <summary>
     ''' Copies the first 32 rows of Tabela_Raport (indices 0 to 31), six cells each, into a fresh
     ''' copy of the raport.xls template at Scieszka_do_XLS. Any error is skipped and execution goes
-    ''' on with the next statement. The message box is therefore reached whether or not each step
-    ''' took effect.
+    ''' on with the next statement, but a template that cannot be copied or a sheet that cannot be
+    ''' opened ends the export with a message instead of the one that the data were saved.
     ''' </summary>
     Private Sub Eksport_danych_XLS()
         On Error Resume Next
@@ -24,7 +24,9 @@ Partial Public Class Zdarzenia
 
         ' The template is looked up in the process working directory, which is not necessarily the
         ' folder holding the executable.
+        Err.Clear()
         FileCopy(My.Computer.FileSystem.CurrentDirectory & "\raport.xls", Scieszka_do_XLS)
+        If Err.Number <> 0 Then MsgBox("Nie udało się zapisać danych", MsgBoxStyle.Critical, "Zalvanix") : Exit Sub
 
         Sleep(300)
 
@@ -46,7 +48,9 @@ Partial Public Class Zdarzenia
 
         ' An updatable lock type is needed for AddNew and Update. With the ADO default of
         ' adLockReadOnly, every row write would fail and be silently skipped.
+        Err.Clear()
         data_rsB.Open("Select * from [Arkusz1$]", dat_objB, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+        If Err.Number <> 0 Then dat_objB.Close() : MsgBox("Nie udało się zapisać danych", MsgBoxStyle.Critical, "Zalvanix") : Exit Sub
 
 
         ' Each block adds one sheet row from one table row, in table order: date, weekday, entry,

@@ -40,7 +40,9 @@ Partial Public Class Zdarzenia
         ' two texts, joined with nothing between them, form the file name below. So year text Y
         ' and month text M give the date Y-M-01 and the file YM.txt, and the month has to be
         ' written the same way for both.
+        Err.Clear()
         Data_tymczasowa = Raport_rok.Text & "-" & Raport_miesiac.Text & "-01"
+        If Err.Number <> 0 Then Tasma.Value = 0 : MsgBox("Brak raportu " & Raport_rok.Text & "-" & Raport_miesiac.Text, MsgBoxStyle.Critical, "Zalvanix") : Exit Sub
         ' Miesiac keeps the first day of the chosen month. Only its Month is used, to stop the
         ' loop below.
         Miesiac = Data_tymczasowa

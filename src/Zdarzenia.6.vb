@@ -39,11 +39,16 @@ Partial Public Class Zdarzenia
 
             End If
 
+        Else
+            Exit Sub
         End If
         object1 = Nothing
         Me.Refresh()
 
-        Zapisz_raport_jako_pdf()
+        ' The path stays empty when the chosen file cannot be opened, and is emptied when the PDF
+        ' cannot be saved there.
+        If Len(Scieszka_do_zapisu_pliku_PDF) > 0 Then Zapisz_raport_jako_pdf()
+        If Len(Scieszka_do_zapisu_pliku_PDF) = 0 Then MsgBox("Nie udało się zapisać raportu", MsgBoxStyle.Critical, "Zalvanix") : Exit Sub
         MsgBox("Raport został zapisany", MsgBoxStyle.Information, "Zalvanix")
         Me.Refresh()
 

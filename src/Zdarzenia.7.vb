@@ -13,8 +13,8 @@ Partial Public Class Zdarzenia
     Private Sub Zapisz_raport_jako_pdf()
         ' On Error Resume Next skips any failing statement and runs the next one. A missing row or
         ' a cell that cannot be drawn leaves only that text off the page. A Kill on a file that
-        ' does not exist yet is passed over, so the first save of a path still runs. No error from
-        ' any step, including Save, reaches the caller.
+        ' does not exist yet is passed over, so the first save of a path still runs. A failed Save
+        ' empties Scieszka_do_zapisu_pliku_PDF, which tells the caller.
         On Error Resume Next
 
         ' Create a new PDF document
@@ -381,7 +381,9 @@ Partial Public Class Zdarzenia
         Kill(Scieszka_do_zapisu_pliku_PDF)
 
         Sleep(500)
+        Err.Clear()
         document.Save(Scieszka_do_zapisu_pliku_PDF)
+        If Err.Number <> 0 Then Scieszka_do_zapisu_pliku_PDF = ""
 
     End Sub
 End Class

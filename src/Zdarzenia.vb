@@ -227,7 +227,7 @@ Partial Public Class Zdarzenia
                     DoOdczytania.Text = CStr((Od12 * 256 * 256 + Od13 * 256 + Od14) \ 16)
                     Odczytanych.Text = "0"
                     RCP_X_Czytanie_linii_RAM()
-                    If Blad_Odczytu_Danych = "nie" Then RCP_X_Kasowanie_Zdarzen_RAM()
+                    If Blad_Odczytu_Danych = "nie" Then RCP_X_Kasowanie_Zdarzen_RAM() Else Tabela_Rejestratory.Rows(a).Cells("Status").Value = "ERR"
                 End If
                 Tabela_Rejestratory.Rows(a).DefaultCellStyle.BackColor = Color.White
                 Tabela_Rejestratory.Refresh()

@@ -55,7 +55,7 @@ Friend Module Pomocnik
         End If
     End Sub
 
-    ' Następne okno zapisu pliku dostaje tę ścieżkę i Save.
+    ' Następne okno zapisu pliku dostaje tę ścieżkę i Save, a pusta ścieżka: Cancel.
     Friend Sub Zapisuj(ByVal Plik As String)
         Pliki.Enqueue(Plik)
         Odpowiadaj()
@@ -74,6 +74,9 @@ Friend Module Pomocnik
                 ' Okno zapisu pliku dostaje ścieżkę i Save, okno drukowania OK.
                 If Okno.Text = "Print" Then
                     Kontrolki(Okno).OfType(Of Button)().First(Function(Klawisz) Klawisz.Text = "OK").PerformClick()
+                ElseIf Pliki.Count > 0 AndAlso Pliki.Peek() = "" Then
+                    Pliki.Dequeue()
+                    Kontrolki(Okno).OfType(Of Button)().First(Function(Klawisz) Klawisz.Text = "Cancel").PerformClick()
                 ElseIf Pliki.Count > 0 Then
                     Kontrolki(Okno).First(Function(Pole) Pole.GetType() Is GetType(ComboBox) AndAlso CType(Pole, ComboBox).DropDownStyle = ComboBoxStyle.DropDown).Text = Pliki.Dequeue()
                     Kontrolki(Okno).OfType(Of Button)().First(Function(Klawisz) Klawisz.Text = "Save").PerformClick()

@@ -99,6 +99,11 @@ Public Class ZdarzeniaTests
             Okno.Klawisz_Czytaj.PerformClick()
             Assert.Equal(Odbicia.Length, File.ReadAllLines("C:/Zalvanix/RCP_X/202606.txt").Length)
             Assert.Equal("zdarzenie 1", Rejestrator.Odbij("009C697D 01"))
+            ' Zdarzenie, którego nie da się zapisać w pliku miesiąca, zostaje w rejestratorze.
+            Directory.Move("C:/Zalvanix/RCP_X", "C:/Zalvanix/odczyty")
+            Okno.Klawisz_Czytaj.PerformClick()
+            Assert.Equal("ERR", Okno.Tabela_Rejestratory.Rows(0).Cells("Status").Value)
+            Assert.Equal("zdarzenie 2", Rejestrator.Odbij("009C697D 00"))
             Okno.Close()
         End Using
     End Sub
@@ -168,9 +173,14 @@ Public Class ZdarzeniaTests
         ZRaportem(
             Sub(Okno)
                 Dim Plik As String = Path.GetFullPath("raport.pdf")
+                ' Rezygnacja w oknie zapisu nie zapisuje niczego, a plik, którego nie da się zapisać, daje komunikat.
+                Zapisuj("")
+                Okno.Klawisz_export_PDF.PerformClick()
+                Zapisuj(Path.GetFullPath(New String("x"c, 300) & ".pdf"))
+                Okno.Klawisz_export_PDF.PerformClick()
                 Zapisuj(Plik)
                 Okno.Klawisz_export_PDF.PerformClick()
-                Assert.Equal({"Raport został zapisany"}, Komunikaty.ToArray())
+                Assert.Equal({"Nie udało się zapisać raportu", "Raport został zapisany"}, Komunikaty.ToArray())
                 Dim Strona As String = PdfNaTekst(Plik)
                 For Each Fragment As String In {"Lis Magdalena - karta 009C697D", "zestawienie czasu pracy 2026-06", "Wyjście", "01.06.2026", "07:45", "16:10", "8:25", "14:10s", "12:45"}
                     Assert.Contains(Fragment, Regex.Replace(Strona, " +", " "))
@@ -183,9 +193,14 @@ Public Class ZdarzeniaTests
         ZRaportem(
             Sub(Okno)
                 Dim Plik As String = Path.GetFullPath("raport miesiąca.xls")
+                ' Bez szablonu raport.xls eksport kończy się komunikatem o błędzie.
+                File.Move("raport.xls", "szablon.xls")
                 Zapisuj(Plik)
                 Okno.Klawisz_export_XLS.PerformClick()
-                Assert.Equal({"Dane zostały zapisane"}, Komunikaty.ToArray())
+                File.Move("szablon.xls", "raport.xls")
+                Zapisuj(Plik)
+                Okno.Klawisz_export_XLS.PerformClick()
+                Assert.Equal({"Nie udało się zapisać danych", "Dane zostały zapisane"}, Komunikaty.ToArray())
                 Using Strumien As New FileStream(Plik, FileMode.Open)
                     Dim Arkusz As NPOI.SS.UserModel.ISheet = New NPOI.HSSF.UserModel.HSSFWorkbook(Strumien).GetSheet("Arkusz1")
                     Dim Wiersz = Function(Numer As Integer) Enumerable.Range(0, 6).Select(Function(Kolumna) If(Arkusz.GetRow(Numer).GetCell(Kolumna) Is Nothing, "", Arkusz.GetRow(Numer).GetCell(Kolumna).ToString()))

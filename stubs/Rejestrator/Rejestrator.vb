@@ -41,9 +41,6 @@ Public Module Rejestrator
             Dim Sum As Integer = Checksum(Reply)
             Reply(23) = CByte(Sum >> 8)
             Reply(24) = CByte(Sum And &HFF)
-            ' A device answers some milliseconds after the request, as the program expects: it
-            ' empties its receive buffer just after sending.
-            Threading.Thread.Sleep(5)
             Socket.Send(Reply, Reply.Length, Sender)
         Loop
     End Sub
