@@ -265,7 +265,7 @@ Public Class Karty
         If My.Computer.FileSystem.FileExists("C:\Zalvanix\osoby.txt") = True Then
             Dim Zmiana_tekst_1 As Integer = "0"
             Zmiana_tekst_1 = MsgBox("Czy chcesz importować dane z pliku osoby.txt", MsgBoxStyle.YesNo, "Zalvanix")
-            If Zmiana_tekst_1 = 6 Then
+            If Zmiana_tekst_1 = MsgBoxResult.Yes Then
                 GoTo Import_danych_z_pliku
             Else
                 Exit Sub
@@ -293,7 +293,7 @@ Import_danych_z_pliku:
         If Recordset10.RecordCount > 0 Then
             Dim Zmiana_tekst_2 As Integer = "0"
             Zmiana_tekst_2 = MsgBox("Nie można importować ponieważ do programu są już wpisane dane. Czy chcesz je usunąć ?", MsgBoxStyle.YesNo, "Zalvanix")
-            If Zmiana_tekst_2 = 6 Then
+            If Zmiana_tekst_2 = MsgBoxResult.Yes Then
 
                 MsgBox("Po usunięciu danych proszę ponownie uruchomić program.", MsgBoxStyle.Information, "Zalvanix")
 
@@ -644,7 +644,7 @@ Pomin_wpisywanie:
         Dim Info_o_wpisywaniu As Integer = 0
         Info_o_wpisywaniu = MsgBox("Czy chcesz wpisać karty do rejestratora DS-2430", MsgBoxStyle.OkCancel, "Zalvanix")
 
-        If Info_o_wpisywaniu = 1 Then
+        If Info_o_wpisywaniu = MsgBoxResult.Ok Then
         Else
             Exit Sub
         End If
@@ -775,7 +775,7 @@ Kontynuuj_wpisywanie:
         Dim Info_o_wpisywaniu As Integer = 0
         Info_o_wpisywaniu = MsgBox("Czy chcesz sprawdzić karty wpisane do rejestratora?", MsgBoxStyle.OkCancel, "Zalvanix")
 
-        If Info_o_wpisywaniu = 1 Then
+        If Info_o_wpisywaniu = MsgBoxResult.Ok Then
         Else
             Exit Sub
         End If

@@ -278,8 +278,7 @@ Partial Public Class Konfiguracja
 
         Dim Odp As Integer : Odp = 0
         Odp = MsgBox("Czy chcesz usunąc ostatnią linię", MsgBoxStyle.OkCancel, "Zalvanix")
-        ' With OkCancel buttons, MsgBox returns 1 for OK.
-        If Odp = 1 Then
+        If Odp = MsgBoxResult.Ok Then
             Dim Dzialanie As String : Dim Rec As ADODB.Recordset
             Dzialanie = "SELECT * FROM gate ORDER By Lp"
             Dim Patch As New ADODB.Connection : Patch.Open(string_bazy)
@@ -418,7 +417,7 @@ Partial Public Class Konfiguracja
         On Error Resume Next
         Dim Odp As Integer : Odp = 0
         Odp = MsgBox("UWAGA:" & vbCrLf & "program skasuje wszystkie zdarzenia zapisane w pamięci rejestratora", MsgBoxStyle.OkCancel, "Zalvanix")
-        If Odp = 1 Then
+        If Odp = MsgBoxResult.Ok Then
             RCP_X_Kasowanie_Zdarzen_RAM()
             MsgBox("Pamięć zdarzeń została skasowana", MsgBoxStyle.Information, "Zalvanix")
         End If
@@ -428,7 +427,7 @@ Partial Public Class Konfiguracja
         On Error Resume Next
         Dim Odp As Integer : Odp = 0
         Odp = MsgBox("UWAGA:" & vbCrLf & "program skasuje pamięć kart rejestratora" & vbCrLf & "konieczne będzie ponowne wpisanie kart", MsgBoxStyle.OkCancel, "Zalvanix")
-        If Odp = 1 Then
+        If Odp = MsgBoxResult.Ok Then
             RCP_X_Kasowanie_Kart()
         End If
     End Sub

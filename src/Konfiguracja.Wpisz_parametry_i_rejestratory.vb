@@ -260,8 +260,7 @@ Partial Public Class Konfiguracja
         Dim datagate As New ADODB.Recordset
         Przypisz.Open(string_bazy)
         datagate.ActiveConnection = Przypisz
-        ' Cursor type 3 is static and lock type 3 is optimistic, which allows AddNew and Update.
-        datagate.Open("gate", Przypisz, 3, 3)
+        datagate.Open("gate", Przypisz, ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockOptimistic)
         datagate.AddNew()
 
         datagate.Fields("Nazwa").Value = test_Nazwa1.Text

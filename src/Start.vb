@@ -105,8 +105,7 @@ Partial Public Class Start
         If DB_daneRcp_stan = 0 Then
             DB_message = MsgBox("Brak dostępu do bazy danych", MsgBoxStyle.Critical, "Zalvanix")
             DB_message = MsgBox("Czy chcesz otworzyć nową bazę?", MsgBoxStyle.YesNo, "Zalvanix")
-            ' 6 is the Yes answer of a YesNo message box.
-            If DB_message = 6 Then
+            If DB_message = MsgBoxResult.Yes Then
                 Err.Clear()
                 IO.File.Copy(My.Computer.FileSystem.CurrentDirectory & "\" & "Wz.mdb", "C:\Zalvanix\zalvanix_rcp.mdb")
             Else
