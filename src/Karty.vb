@@ -18,8 +18,8 @@ Public Class Karty
     Dim Od19, Od20, Od21, Od22, Od23, Od24, Od25 As Integer
 
     Dim Przyszlo_LAN As String
-    Dim Ktora As Integer = "999"
-    Dim Autonumer As Integer = "99999"
+    Dim Ktora As Integer = 999
+    Dim Autonumer As Integer = 99999
     Dim Karta As String
     Dim Uprawnienia As String
 
@@ -85,7 +85,7 @@ Public Class Karty
         Me.Refresh()
         RecordsetKarty.Close()
         ConnectionKarty.Close()
-        Ktora = "999"
+        Ktora = 999
     End Sub
     Private Sub Tabela_Rejestratory_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Tabela_Rejestratory.Click
 
@@ -185,7 +185,7 @@ Public Class Karty
         Me.Refresh()
 
         Me.Tabela_Karty.RowsDefaultCellStyle.SelectionBackColor = Color.White
-        Autonumer = "99999"
+        Autonumer = 99999
 
         Ramka_edycja.BackColor = Color.LightGreen
         Tabela_Karty.Enabled = False
@@ -263,7 +263,7 @@ Public Class Karty
         On Error Resume Next
 
         If My.Computer.FileSystem.FileExists("C:\Zalvanix\osoby.txt") = True Then
-            Dim Zmiana_tekst_1 As Integer = "0"
+            Dim Zmiana_tekst_1 As Integer = 0
             Zmiana_tekst_1 = MsgBox("Czy chcesz importować dane z pliku osoby.txt", MsgBoxStyle.YesNo, "Zalvanix")
             If Zmiana_tekst_1 = MsgBoxResult.Yes Then
                 GoTo Import_danych_z_pliku
@@ -291,7 +291,7 @@ Import_danych_z_pliku:
         Recordset10.Open(Polecenie_wpisanie_import, Connection5, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
 
         If Recordset10.RecordCount > 0 Then
-            Dim Zmiana_tekst_2 As Integer = "0"
+            Dim Zmiana_tekst_2 As Integer = 0
             Zmiana_tekst_2 = MsgBox("Nie można importować ponieważ do programu są już wpisane dane. Czy chcesz je usunąć ?", MsgBoxStyle.YesNo, "Zalvanix")
             If Zmiana_tekst_2 = MsgBoxResult.Yes Then
 
@@ -640,7 +640,6 @@ Pomin_wpisywanie:
             Exit Sub
         End If
 
-        Dim Ktora_do_wpisywania As String = 1
         Dim Info_o_wpisywaniu As Integer = 0
         Info_o_wpisywaniu = MsgBox("Czy chcesz wpisać karty do rejestratora DS-2430", MsgBoxStyle.OkCancel, "Zalvanix")
 
@@ -672,7 +671,7 @@ Pomin_wpisywanie:
         Dim Polecenie_wpisanie_import_wskazanego_gate As String
         Polecenie_wpisanie_import_wskazanego_gate = "SELECT * FROM gate WHERE [Num] LIKE '" & Ktora & "'"
 
-        Autonumer = "1"
+        Autonumer = 1
 
         Dim Wpisywanie_kolejnej_karty As String = "tak"
 
@@ -704,12 +703,12 @@ Wpisuj_karty_w_petli:
                 Uprawnienia = "FFFFFFFF"
             End If
         Else
-            Autonumer = "99999"
+            Autonumer = 99999
         End If
 
         Recordset10.Close()
 
-        If Autonumer <> "99999" Then
+        If Autonumer <> 99999 Then
 
             Wpisywany_rekord.Text = Autonumer
             Wpisywany_rekord.Refresh()
@@ -770,7 +769,6 @@ Kontynuuj_wpisywanie:
             Exit Sub
         End If
 
-        Dim Ktora_do_wpisywania As String = 1
 
         Dim Info_o_wpisywaniu As Integer = 0
         Info_o_wpisywaniu = MsgBox("Czy chcesz sprawdzić karty wpisane do rejestratora?", MsgBoxStyle.OkCancel, "Zalvanix")
@@ -798,7 +796,7 @@ Kontynuuj_wpisywanie:
         Connection7 = New ADODB.Connection
         Connection7.Open(Zmienne_publiczne.string_bazy)
 
-        Autonumer = "1"
+        Autonumer = 1
         Dim Sprawdzanie_kolejnej_karty As String = "tak"
 
 Sprawdz_karty_w_petli:
@@ -819,12 +817,12 @@ Sprawdz_karty_w_petli:
         If Recordset7.RecordCount = 1 Then
             Karta = Recordset7.Fields("NumKarty").Value
         Else
-            Autonumer = "99999"
+            Autonumer = 99999
         End If
 
         Recordset7.Close()
 
-        If Autonumer <> "99999" Then
+        If Autonumer <> 99999 Then
 
             Wpisywany_rekord.Text = Autonumer
             Wpisywany_rekord.Refresh()
@@ -964,9 +962,9 @@ Powtarzaj_przesuwanie:
         Client = New UdpClient(CInt(test_Port.Text))
 
         Blad_Odczytu_Danych = "nie"
-        Dim Powtorz As Integer = "4"
+        Dim Powtorz As Integer = 4
         Tasma.Maximum = 4
-        Tasma.Value = "0"
+        Tasma.Value = 0
 
 Powtarzaj:
 
@@ -1210,9 +1208,9 @@ Zakoncz:
         Client = New UdpClient(CInt(test_Port.Text))
 
         Blad_Odczytu_Danych = "nie"
-        Dim Powtorz As Integer = "4"
+        Dim Powtorz As Integer = 4
         Tasma.Maximum = 4
-        Tasma.Value = "0"
+        Tasma.Value = 0
 
 Powtarzaj:
 

@@ -14,9 +14,9 @@ Partial Public Class Konfiguracja
         Dim BytesToSend() As Byte
         ' Five sends in total. The counter is checked before it is decremented, so attempts run
         ' with 4, 3, 2, 1 and 0, and only a failure at 0 ends the loop.
-        Dim N_Proby As Integer = "4"
+        Dim N_Proby As Integer = 4
         Tasma.Maximum = 4
-        Tasma.Value = "0"
+        Tasma.Value = 0
         Do
             ' This reset keeps a reply from an earlier attempt from passing the checksum test
             ' below.

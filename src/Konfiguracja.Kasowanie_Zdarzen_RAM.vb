@@ -19,9 +19,9 @@ Partial Public Class Konfiguracja
 
         ' Counts the retries left. Four retries plus the first send give five attempts. The fifth
         ' failure sets the error flag.
-        Dim tak As Integer = "4"
+        Dim tak As Integer = 4
         Tasma.Maximum = 4
-        Tasma.Value = "0"
+        Tasma.Value = 0
 
         Do
             Od1 = 0

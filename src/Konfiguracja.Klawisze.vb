@@ -13,9 +13,8 @@ Partial Public Class Konfiguracja
         Polecenie = "nic"
         Frame2430.Visible = False
 
-        ' Ktora is an Integer, and "999" converts to 999. That fails the 0 to 250 check and so
-        ' marks no line as selected.
-        Ktora = "999"
+        ' 999 fails the 0 to 250 check and so marks no line as selected.
+        Ktora = 999
 
 
         Tasma.Value = 0
@@ -33,7 +32,7 @@ Partial Public Class Konfiguracja
         ' mark this one OK.
         Od1A = "" : Od2A = "" : Od3A = "" : Od4A = "" : Od5A = "" : Od6A = "" : Od7A = "" : Od8A = ""
         Od9A = "" : Od10A = "" : Od11A = "" : Od12A = "" : Od13A = "" : Od14A = "" : Od15A = "" : Od16A = "" : Od17A = "" : Od18A = ""
-        Ktora = "999"
+        Ktora = 999
         ' These values remain if the database read below fails, because On Error Resume Next skips
         ' the failing statements.
         AdresBR = "XX" : PortBR = 1007 : NazwaBR = "XX" : StatusBR = "XX" : TypBR = "XX"
@@ -322,7 +321,7 @@ Partial Public Class Konfiguracja
         Frame2430.Visible = False
         ' After a successful set, a row must be clicked again before the time can be set or the
         ' line saved once more. On the failure path above, Ktora is kept.
-        Ktora = "999"
+        Ktora = 999
     End Sub
 
     Private Sub Klawisz_Anuluj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Klawisz_Anuluj.Click

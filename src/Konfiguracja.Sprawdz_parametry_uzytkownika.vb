@@ -26,9 +26,9 @@ Partial Public Class Konfiguracja
         Blad_Odczytu_Danych = "nie"
         ' Counts down 4, 3, 2, 1, 0 and is tested before the decrement, giving five attempts in
         ' all; the bar reaches its Maximum of 4 before the last one.
-        Proba = "4"
+        Proba = 4
         Tasma.Maximum = 4
-        Tasma.Value = "0"
+        Tasma.Value = 0
         Do
             Od1 = 0
             Od2 = 0

@@ -26,13 +26,13 @@ Partial Public Class Konfiguracja
 
         Dim ile As Integer
         ' Counts the retries left, so there are up to five sends in all.
-        ile = "4"
+        ile = 4
 
 
         ' Matches ile, so the bar gains one step per failed attempt and is full before the last
         ' resend.
         Tasma.Maximum = 4
-        Tasma.Value = "0"
+        Tasma.Value = 0
 
 
 Ponow:

@@ -22,9 +22,9 @@ Partial Public Class Konfiguracja
         Client = New UdpClient(PortBR)
 
         Blad_Odczytu_Danych = "nie"
-        Dim ProbyOdczytuRCP As Integer = "4"
+        Dim ProbyOdczytuRCP As Integer = 4
         Tasma.Maximum = 4
-        Tasma.Value = "0"
+        Tasma.Value = 0
 Czytaj_Jeszcze_Raz_RCP:
         ' Reset on every attempt so values from a previous reply cannot be reused.
         Od1 = 0

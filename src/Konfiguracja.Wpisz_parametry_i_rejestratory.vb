@@ -30,9 +30,9 @@ Partial Public Class Konfiguracja
         ' i2 counts the remaining resends, so there are five sends in total. After the first
         ' failure i2 = 3 and the bar shows 1 of 4; after the fourth it shows 4 of 4; a fifth
         ' failure sets the error.
-        i2 = "4"
+        i2 = 4
         Tasma.Maximum = 4
-        Tasma.Value = "0"
+        Tasma.Value = 0
 
         Do ' Pętla 1
 

@@ -183,7 +183,7 @@ Partial Public Class Konfiguracja
     Dim StatusBR As String
     Dim TypBR As String
 
-    Dim Ktora As Integer = "999"
+    Dim Ktora As Integer = 999
 
     Dim CRC_H As Short      ' Do liczeballgorytmu CCITT
     Dim CRC_L As Short      ' Do liczeballgorytmu CCITT

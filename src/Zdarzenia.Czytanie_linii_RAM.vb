@@ -16,21 +16,19 @@ Partial Public Class Zdarzenia
         Client.Close()
         Client = New UdpClient(PortBR)
         Dim CiagDoWyslania() As Byte
-        Dim Bajty As Int16
         Tasma.Maximum = 21
         Tasma.Value = 0
         Dim LicznikA As Int16 = 0
         Dim t As System.Threading.Thread
-        Bajty = 20
         Blad_Odczytu_Danych = "nie"
         Dim PrywatnyZegar As Integer
         PrywatnyZegar = 20
 ZAPYTAJ_PONOWNIE2:
         ' Wysyła i odbiera końcówki kart z danej linii
-        Tasma.Value = "0"
-        Adres_HHI = "0"
-        Adres_HI = "0"
-        Adres_LO = "0"
+        Tasma.Value = 0
+        Adres_HHI = 0
+        Adres_HI = 0
+        Adres_LO = 0
 CAPTURE:
         ' Every request gets a new socket: receivers still waiting from an earlier request end
         ' with the old one, and a reply left over for them is not taken for this request's.

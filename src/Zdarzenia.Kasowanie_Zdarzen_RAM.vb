@@ -13,9 +13,9 @@ Partial Public Class Zdarzenia
         Zmienne_publiczne.Client = New System.Net.Sockets.UdpClient(PortBR)
         Blad_Odczytu_Danych = "nie"
         ' This is the number of retries left after the first attempt.
-        Dim Licznik As Integer = CInt("4")
+        Dim Licznik As Integer = 4
         Tasma.Maximum = 4
-        Tasma.Value = CInt("0")
+        Tasma.Value = 0
         Do
             ' Only Od1 to Od18 and their text forms are cleared here. Od19 to Od25 keep whatever
             ' values they already had.

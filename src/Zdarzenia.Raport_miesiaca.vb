@@ -58,15 +58,13 @@ Partial Public Class Zdarzenia
         ' One row per calendar day, starting at row 0 for day 1. The loop stops when adding a day
         ' rolls into the next month, so it writes 28 to 31 rows.
         Do While Data_tymczasowa.Month = Miesiac.Month
-            ' DayOfWeek numbers Sunday as 0 and Monday as 1. The digit string is compared with the
-            ' enum's number.
-            If Data_tymczasowa.DayOfWeek = "1" Then Dzien_s = "pn"
-            If Data_tymczasowa.DayOfWeek = "2" Then Dzien_s = "wt"
-            If Data_tymczasowa.DayOfWeek = "3" Then Dzien_s = "sd"
-            If Data_tymczasowa.DayOfWeek = "4" Then Dzien_s = "cz"
-            If Data_tymczasowa.DayOfWeek = "5" Then Dzien_s = "pt"
-            If Data_tymczasowa.DayOfWeek = "6" Then Dzien_s = "sb"
-            If Data_tymczasowa.DayOfWeek = "0" Then Dzien_s = "nd"
+            If Data_tymczasowa.DayOfWeek = DayOfWeek.Monday Then Dzien_s = "pn"
+            If Data_tymczasowa.DayOfWeek = DayOfWeek.Tuesday Then Dzien_s = "wt"
+            If Data_tymczasowa.DayOfWeek = DayOfWeek.Wednesday Then Dzien_s = "sd"
+            If Data_tymczasowa.DayOfWeek = DayOfWeek.Thursday Then Dzien_s = "cz"
+            If Data_tymczasowa.DayOfWeek = DayOfWeek.Friday Then Dzien_s = "pt"
+            If Data_tymczasowa.DayOfWeek = DayOfWeek.Saturday Then Dzien_s = "sb"
+            If Data_tymczasowa.DayOfWeek = DayOfWeek.Sunday Then Dzien_s = "nd"
             ' Column 0 gets the date as text and column 1 the weekday abbreviation. Columns 2 to 4
             ' are filled later with entry, exit and hours.
             Tabela_Raport.Rows.Add(CStr(Data_tymczasowa), Dzien_s)
@@ -179,39 +177,39 @@ Partial Public Class Zdarzenia
         Raport_godzinW_poC6 = ""
         Raport_godzinW_poC7 = ""
 
-        Praca_1 = ""
-        Praca_2 = ""
-        Praca_3 = ""
-        Praca_4 = ""
-        Praca_5 = ""
-        Praca_6 = ""
-        Praca_7 = ""
-        Praca_8 = ""
-        Praca_9 = ""
-        Praca_10 = ""
-        Praca_11 = ""
-        Praca_12 = ""
-        Praca_13 = ""
-        Praca_14 = ""
-        Praca_15 = ""
-        Praca_16 = ""
-        Praca_17 = ""
-        Praca_18 = ""
-        Praca_19 = ""
-        Praca_20 = ""
-        Praca_21 = ""
-        Praca_22 = ""
-        Praca_23 = ""
-        Praca_24 = ""
-        Praca_25 = ""
-        Praca_26 = ""
-        Praca_27 = ""
-        Praca_28 = ""
-        Praca_29 = ""
-        Praca_30 = ""
-        Praca_31 = ""
+        Praca_1 = 0
+        Praca_2 = 0
+        Praca_3 = 0
+        Praca_4 = 0
+        Praca_5 = 0
+        Praca_6 = 0
+        Praca_7 = 0
+        Praca_8 = 0
+        Praca_9 = 0
+        Praca_10 = 0
+        Praca_11 = 0
+        Praca_12 = 0
+        Praca_13 = 0
+        Praca_14 = 0
+        Praca_15 = 0
+        Praca_16 = 0
+        Praca_17 = 0
+        Praca_18 = 0
+        Praca_19 = 0
+        Praca_20 = 0
+        Praca_21 = 0
+        Praca_22 = 0
+        Praca_23 = 0
+        Praca_24 = 0
+        Praca_25 = 0
+        Praca_26 = 0
+        Praca_27 = 0
+        Praca_28 = 0
+        Praca_29 = 0
+        Praca_30 = 0
+        Praca_31 = 0
         ' Stage 3: reading the month file.
-        Tasma.Value = "3"
+        Tasma.Value = 3
         Me.Refresh()
         ' One file per month holds records for every card, at a fixed path. Without it the grid
         ' keeps only the date rows and the total shows 0:00.
@@ -933,7 +931,7 @@ Partial Public Class Zdarzenia
         Suma_godzin.Text = Praca_suma \ 60 & ":" & Mid(100 + Praca_suma Mod 60, 2)
 
         ' Reset the progress bar once the report is complete; the next run counts up from 0.
-        Tasma.Value = "0"
+        Tasma.Value = 0
         Me.Refresh()
 
     End Sub

@@ -9,7 +9,7 @@ Partial Public Class Zdarzenia
         ' Any failing statement is skipped and the loop carries on. With an empty grid, Rows(0)
         ' fails, a becomes 1 and the loop ends.
         On Error Resume Next
-        Tasma.Value = "0"
+        Tasma.Value = 0
         Blad_Odczytu_Danych = "nie"
         Dim a As Integer = 0
 Ponow:

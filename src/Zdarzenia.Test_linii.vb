@@ -13,10 +13,10 @@ Partial Public Class Zdarzenia
         ' The old client is closed first so the local port PortBR can be bound again.
         Client = New System.Net.Sockets.UdpClient(PortBR)
         Blad_Odczytu_Danych = "nie"
-        Dim iMax As Integer = "4" 'Ile razy ma ponowic próbe odczytu
+        Dim iMax As Integer = 4 'Ile razy ma ponowic próbe odczytu
         Dim DaneLAN() As Byte
         Tasma.Maximum = 4
-        Tasma.Value = "0"
+        Tasma.Value = 0
 1:      'początek pętli ponownych odczytów
 
         'Próba odczytu licznika

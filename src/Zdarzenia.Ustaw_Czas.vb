@@ -24,9 +24,9 @@ Partial Public Class Zdarzenia
         Dim SendBytes() As Byte
         ' There are five sends in all. A bad or missing reply counts this down from 4, and only a
         ' failure while it is already 0 sets the error flag.
-        Dim ile_razy_push As Integer = "4"
+        Dim ile_razy_push As Integer = 4
         Tasma.Maximum = 4
-        Tasma.Value = "0"
+        Tasma.Value = 0
 
         Do While True
             ' All reply fields are cleared on each attempt, so bytes from an earlier reply are

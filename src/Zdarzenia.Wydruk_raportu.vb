@@ -33,7 +33,6 @@ Partial Public Class Zdarzenia
         ' PageUnit.
         ev.Graphics.PageUnit = GraphicsUnit.Millimeter
 
-        yt = "0"
 
         ' Each block sets yt to an absolute value instead of adding to it. Inserting a row means
         ' shifting every later value by hand, including the bottom rule and the total line.

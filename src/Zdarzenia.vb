@@ -92,11 +92,7 @@ Partial Public Class Zdarzenia
     Dim Przyszlo_LAN$
     Dim PortBR% = 1007
     Dim TypBR$
-    ''' <summary>
-    ''' The string literal is converted to the Integer 999 when the form is built. This compiles
-    ''' only with Option Strict Off, and a non-numeric literal here would throw at run time instead.
-    ''' </summary>
-    Dim Ktora% = "999"
+    Dim Ktora% = 999
     Dim Adres_HHI As Short
     Dim Adres_HI As Short
     Dim Adres_LO As Short
