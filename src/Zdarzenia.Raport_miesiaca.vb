@@ -88,94 +88,91 @@ Partial Public Class Zdarzenia
         Tasma.Value = 2
         Me.Refresh()
 
-        ' Day-to-variable map used by every block below. P1 is day 1, W1 day 2, P2 day 3, W2 day
-        ' 4, alternating up to P8 day 15 and W8 day 16. Then S1 is day 17 and C1 day 18,
-        ' alternating up to C7 day 30 and S8 day 31. Raport_godzin* hold the day's earliest entry
-        ' and Raport_godzinW_po* the latest exit; the same suffix means the same day. Moving any
-        ' name out of step puts its times on the wrong row.
-        Dim Raport_godzinP1, Raport_godzinP2, Raport_godzinP3, Raport_godzinP4, Raport_godzinP5, Raport_godzinP6, Raport_godzinP7, Raport_godzinP8 As String
-        Dim Raport_godzinW1, Raport_godzinW2, Raport_godzinW3, Raport_godzinW4, Raport_godzinW5, Raport_godzinW6, Raport_godzinW7, Raport_godzinW8 As String
-        Dim Raport_godzinS1, Raport_godzinS2, Raport_godzinS3, Raport_godzinS4, Raport_godzinS5, Raport_godzinS6, Raport_godzinS7, Raport_godzinS8 As String
-        Dim Raport_godzinC1, Raport_godzinC2, Raport_godzinC3, Raport_godzinC4, Raport_godzinC5, Raport_godzinC6, Raport_godzinC7 As String
+        ' The number in each name is the day of the month. Raport_godzin* hold the day's earliest
+        ' entry and Raport_godzinW_po* the latest exit.
+        Dim Raport_godzin1, Raport_godzin3, Raport_godzin5, Raport_godzin7, Raport_godzin9, Raport_godzin11, Raport_godzin13, Raport_godzin15 As String
+        Dim Raport_godzin2, Raport_godzin4, Raport_godzin6, Raport_godzin8, Raport_godzin10, Raport_godzin12, Raport_godzin14, Raport_godzin16 As String
+        Dim Raport_godzin17, Raport_godzin19, Raport_godzin21, Raport_godzin23, Raport_godzin25, Raport_godzin27, Raport_godzin29, Raport_godzin31 As String
+        Dim Raport_godzin18, Raport_godzin20, Raport_godzin22, Raport_godzin24, Raport_godzin26, Raport_godzin28, Raport_godzin30 As String
 
         ' Each value is "HHMM", or "HHMM" followed by "s", so it is four or five characters long.
         ' Empty means no record of that kind for that day.
-        Dim Raport_godzinW_poP1, Raport_godzinW_poP2, Raport_godzinW_poP3, Raport_godzinW_poP4, Raport_godzinW_poP5, Raport_godzinW_poP6, Raport_godzinW_poP7, Raport_godzinW_poP8 As String
-        Dim Raport_godzinW_poW1, Raport_godzinW_poW2, Raport_godzinW_poW3, Raport_godzinW_poW4, Raport_godzinW_poW5, Raport_godzinW_poW6, Raport_godzinW_poW7, Raport_godzinW_poW8 As String
-        Dim Raport_godzinW_poS1, Raport_godzinW_poS2, Raport_godzinW_poS3, Raport_godzinW_poS4, Raport_godzinW_poS5, Raport_godzinW_poS6, Raport_godzinW_poS7, Raport_godzinW_poS8 As String
-        Dim Raport_godzinW_poC1, Raport_godzinW_poC2, Raport_godzinW_poC3, Raport_godzinW_poC4, Raport_godzinW_poC5, Raport_godzinW_poC6, Raport_godzinW_poC7 As String
+        Dim Raport_godzinW_po1, Raport_godzinW_po3, Raport_godzinW_po5, Raport_godzinW_po7, Raport_godzinW_po9, Raport_godzinW_po11, Raport_godzinW_po13, Raport_godzinW_po15 As String
+        Dim Raport_godzinW_po2, Raport_godzinW_po4, Raport_godzinW_po6, Raport_godzinW_po8, Raport_godzinW_po10, Raport_godzinW_po12, Raport_godzinW_po14, Raport_godzinW_po16 As String
+        Dim Raport_godzinW_po17, Raport_godzinW_po19, Raport_godzinW_po21, Raport_godzinW_po23, Raport_godzinW_po25, Raport_godzinW_po27, Raport_godzinW_po29, Raport_godzinW_po31 As String
+        Dim Raport_godzinW_po18, Raport_godzinW_po20, Raport_godzinW_po22, Raport_godzinW_po24, Raport_godzinW_po26, Raport_godzinW_po28, Raport_godzinW_po30 As String
 
         ' An empty string is the "nothing found yet" state the scan tests for. Each run starts
         ' every day from it.
-        Raport_godzinP1 = ""
-        Raport_godzinP2 = ""
-        Raport_godzinP3 = ""
-        Raport_godzinP4 = ""
-        Raport_godzinP5 = ""
-        Raport_godzinP6 = ""
-        Raport_godzinP7 = ""
-        Raport_godzinP8 = ""
+        Raport_godzin1 = ""
+        Raport_godzin3 = ""
+        Raport_godzin5 = ""
+        Raport_godzin7 = ""
+        Raport_godzin9 = ""
+        Raport_godzin11 = ""
+        Raport_godzin13 = ""
+        Raport_godzin15 = ""
 
-        Raport_godzinW1 = ""
-        Raport_godzinW2 = ""
-        Raport_godzinW3 = ""
-        Raport_godzinW4 = ""
-        Raport_godzinW5 = ""
-        Raport_godzinW6 = ""
-        Raport_godzinW7 = ""
-        Raport_godzinW8 = ""
+        Raport_godzin2 = ""
+        Raport_godzin4 = ""
+        Raport_godzin6 = ""
+        Raport_godzin8 = ""
+        Raport_godzin10 = ""
+        Raport_godzin12 = ""
+        Raport_godzin14 = ""
+        Raport_godzin16 = ""
 
-        Raport_godzinS1 = ""
-        Raport_godzinS2 = ""
-        Raport_godzinS3 = ""
-        Raport_godzinS4 = ""
-        Raport_godzinS5 = ""
-        Raport_godzinS6 = ""
-        Raport_godzinS7 = ""
-        Raport_godzinS8 = ""
+        Raport_godzin17 = ""
+        Raport_godzin19 = ""
+        Raport_godzin21 = ""
+        Raport_godzin23 = ""
+        Raport_godzin25 = ""
+        Raport_godzin27 = ""
+        Raport_godzin29 = ""
+        Raport_godzin31 = ""
 
-        Raport_godzinC1 = ""
-        Raport_godzinC2 = ""
-        Raport_godzinC3 = ""
-        Raport_godzinC4 = ""
-        Raport_godzinC5 = ""
-        Raport_godzinC6 = ""
-        Raport_godzinC7 = ""
+        Raport_godzin18 = ""
+        Raport_godzin20 = ""
+        Raport_godzin22 = ""
+        Raport_godzin24 = ""
+        Raport_godzin26 = ""
+        Raport_godzin28 = ""
+        Raport_godzin30 = ""
 
-        Raport_godzinW_poP1 = ""
-        Raport_godzinW_poP2 = ""
-        Raport_godzinW_poP3 = ""
-        Raport_godzinW_poP4 = ""
-        Raport_godzinW_poP5 = ""
-        Raport_godzinW_poP6 = ""
-        Raport_godzinW_poP7 = ""
-        Raport_godzinW_poP8 = ""
+        Raport_godzinW_po1 = ""
+        Raport_godzinW_po3 = ""
+        Raport_godzinW_po5 = ""
+        Raport_godzinW_po7 = ""
+        Raport_godzinW_po9 = ""
+        Raport_godzinW_po11 = ""
+        Raport_godzinW_po13 = ""
+        Raport_godzinW_po15 = ""
 
-        Raport_godzinW_poW1 = ""
-        Raport_godzinW_poW2 = ""
-        Raport_godzinW_poW3 = ""
-        Raport_godzinW_poW4 = ""
-        Raport_godzinW_poW5 = ""
-        Raport_godzinW_poW6 = ""
-        Raport_godzinW_poW7 = ""
-        Raport_godzinW_poW8 = ""
+        Raport_godzinW_po2 = ""
+        Raport_godzinW_po4 = ""
+        Raport_godzinW_po6 = ""
+        Raport_godzinW_po8 = ""
+        Raport_godzinW_po10 = ""
+        Raport_godzinW_po12 = ""
+        Raport_godzinW_po14 = ""
+        Raport_godzinW_po16 = ""
 
-        Raport_godzinW_poS1 = ""
-        Raport_godzinW_poS2 = ""
-        Raport_godzinW_poS3 = ""
-        Raport_godzinW_poS4 = ""
-        Raport_godzinW_poS5 = ""
-        Raport_godzinW_poS6 = ""
-        Raport_godzinW_poS7 = ""
-        Raport_godzinW_poS8 = ""
+        Raport_godzinW_po17 = ""
+        Raport_godzinW_po19 = ""
+        Raport_godzinW_po21 = ""
+        Raport_godzinW_po23 = ""
+        Raport_godzinW_po25 = ""
+        Raport_godzinW_po27 = ""
+        Raport_godzinW_po29 = ""
+        Raport_godzinW_po31 = ""
 
-        Raport_godzinW_poC1 = ""
-        Raport_godzinW_poC2 = ""
-        Raport_godzinW_poC3 = ""
-        Raport_godzinW_poC4 = ""
-        Raport_godzinW_poC5 = ""
-        Raport_godzinW_poC6 = ""
-        Raport_godzinW_poC7 = ""
+        Raport_godzinW_po18 = ""
+        Raport_godzinW_po20 = ""
+        Raport_godzinW_po22 = ""
+        Raport_godzinW_po24 = ""
+        Raport_godzinW_po26 = ""
+        Raport_godzinW_po28 = ""
+        Raport_godzinW_po30 = ""
 
         Praca_1 = 0
         Praca_2 = 0
@@ -248,99 +245,97 @@ Partial Public Class Zdarzenia
                             ' numerically with the new HHMM, which drops any trailing "s".
                             ' Example: stored "0805" and a record at 07:45 give 805 > 745, so 0745
                             ' replaces it. An equal time keeps what is already stored.
-                            If "a" & Raport_godzinP1 = "a" Or Mid(Raport_godzinP1, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin1 = "a" Or Mid(Raport_godzin1, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "02" Then
-                            If "a" & Raport_godzinW1 = "a" Or Mid(Raport_godzinW1, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin2 = "a" Or Mid(Raport_godzin2, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "03" Then
-                            If "a" & Raport_godzinP2 = "a" Or Mid(Raport_godzinP2, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin3 = "a" Or Mid(Raport_godzin3, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "04" Then
-                            If "a" & Raport_godzinW2 = "a" Or Mid(Raport_godzinW2, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin4 = "a" Or Mid(Raport_godzin4, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "05" Then
-                            If "a" & Raport_godzinP3 = "a" Or Mid(Raport_godzinP3, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin5 = "a" Or Mid(Raport_godzin5, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "06" Then
-                            If "a" & Raport_godzinW3 = "a" Or Mid(Raport_godzinW3, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin6 = "a" Or Mid(Raport_godzin6, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "07" Then
-                            If "a" & Raport_godzinP4 = "a" Or Mid(Raport_godzinP4, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin7 = "a" Or Mid(Raport_godzin7, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "08" Then
-                            If "a" & Raport_godzinW4 = "a" Or Mid(Raport_godzinW4, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin8 = "a" Or Mid(Raport_godzin8, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "09" Then
-                            If "a" & Raport_godzinP5 = "a" Or Mid(Raport_godzinP5, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin9 = "a" Or Mid(Raport_godzin9, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin9 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "10" Then
-                            If "a" & Raport_godzinW5 = "a" Or Mid(Raport_godzinW5, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin10 = "a" Or Mid(Raport_godzin10, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin10 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "11" Then
-                            If "a" & Raport_godzinP6 = "a" Or Mid(Raport_godzinP6, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin11 = "a" Or Mid(Raport_godzin11, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin11 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "12" Then
-                            If "a" & Raport_godzinW6 = "a" Or Mid(Raport_godzinW6, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin12 = "a" Or Mid(Raport_godzin12, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin12 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "13" Then
-                            If "a" & Raport_godzinP7 = "a" Or Mid(Raport_godzinP7, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin13 = "a" Or Mid(Raport_godzin13, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin13 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "14" Then
-                            If "a" & Raport_godzinW7 = "a" Or Mid(Raport_godzinW7, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin14 = "a" Or Mid(Raport_godzin14, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin14 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "15" Then
-                            If "a" & Raport_godzinP8 = "a" Or Mid(Raport_godzinP8, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin15 = "a" Or Mid(Raport_godzin15, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin15 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "16" Then
-                            If "a" & Raport_godzinW8 = "a" Or Mid(Raport_godzinW8, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin16 = "a" Or Mid(Raport_godzin16, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin16 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "17" Then
-                            ' From day 17 the names switch to S and C, still alternating: S1 day
-                            ' 17, C1 day 18, up to S8 day 31.
-                            If "a" & Raport_godzinS1 = "a" Or Mid(Raport_godzinS1, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin17 = "a" Or Mid(Raport_godzin17, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin17 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "18" Then
-                            If "a" & Raport_godzinC1 = "a" Or Mid(Raport_godzinC1, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin18 = "a" Or Mid(Raport_godzin18, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin18 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "19" Then
-                            If "a" & Raport_godzinS2 = "a" Or Mid(Raport_godzinS2, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin19 = "a" Or Mid(Raport_godzin19, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin19 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "20" Then
-                            If "a" & Raport_godzinC2 = "a" Or Mid(Raport_godzinC2, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin20 = "a" Or Mid(Raport_godzin20, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin20 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "21" Then
-                            If "a" & Raport_godzinS3 = "a" Or Mid(Raport_godzinS3, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin21 = "a" Or Mid(Raport_godzin21, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin21 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "22" Then
-                            If "a" & Raport_godzinC3 = "a" Or Mid(Raport_godzinC3, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin22 = "a" Or Mid(Raport_godzin22, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin22 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "23" Then
-                            If "a" & Raport_godzinS4 = "a" Or Mid(Raport_godzinS4, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin23 = "a" Or Mid(Raport_godzin23, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin23 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "24" Then
-                            If "a" & Raport_godzinC4 = "a" Or Mid(Raport_godzinC4, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin24 = "a" Or Mid(Raport_godzin24, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin24 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "25" Then
-                            If "a" & Raport_godzinS5 = "a" Or Mid(Raport_godzinS5, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin25 = "a" Or Mid(Raport_godzin25, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin25 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "26" Then
-                            If "a" & Raport_godzinC5 = "a" Or Mid(Raport_godzinC5, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin26 = "a" Or Mid(Raport_godzin26, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin26 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "27" Then
-                            If "a" & Raport_godzinS6 = "a" Or Mid(Raport_godzinS6, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin27 = "a" Or Mid(Raport_godzin27, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin27 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "28" Then
-                            If "a" & Raport_godzinC6 = "a" Or Mid(Raport_godzinC6, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin28 = "a" Or Mid(Raport_godzin28, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin28 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "29" Then
-                            If "a" & Raport_godzinS7 = "a" Or Mid(Raport_godzinS7, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin29 = "a" Or Mid(Raport_godzin29, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin29 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "30" Then
-                            If "a" & Raport_godzinC7 = "a" Or Mid(Raport_godzinC7, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin30 = "a" Or Mid(Raport_godzin30, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin30 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "31" Then
-                            If "a" & Raport_godzinS8 = "a" Or Mid(Raport_godzinS8, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzin31 = "a" Or Mid(Raport_godzin31, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin31 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         End If
                     ElseIf Mid(Wiersz, 39, 2) = "21" Then
@@ -348,97 +343,97 @@ Partial Public Class Zdarzenia
                             ' Code "21" is stored the same way as "01" but with "s" appended to
                             ' the time. The marker shows in the grid after the minutes and is
                             ' dropped wherever only the first four characters are read.
-                            If "a" & Raport_godzinP1 = "a" Or Mid(Raport_godzinP1, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin1 = "a" Or Mid(Raport_godzin1, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "02" Then
-                            If "a" & Raport_godzinW1 = "a" Or Mid(Raport_godzinW1, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin2 = "a" Or Mid(Raport_godzin2, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "03" Then
-                            If "a" & Raport_godzinP2 = "a" Or Mid(Raport_godzinP2, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin3 = "a" Or Mid(Raport_godzin3, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "04" Then
-                            If "a" & Raport_godzinW2 = "a" Or Mid(Raport_godzinW2, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin4 = "a" Or Mid(Raport_godzin4, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "05" Then
-                            If "a" & Raport_godzinP3 = "a" Or Mid(Raport_godzinP3, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin5 = "a" Or Mid(Raport_godzin5, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "06" Then
-                            If "a" & Raport_godzinW3 = "a" Or Mid(Raport_godzinW3, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin6 = "a" Or Mid(Raport_godzin6, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "07" Then
-                            If "a" & Raport_godzinP4 = "a" Or Mid(Raport_godzinP4, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin7 = "a" Or Mid(Raport_godzin7, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "08" Then
-                            If "a" & Raport_godzinW4 = "a" Or Mid(Raport_godzinW4, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin8 = "a" Or Mid(Raport_godzin8, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "09" Then
-                            If "a" & Raport_godzinP5 = "a" Or Mid(Raport_godzinP5, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin9 = "a" Or Mid(Raport_godzin9, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin9 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "10" Then
-                            If "a" & Raport_godzinW5 = "a" Or Mid(Raport_godzinW5, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin10 = "a" Or Mid(Raport_godzin10, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin10 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "11" Then
-                            If "a" & Raport_godzinP6 = "a" Or Mid(Raport_godzinP6, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin11 = "a" Or Mid(Raport_godzin11, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin11 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "12" Then
-                            If "a" & Raport_godzinW6 = "a" Or Mid(Raport_godzinW6, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin12 = "a" Or Mid(Raport_godzin12, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin12 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "13" Then
-                            If "a" & Raport_godzinP7 = "a" Or Mid(Raport_godzinP7, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin13 = "a" Or Mid(Raport_godzin13, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin13 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "14" Then
-                            If "a" & Raport_godzinW7 = "a" Or Mid(Raport_godzinW7, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin14 = "a" Or Mid(Raport_godzin14, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin14 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "15" Then
-                            If "a" & Raport_godzinP8 = "a" Or Mid(Raport_godzinP8, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinP8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin15 = "a" Or Mid(Raport_godzin15, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin15 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "16" Then
-                            If "a" & Raport_godzinW8 = "a" Or Mid(Raport_godzinW8, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin16 = "a" Or Mid(Raport_godzin16, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin16 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "17" Then
-                            If "a" & Raport_godzinS1 = "a" Or Mid(Raport_godzinS1, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin17 = "a" Or Mid(Raport_godzin17, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin17 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "18" Then
-                            If "a" & Raport_godzinC1 = "a" Or Mid(Raport_godzinC1, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin18 = "a" Or Mid(Raport_godzin18, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin18 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "19" Then
-                            If "a" & Raport_godzinS2 = "a" Or Mid(Raport_godzinS2, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin19 = "a" Or Mid(Raport_godzin19, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin19 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "20" Then
-                            If "a" & Raport_godzinC2 = "a" Or Mid(Raport_godzinC2, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin20 = "a" Or Mid(Raport_godzin20, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin20 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "21" Then
-                            If "a" & Raport_godzinS3 = "a" Or Mid(Raport_godzinS3, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin21 = "a" Or Mid(Raport_godzin21, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin21 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "22" Then
-                            If "a" & Raport_godzinC3 = "a" Or Mid(Raport_godzinC3, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin22 = "a" Or Mid(Raport_godzin22, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin22 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "23" Then
-                            If "a" & Raport_godzinS4 = "a" Or Mid(Raport_godzinS4, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin23 = "a" Or Mid(Raport_godzin23, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin23 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "24" Then
-                            If "a" & Raport_godzinC4 = "a" Or Mid(Raport_godzinC4, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin24 = "a" Or Mid(Raport_godzin24, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin24 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "25" Then
-                            If "a" & Raport_godzinS5 = "a" Or Mid(Raport_godzinS5, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin25 = "a" Or Mid(Raport_godzin25, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin25 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "26" Then
-                            If "a" & Raport_godzinC5 = "a" Or Mid(Raport_godzinC5, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin26 = "a" Or Mid(Raport_godzin26, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin26 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "27" Then
-                            If "a" & Raport_godzinS6 = "a" Or Mid(Raport_godzinS6, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin27 = "a" Or Mid(Raport_godzin27, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin27 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "28" Then
-                            If "a" & Raport_godzinC6 = "a" Or Mid(Raport_godzinC6, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin28 = "a" Or Mid(Raport_godzin28, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin28 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "29" Then
-                            If "a" & Raport_godzinS7 = "a" Or Mid(Raport_godzinS7, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin29 = "a" Or Mid(Raport_godzin29, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin29 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "30" Then
-                            If "a" & Raport_godzinC7 = "a" Or Mid(Raport_godzinC7, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinC7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin30 = "a" Or Mid(Raport_godzin30, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin30 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "31" Then
-                            If "a" & Raport_godzinS8 = "a" Or Mid(Raport_godzinS8, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinS8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzin31 = "a" Or Mid(Raport_godzin31, 1, 4) > (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzin31 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         End If
 
@@ -447,195 +442,195 @@ Partial Public Class Zdarzenia
                             ' For exits the comparison is reversed, so a later HHMM replaces the
                             ' stored one. Example: stored "1530" and a record at 16:10 give 1530 <
                             ' 1610, and 1610 is kept.
-                            If "a" & Raport_godzinW_poP1 = "a" Or Mid(Raport_godzinW_poP1, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po1 = "a" Or Mid(Raport_godzinW_po1, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "02" Then
-                            If "a" & Raport_godzinW_poW1 = "a" Or Mid(Raport_godzinW_poW1, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po2 = "a" Or Mid(Raport_godzinW_po2, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "03" Then
-                            If "a" & Raport_godzinW_poP2 = "a" Or Mid(Raport_godzinW_poP2, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po3 = "a" Or Mid(Raport_godzinW_po3, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "04" Then
-                            If "a" & Raport_godzinW_poW2 = "a" Or Mid(Raport_godzinW_poW2, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po4 = "a" Or Mid(Raport_godzinW_po4, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "05" Then
-                            If "a" & Raport_godzinW_poP3 = "a" Or Mid(Raport_godzinW_poP3, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po5 = "a" Or Mid(Raport_godzinW_po5, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "06" Then
-                            If "a" & Raport_godzinW_poW3 = "a" Or Mid(Raport_godzinW_poW3, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po6 = "a" Or Mid(Raport_godzinW_po6, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "07" Then
-                            If "a" & Raport_godzinW_poP4 = "a" Or Mid(Raport_godzinW_poP4, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po7 = "a" Or Mid(Raport_godzinW_po7, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "08" Then
-                            If "a" & Raport_godzinW_poW4 = "a" Or Mid(Raport_godzinW_poW4, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po8 = "a" Or Mid(Raport_godzinW_po8, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "09" Then
-                            If "a" & Raport_godzinW_poP5 = "a" Or Mid(Raport_godzinW_poP5, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po9 = "a" Or Mid(Raport_godzinW_po9, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po9 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "10" Then
-                            If "a" & Raport_godzinW_poW5 = "a" Or Mid(Raport_godzinW_poW5, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po10 = "a" Or Mid(Raport_godzinW_po10, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po10 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "11" Then
-                            If "a" & Raport_godzinW_poP6 = "a" Or Mid(Raport_godzinW_poP6, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po11 = "a" Or Mid(Raport_godzinW_po11, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po11 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "12" Then
-                            If "a" & Raport_godzinW_poW6 = "a" Or Mid(Raport_godzinW_poW6, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po12 = "a" Or Mid(Raport_godzinW_po12, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po12 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "13" Then
-                            If "a" & Raport_godzinW_poP7 = "a" Or Mid(Raport_godzinW_poP7, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po13 = "a" Or Mid(Raport_godzinW_po13, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po13 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "14" Then
-                            If "a" & Raport_godzinW_poW7 = "a" Or Mid(Raport_godzinW_poW7, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po14 = "a" Or Mid(Raport_godzinW_po14, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po14 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "15" Then
-                            If "a" & Raport_godzinW_poP8 = "a" Or Mid(Raport_godzinW_poP8, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po15 = "a" Or Mid(Raport_godzinW_po15, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po15 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "16" Then
-                            If "a" & Raport_godzinW_poW8 = "a" Or Mid(Raport_godzinW_poW8, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po16 = "a" Or Mid(Raport_godzinW_po16, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po16 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "17" Then
                             ' Exit values follow the same switch: W_poS1 day 17, W_poC1 day 18, up
                             ' to W_poS8 day 31.
-                            If "a" & Raport_godzinW_poS1 = "a" Or Mid(Raport_godzinW_poS1, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po17 = "a" Or Mid(Raport_godzinW_po17, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po17 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "18" Then
-                            If "a" & Raport_godzinW_poC1 = "a" Or Mid(Raport_godzinW_poC1, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po18 = "a" Or Mid(Raport_godzinW_po18, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po18 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "19" Then
-                            If "a" & Raport_godzinW_poS2 = "a" Or Mid(Raport_godzinW_poS2, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po19 = "a" Or Mid(Raport_godzinW_po19, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po19 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "20" Then
-                            If "a" & Raport_godzinW_poC2 = "a" Or Mid(Raport_godzinW_poC2, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po20 = "a" Or Mid(Raport_godzinW_po20, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po20 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "21" Then
-                            If "a" & Raport_godzinW_poS3 = "a" Or Mid(Raport_godzinW_poS3, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po21 = "a" Or Mid(Raport_godzinW_po21, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po21 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "22" Then
-                            If "a" & Raport_godzinW_poC3 = "a" Or Mid(Raport_godzinW_poC3, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po22 = "a" Or Mid(Raport_godzinW_po22, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po22 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "23" Then
-                            If "a" & Raport_godzinW_poS4 = "a" Or Mid(Raport_godzinW_poS4, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po23 = "a" Or Mid(Raport_godzinW_po23, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po23 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "24" Then
-                            If "a" & Raport_godzinW_poC4 = "a" Or Mid(Raport_godzinW_poC4, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po24 = "a" Or Mid(Raport_godzinW_po24, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po24 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "25" Then
-                            If "a" & Raport_godzinW_poS5 = "a" Or Mid(Raport_godzinW_poS5, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po25 = "a" Or Mid(Raport_godzinW_po25, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po25 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "26" Then
-                            If "a" & Raport_godzinW_poC5 = "a" Or Mid(Raport_godzinW_poC5, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po26 = "a" Or Mid(Raport_godzinW_po26, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po26 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "27" Then
-                            If "a" & Raport_godzinW_poS6 = "a" Or Mid(Raport_godzinW_poS6, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po27 = "a" Or Mid(Raport_godzinW_po27, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po27 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "28" Then
-                            If "a" & Raport_godzinW_poC6 = "a" Or Mid(Raport_godzinW_poC6, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po28 = "a" Or Mid(Raport_godzinW_po28, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po28 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "29" Then
-                            If "a" & Raport_godzinW_poS7 = "a" Or Mid(Raport_godzinW_poS7, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po29 = "a" Or Mid(Raport_godzinW_po29, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po29 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "30" Then
-                            If "a" & Raport_godzinW_poC7 = "a" Or Mid(Raport_godzinW_poC7, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po30 = "a" Or Mid(Raport_godzinW_po30, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po30 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "31" Then
-                            If "a" & Raport_godzinW_poS8 = "a" Or Mid(Raport_godzinW_poS8, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
+                            If "a" & Raport_godzinW_po31 = "a" Or Mid(Raport_godzinW_po31, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po31 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         End If
                     ElseIf Mid(Wiersz, 39, 2) = "20" Then
                         If Mid(Wiersz, 31, 2) = "01" Then
                             ' Code "20" is stored like "00" with "s" appended.
-                            If "a" & Raport_godzinW_poP1 = "a" Or Mid(Raport_godzinW_poP1, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po1 = "a" Or Mid(Raport_godzinW_po1, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "02" Then
-                            If "a" & Raport_godzinW_poW1 = "a" Or Mid(Raport_godzinW_poW1, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po2 = "a" Or Mid(Raport_godzinW_po2, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "03" Then
-                            If "a" & Raport_godzinW_poP2 = "a" Or Mid(Raport_godzinW_poP2, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po3 = "a" Or Mid(Raport_godzinW_po3, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "04" Then
-                            If "a" & Raport_godzinW_poW2 = "a" Or Mid(Raport_godzinW_poW2, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po4 = "a" Or Mid(Raport_godzinW_po4, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "05" Then
-                            If "a" & Raport_godzinW_poP3 = "a" Or Mid(Raport_godzinW_poP3, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po5 = "a" Or Mid(Raport_godzinW_po5, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "06" Then
-                            If "a" & Raport_godzinW_poW3 = "a" Or Mid(Raport_godzinW_poW3, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po6 = "a" Or Mid(Raport_godzinW_po6, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "07" Then
-                            If "a" & Raport_godzinW_poP4 = "a" Or Mid(Raport_godzinW_poP4, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po7 = "a" Or Mid(Raport_godzinW_po7, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "08" Then
-                            If "a" & Raport_godzinW_poW4 = "a" Or Mid(Raport_godzinW_poW4, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po8 = "a" Or Mid(Raport_godzinW_po8, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "09" Then
-                            If "a" & Raport_godzinW_poP5 = "a" Or Mid(Raport_godzinW_poP5, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po9 = "a" Or Mid(Raport_godzinW_po9, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po9 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "10" Then
-                            If "a" & Raport_godzinW_poW5 = "a" Or Mid(Raport_godzinW_poW5, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po10 = "a" Or Mid(Raport_godzinW_po10, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po10 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "11" Then
-                            If "a" & Raport_godzinW_poP6 = "a" Or Mid(Raport_godzinW_poP6, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po11 = "a" Or Mid(Raport_godzinW_po11, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po11 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "12" Then
-                            If "a" & Raport_godzinW_poW6 = "a" Or Mid(Raport_godzinW_poW6, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po12 = "a" Or Mid(Raport_godzinW_po12, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po12 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "13" Then
-                            If "a" & Raport_godzinW_poP7 = "a" Or Mid(Raport_godzinW_poP7, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po13 = "a" Or Mid(Raport_godzinW_po13, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po13 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "14" Then
-                            If "a" & Raport_godzinW_poW7 = "a" Or Mid(Raport_godzinW_poW7, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po14 = "a" Or Mid(Raport_godzinW_po14, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po14 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "15" Then
-                            If "a" & Raport_godzinW_poP8 = "a" Or Mid(Raport_godzinW_poP8, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poP8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po15 = "a" Or Mid(Raport_godzinW_po15, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po15 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "16" Then
-                            If "a" & Raport_godzinW_poW8 = "a" Or Mid(Raport_godzinW_poW8, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poW8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po16 = "a" Or Mid(Raport_godzinW_po16, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po16 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "17" Then
-                            If "a" & Raport_godzinW_poS1 = "a" Or Mid(Raport_godzinW_poS1, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po17 = "a" Or Mid(Raport_godzinW_po17, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po17 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "18" Then
-                            If "a" & Raport_godzinW_poC1 = "a" Or Mid(Raport_godzinW_poC1, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC1 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po18 = "a" Or Mid(Raport_godzinW_po18, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po18 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "19" Then
-                            If "a" & Raport_godzinW_poS2 = "a" Or Mid(Raport_godzinW_poS2, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po19 = "a" Or Mid(Raport_godzinW_po19, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po19 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "20" Then
-                            If "a" & Raport_godzinW_poC2 = "a" Or Mid(Raport_godzinW_poC2, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC2 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po20 = "a" Or Mid(Raport_godzinW_po20, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po20 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "21" Then
-                            If "a" & Raport_godzinW_poS3 = "a" Or Mid(Raport_godzinW_poS3, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po21 = "a" Or Mid(Raport_godzinW_po21, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po21 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "22" Then
-                            If "a" & Raport_godzinW_poC3 = "a" Or Mid(Raport_godzinW_poC3, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC3 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po22 = "a" Or Mid(Raport_godzinW_po22, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po22 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "23" Then
-                            If "a" & Raport_godzinW_poS4 = "a" Or Mid(Raport_godzinW_poS4, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po23 = "a" Or Mid(Raport_godzinW_po23, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po23 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "24" Then
-                            If "a" & Raport_godzinW_poC4 = "a" Or Mid(Raport_godzinW_poC4, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC4 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po24 = "a" Or Mid(Raport_godzinW_po24, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po24 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "25" Then
-                            If "a" & Raport_godzinW_poS5 = "a" Or Mid(Raport_godzinW_poS5, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po25 = "a" Or Mid(Raport_godzinW_po25, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po25 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "26" Then
-                            If "a" & Raport_godzinW_poC5 = "a" Or Mid(Raport_godzinW_poC5, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC5 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po26 = "a" Or Mid(Raport_godzinW_po26, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po26 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "27" Then
-                            If "a" & Raport_godzinW_poS6 = "a" Or Mid(Raport_godzinW_poS6, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po27 = "a" Or Mid(Raport_godzinW_po27, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po27 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "28" Then
-                            If "a" & Raport_godzinW_poC6 = "a" Or Mid(Raport_godzinW_poC6, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC6 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po28 = "a" Or Mid(Raport_godzinW_po28, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po28 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "29" Then
-                            If "a" & Raport_godzinW_poS7 = "a" Or Mid(Raport_godzinW_poS7, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po29 = "a" Or Mid(Raport_godzinW_po29, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po29 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "30" Then
-                            If "a" & Raport_godzinW_poC7 = "a" Or Mid(Raport_godzinW_poC7, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poC7 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po30 = "a" Or Mid(Raport_godzinW_po30, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po30 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         ElseIf Mid(Wiersz, 31, 2) = "31" Then
-                            If "a" & Raport_godzinW_poS8 = "a" Or Mid(Raport_godzinW_poS8, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_poS8 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
+                            If "a" & Raport_godzinW_po31 = "a" Or Mid(Raport_godzinW_po31, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po31 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2) & "s"
 
                         End If
                     End If
@@ -648,276 +643,276 @@ Partial Public Class Zdarzenia
             MsgBox("Brak raportu " & Raport_rok.Text & "-" & Raport_miesiac.Text, MsgBoxStyle.Critical, "Zalvanix")
         End If
         ' Godziny robocze
-        If Len(Raport_godzinP1) > 3 Then Tabela_Raport.Rows(0).Cells(2).Value = Mid(Raport_godzinP1, 1, 2) & ":" & Mid(Raport_godzinP1, 3, 2) & Mid(Raport_godzinP1, 5)
-        If Len(Raport_godzinW_poP1) > 3 Then Tabela_Raport.Rows(0).Cells(3).Value = Mid(Raport_godzinW_poP1, 1, 2) & ":" & Mid(Raport_godzinW_poP1, 3, 2) & Mid(Raport_godzinW_poP1, 5)
+        If Len(Raport_godzin1) > 3 Then Tabela_Raport.Rows(0).Cells(2).Value = Mid(Raport_godzin1, 1, 2) & ":" & Mid(Raport_godzin1, 3, 2) & Mid(Raport_godzin1, 5)
+        If Len(Raport_godzinW_po1) > 3 Then Tabela_Raport.Rows(0).Cells(3).Value = Mid(Raport_godzinW_po1, 1, 2) & ":" & Mid(Raport_godzinW_po1, 3, 2) & Mid(Raport_godzinW_po1, 5)
         ' Each stored value is 4 or 5 characters, so a combined length above 6 happens only when
         ' both the entry and the exit for the day exist. A day with only one of them shows that
         ' time but adds nothing to the total.
-        If Len(Raport_godzinP1 & Raport_godzinW_poP1) > 6 Then
+        If Len(Raport_godzin1 & Raport_godzinW_po1) > 6 Then
             ' The exit must be later than the entry as a plain clock reading. An exit at or before
             ' the entry, such as a shift running past midnight, leaves the hours cell blank and
             ' that day's minutes at 0.
-            If CInt(Mid(Raport_godzinW_poP1, 1, 4)) > CInt(Mid(Raport_godzinP1, 1, 4)) Then
+            If CInt(Mid(Raport_godzinW_po1, 1, 4)) > CInt(Mid(Raport_godzin1, 1, 4)) Then
                 ' Minutes worked is exit minus entry, each turned into minutes since midnight.
                 ' Example: entry 0745 and exit 1610 give 16*60+10 - 7*60 - 45 = 970 - 465 = 505.
-                Praca_1 = (CInt(Mid(Raport_godzinW_poP1, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poP1, 3, 2)) - (CInt(Mid(Raport_godzinP1, 1, 2)) * 60) - (CInt(Mid(Raport_godzinP1, 3, 2)))
+                Praca_1 = (CInt(Mid(Raport_godzinW_po1, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po1, 3, 2)) - (CInt(Mid(Raport_godzin1, 1, 2)) * 60) - (CInt(Mid(Raport_godzin1, 3, 2)))
                 ' Shown as hours and two-digit minutes. Example: 505 \ 60 = 8 and 505 Mod 60 = 25,
                 ' and Mid(100 + 25, 2) gives "25", so the cell reads 8:25. A remainder of 5
                 ' becomes "105" and then "05".
                 Tabela_Raport.Rows(0).Cells(4).Value = Praca_1 \ 60 & ":" & Mid(100 + Praca_1 Mod 60, 2)
             End If
         End If
-        If Len(Raport_godzinW1) > 3 Then Tabela_Raport.Rows(1).Cells(2).Value = Mid(Raport_godzinW1, 1, 2) & ":" & Mid(Raport_godzinW1, 3, 2) & Mid(Raport_godzinW1, 5)
-        If Len(Raport_godzinW_poW1) > 3 Then Tabela_Raport.Rows(1).Cells(3).Value = Mid(Raport_godzinW_poW1, 1, 2) & ":" & Mid(Raport_godzinW_poW1, 3, 2) & Mid(Raport_godzinW_poW1, 5)
-        If Len(Raport_godzinW1 & Raport_godzinW_poW1) > 6 Then
-            If CInt(Mid(Raport_godzinW_poW1, 1, 4)) > CInt(Mid(Raport_godzinW1, 1, 4)) Then
-                Praca_2 = (CInt(Mid(Raport_godzinW_poW1, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poW1, 3, 2)) - (CInt(Mid(Raport_godzinW1, 1, 2)) * 60) - (CInt(Mid(Raport_godzinW1, 3, 2)))
+        If Len(Raport_godzin2) > 3 Then Tabela_Raport.Rows(1).Cells(2).Value = Mid(Raport_godzin2, 1, 2) & ":" & Mid(Raport_godzin2, 3, 2) & Mid(Raport_godzin2, 5)
+        If Len(Raport_godzinW_po2) > 3 Then Tabela_Raport.Rows(1).Cells(3).Value = Mid(Raport_godzinW_po2, 1, 2) & ":" & Mid(Raport_godzinW_po2, 3, 2) & Mid(Raport_godzinW_po2, 5)
+        If Len(Raport_godzin2 & Raport_godzinW_po2) > 6 Then
+            If CInt(Mid(Raport_godzinW_po2, 1, 4)) > CInt(Mid(Raport_godzin2, 1, 4)) Then
+                Praca_2 = (CInt(Mid(Raport_godzinW_po2, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po2, 3, 2)) - (CInt(Mid(Raport_godzin2, 1, 2)) * 60) - (CInt(Mid(Raport_godzin2, 3, 2)))
                 Tabela_Raport.Rows(1).Cells(4).Value = Praca_2 \ 60 & ":" & Mid(100 + Praca_2 Mod 60, 2)
             End If
         End If
-        If Len(Raport_godzinP2) > 3 Then Tabela_Raport.Rows(2).Cells(2).Value = Mid(Raport_godzinP2, 1, 2) & ":" & Mid(Raport_godzinP2, 3, 2) & Mid(Raport_godzinP2, 5)
-        If Len(Raport_godzinW_poP2) > 3 Then Tabela_Raport.Rows(2).Cells(3).Value = Mid(Raport_godzinW_poP2, 1, 2) & ":" & Mid(Raport_godzinW_poP2, 3, 2) & Mid(Raport_godzinW_poP2, 5)
-        If Len(Raport_godzinP2 & Raport_godzinW_poP2) > 6 Then
-            If CInt(Mid(Raport_godzinW_poP2, 1, 4)) > CInt(Mid(Raport_godzinP2, 1, 4)) Then
-                Praca_3 = (CInt(Mid(Raport_godzinW_poP2, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poP2, 3, 2)) - (CInt(Mid(Raport_godzinP2, 1, 2)) * 60) - (CInt(Mid(Raport_godzinP2, 3, 2)))
+        If Len(Raport_godzin3) > 3 Then Tabela_Raport.Rows(2).Cells(2).Value = Mid(Raport_godzin3, 1, 2) & ":" & Mid(Raport_godzin3, 3, 2) & Mid(Raport_godzin3, 5)
+        If Len(Raport_godzinW_po3) > 3 Then Tabela_Raport.Rows(2).Cells(3).Value = Mid(Raport_godzinW_po3, 1, 2) & ":" & Mid(Raport_godzinW_po3, 3, 2) & Mid(Raport_godzinW_po3, 5)
+        If Len(Raport_godzin3 & Raport_godzinW_po3) > 6 Then
+            If CInt(Mid(Raport_godzinW_po3, 1, 4)) > CInt(Mid(Raport_godzin3, 1, 4)) Then
+                Praca_3 = (CInt(Mid(Raport_godzinW_po3, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po3, 3, 2)) - (CInt(Mid(Raport_godzin3, 1, 2)) * 60) - (CInt(Mid(Raport_godzin3, 3, 2)))
                 Tabela_Raport.Rows(2).Cells(4).Value = Praca_3 \ 60 & ":" & Mid(100 + Praca_3 Mod 60, 2)
             End If
         End If
 
-        If Len(Raport_godzinW2) > 3 Then Tabela_Raport.Rows(3).Cells(2).Value = Mid(Raport_godzinW2, 1, 2) & ":" & Mid(Raport_godzinW2, 3, 2) & Mid(Raport_godzinW2, 5)
-        If Len(Raport_godzinW_poW2) > 3 Then Tabela_Raport.Rows(3).Cells(3).Value = Mid(Raport_godzinW_poW2, 1, 2) & ":" & Mid(Raport_godzinW_poW2, 3, 2) & Mid(Raport_godzinW_poW2, 5)
-        If Len(Raport_godzinW2 & Raport_godzinW_poW2) > 6 Then
-            If CInt(Mid(Raport_godzinW_poW2, 1, 4)) > CInt(Mid(Raport_godzinW2, 1, 4)) Then
-                Praca_4 = (CInt(Mid(Raport_godzinW_poW2, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poW2, 3, 2)) - (CInt(Mid(Raport_godzinW2, 1, 2)) * 60) - (CInt(Mid(Raport_godzinW2, 3, 2)))
+        If Len(Raport_godzin4) > 3 Then Tabela_Raport.Rows(3).Cells(2).Value = Mid(Raport_godzin4, 1, 2) & ":" & Mid(Raport_godzin4, 3, 2) & Mid(Raport_godzin4, 5)
+        If Len(Raport_godzinW_po4) > 3 Then Tabela_Raport.Rows(3).Cells(3).Value = Mid(Raport_godzinW_po4, 1, 2) & ":" & Mid(Raport_godzinW_po4, 3, 2) & Mid(Raport_godzinW_po4, 5)
+        If Len(Raport_godzin4 & Raport_godzinW_po4) > 6 Then
+            If CInt(Mid(Raport_godzinW_po4, 1, 4)) > CInt(Mid(Raport_godzin4, 1, 4)) Then
+                Praca_4 = (CInt(Mid(Raport_godzinW_po4, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po4, 3, 2)) - (CInt(Mid(Raport_godzin4, 1, 2)) * 60) - (CInt(Mid(Raport_godzin4, 3, 2)))
                 Tabela_Raport.Rows(3).Cells(4).Value = Praca_4 \ 60 & ":" & Mid(100 + Praca_4 Mod 60, 2)
             End If
         End If
 
-        If Len(Raport_godzinP3) > 3 Then Tabela_Raport.Rows(4).Cells(2).Value = Mid(Raport_godzinP3, 1, 2) & ":" & Mid(Raport_godzinP3, 3, 2) & Mid(Raport_godzinP3, 5)
-        If Len(Raport_godzinW_poP3) > 3 Then Tabela_Raport.Rows(4).Cells(3).Value = Mid(Raport_godzinW_poP3, 1, 2) & ":" & Mid(Raport_godzinW_poP3, 3, 2) & Mid(Raport_godzinW_poP3, 5)
-        If Len(Raport_godzinP3 & Raport_godzinW_poP3) > 6 Then
-            If CInt(Mid(Raport_godzinW_poP3, 1, 4)) > CInt(Mid(Raport_godzinP3, 1, 4)) Then
-                Praca_5 = (CInt(Mid(Raport_godzinW_poP3, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poP3, 3, 2)) - (CInt(Mid(Raport_godzinP3, 1, 2)) * 60) - (CInt(Mid(Raport_godzinP3, 3, 2)))
+        If Len(Raport_godzin5) > 3 Then Tabela_Raport.Rows(4).Cells(2).Value = Mid(Raport_godzin5, 1, 2) & ":" & Mid(Raport_godzin5, 3, 2) & Mid(Raport_godzin5, 5)
+        If Len(Raport_godzinW_po5) > 3 Then Tabela_Raport.Rows(4).Cells(3).Value = Mid(Raport_godzinW_po5, 1, 2) & ":" & Mid(Raport_godzinW_po5, 3, 2) & Mid(Raport_godzinW_po5, 5)
+        If Len(Raport_godzin5 & Raport_godzinW_po5) > 6 Then
+            If CInt(Mid(Raport_godzinW_po5, 1, 4)) > CInt(Mid(Raport_godzin5, 1, 4)) Then
+                Praca_5 = (CInt(Mid(Raport_godzinW_po5, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po5, 3, 2)) - (CInt(Mid(Raport_godzin5, 1, 2)) * 60) - (CInt(Mid(Raport_godzin5, 3, 2)))
                 Tabela_Raport.Rows(4).Cells(4).Value = Praca_5 \ 60 & ":" & Mid(100 + Praca_5 Mod 60, 2)
             End If
         End If
-        If Len(Raport_godzinW3) > 3 Then Tabela_Raport.Rows(5).Cells(2).Value = Mid(Raport_godzinW3, 1, 2) & ":" & Mid(Raport_godzinW3, 3, 2) & Mid(Raport_godzinW3, 5)
-        If Len(Raport_godzinW_poW3) > 3 Then Tabela_Raport.Rows(5).Cells(3).Value = Mid(Raport_godzinW_poW3, 1, 2) & ":" & Mid(Raport_godzinW_poW3, 3, 2) & Mid(Raport_godzinW_poW3, 5)
-        If Len(Raport_godzinW3 & Raport_godzinW_poW3) > 6 Then
-            If CInt(Mid(Raport_godzinW_poW3, 1, 4)) > CInt(Mid(Raport_godzinW3, 1, 4)) Then
-                Praca_6 = (CInt(Mid(Raport_godzinW_poW3, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poW3, 3, 2)) - (CInt(Mid(Raport_godzinW3, 1, 2)) * 60) - (CInt(Mid(Raport_godzinW3, 3, 2)))
+        If Len(Raport_godzin6) > 3 Then Tabela_Raport.Rows(5).Cells(2).Value = Mid(Raport_godzin6, 1, 2) & ":" & Mid(Raport_godzin6, 3, 2) & Mid(Raport_godzin6, 5)
+        If Len(Raport_godzinW_po6) > 3 Then Tabela_Raport.Rows(5).Cells(3).Value = Mid(Raport_godzinW_po6, 1, 2) & ":" & Mid(Raport_godzinW_po6, 3, 2) & Mid(Raport_godzinW_po6, 5)
+        If Len(Raport_godzin6 & Raport_godzinW_po6) > 6 Then
+            If CInt(Mid(Raport_godzinW_po6, 1, 4)) > CInt(Mid(Raport_godzin6, 1, 4)) Then
+                Praca_6 = (CInt(Mid(Raport_godzinW_po6, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po6, 3, 2)) - (CInt(Mid(Raport_godzin6, 1, 2)) * 60) - (CInt(Mid(Raport_godzin6, 3, 2)))
                 Tabela_Raport.Rows(5).Cells(4).Value = Praca_6 \ 60 & ":" & Mid(100 + Praca_6 Mod 60, 2)
             End If
         End If
 
-        If Len(Raport_godzinP4) > 3 Then Tabela_Raport.Rows(6).Cells(2).Value = Mid(Raport_godzinP4, 1, 2) & ":" & Mid(Raport_godzinP4, 3, 2) & Mid(Raport_godzinP4, 5)
-        If Len(Raport_godzinW_poP4) > 3 Then Tabela_Raport.Rows(6).Cells(3).Value = Mid(Raport_godzinW_poP4, 1, 2) & ":" & Mid(Raport_godzinW_poP4, 3, 2) & Mid(Raport_godzinW_poP4, 5)
-        If Len(Raport_godzinP4 & Raport_godzinW_poP4) > 6 Then
-            If CInt(Mid(Raport_godzinW_poP4, 1, 4)) > CInt(Mid(Raport_godzinP4, 1, 4)) Then
-                Praca_7 = (CInt(Mid(Raport_godzinW_poP4, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poP4, 3, 2)) - (CInt(Mid(Raport_godzinP4, 1, 2)) * 60) - (CInt(Mid(Raport_godzinP4, 3, 2)))
+        If Len(Raport_godzin7) > 3 Then Tabela_Raport.Rows(6).Cells(2).Value = Mid(Raport_godzin7, 1, 2) & ":" & Mid(Raport_godzin7, 3, 2) & Mid(Raport_godzin7, 5)
+        If Len(Raport_godzinW_po7) > 3 Then Tabela_Raport.Rows(6).Cells(3).Value = Mid(Raport_godzinW_po7, 1, 2) & ":" & Mid(Raport_godzinW_po7, 3, 2) & Mid(Raport_godzinW_po7, 5)
+        If Len(Raport_godzin7 & Raport_godzinW_po7) > 6 Then
+            If CInt(Mid(Raport_godzinW_po7, 1, 4)) > CInt(Mid(Raport_godzin7, 1, 4)) Then
+                Praca_7 = (CInt(Mid(Raport_godzinW_po7, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po7, 3, 2)) - (CInt(Mid(Raport_godzin7, 1, 2)) * 60) - (CInt(Mid(Raport_godzin7, 3, 2)))
                 Tabela_Raport.Rows(6).Cells(4).Value = Praca_7 \ 60 & ":" & Mid(100 + Praca_7 Mod 60, 2)
             End If
         End If
-        If Len(Raport_godzinW4) > 3 Then Tabela_Raport.Rows(7).Cells(2).Value = Mid(Raport_godzinW4, 1, 2) & ":" & Mid(Raport_godzinW4, 3, 2) & Mid(Raport_godzinW4, 5)
-        If Len(Raport_godzinW_poW4) > 3 Then Tabela_Raport.Rows(7).Cells(3).Value = Mid(Raport_godzinW_poW4, 1, 2) & ":" & Mid(Raport_godzinW_poW4, 3, 2) & Mid(Raport_godzinW_poW4, 5)
-        If Len(Raport_godzinW4 & Raport_godzinW_poW4) > 6 Then
-            If CInt(Mid(Raport_godzinW_poW4, 1, 4)) > CInt(Mid(Raport_godzinW4, 1, 4)) Then
-                Praca_8 = (CInt(Mid(Raport_godzinW_poW4, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poW4, 3, 2)) - (CInt(Mid(Raport_godzinW4, 1, 2)) * 60) - (CInt(Mid(Raport_godzinW4, 3, 2)))
+        If Len(Raport_godzin8) > 3 Then Tabela_Raport.Rows(7).Cells(2).Value = Mid(Raport_godzin8, 1, 2) & ":" & Mid(Raport_godzin8, 3, 2) & Mid(Raport_godzin8, 5)
+        If Len(Raport_godzinW_po8) > 3 Then Tabela_Raport.Rows(7).Cells(3).Value = Mid(Raport_godzinW_po8, 1, 2) & ":" & Mid(Raport_godzinW_po8, 3, 2) & Mid(Raport_godzinW_po8, 5)
+        If Len(Raport_godzin8 & Raport_godzinW_po8) > 6 Then
+            If CInt(Mid(Raport_godzinW_po8, 1, 4)) > CInt(Mid(Raport_godzin8, 1, 4)) Then
+                Praca_8 = (CInt(Mid(Raport_godzinW_po8, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po8, 3, 2)) - (CInt(Mid(Raport_godzin8, 1, 2)) * 60) - (CInt(Mid(Raport_godzin8, 3, 2)))
                 Tabela_Raport.Rows(7).Cells(4).Value = Praca_8 \ 60 & ":" & Mid(100 + Praca_8 Mod 60, 2)
             End If
         End If
 
-        If Len(Raport_godzinP5) > 3 Then Tabela_Raport.Rows(8).Cells(2).Value = Mid(Raport_godzinP5, 1, 2) & ":" & Mid(Raport_godzinP5, 3, 2) & Mid(Raport_godzinP5, 5)
-        If Len(Raport_godzinW_poP5) > 3 Then Tabela_Raport.Rows(8).Cells(3).Value = Mid(Raport_godzinW_poP5, 1, 2) & ":" & Mid(Raport_godzinW_poP5, 3, 2) & Mid(Raport_godzinW_poP5, 5)
-        If Len(Raport_godzinP5 & Raport_godzinW_poP5) > 6 Then
-            If CInt(Mid(Raport_godzinW_poP5, 1, 4)) > CInt(Mid(Raport_godzinP5, 1, 4)) Then
-                Praca_9 = (CInt(Mid(Raport_godzinW_poP5, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poP5, 3, 2)) - (CInt(Mid(Raport_godzinP5, 1, 2)) * 60) - (CInt(Mid(Raport_godzinP5, 3, 2)))
+        If Len(Raport_godzin9) > 3 Then Tabela_Raport.Rows(8).Cells(2).Value = Mid(Raport_godzin9, 1, 2) & ":" & Mid(Raport_godzin9, 3, 2) & Mid(Raport_godzin9, 5)
+        If Len(Raport_godzinW_po9) > 3 Then Tabela_Raport.Rows(8).Cells(3).Value = Mid(Raport_godzinW_po9, 1, 2) & ":" & Mid(Raport_godzinW_po9, 3, 2) & Mid(Raport_godzinW_po9, 5)
+        If Len(Raport_godzin9 & Raport_godzinW_po9) > 6 Then
+            If CInt(Mid(Raport_godzinW_po9, 1, 4)) > CInt(Mid(Raport_godzin9, 1, 4)) Then
+                Praca_9 = (CInt(Mid(Raport_godzinW_po9, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po9, 3, 2)) - (CInt(Mid(Raport_godzin9, 1, 2)) * 60) - (CInt(Mid(Raport_godzin9, 3, 2)))
                 Tabela_Raport.Rows(8).Cells(4).Value = Praca_9 \ 60 & ":" & Mid(100 + Praca_9 Mod 60, 2)
             End If
         End If
-        If Len(Raport_godzinW5) > 3 Then Tabela_Raport.Rows(9).Cells(2).Value = Mid(Raport_godzinW5, 1, 2) & ":" & Mid(Raport_godzinW5, 3, 2) & Mid(Raport_godzinW5, 5)
-        If Len(Raport_godzinW_poW5) > 3 Then Tabela_Raport.Rows(9).Cells(3).Value = Mid(Raport_godzinW_poW5, 1, 2) & ":" & Mid(Raport_godzinW_poW5, 3, 2) & Mid(Raport_godzinW_poW5, 5)
-        If Len(Raport_godzinW5 & Raport_godzinW_poW5) > 6 Then
-            If CInt(Mid(Raport_godzinW_poW5, 1, 4)) > CInt(Mid(Raport_godzinW5, 1, 4)) Then
-                Praca_10 = (CInt(Mid(Raport_godzinW_poW5, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poW5, 3, 2)) - (CInt(Mid(Raport_godzinW5, 1, 2)) * 60) - (CInt(Mid(Raport_godzinW5, 3, 2)))
+        If Len(Raport_godzin10) > 3 Then Tabela_Raport.Rows(9).Cells(2).Value = Mid(Raport_godzin10, 1, 2) & ":" & Mid(Raport_godzin10, 3, 2) & Mid(Raport_godzin10, 5)
+        If Len(Raport_godzinW_po10) > 3 Then Tabela_Raport.Rows(9).Cells(3).Value = Mid(Raport_godzinW_po10, 1, 2) & ":" & Mid(Raport_godzinW_po10, 3, 2) & Mid(Raport_godzinW_po10, 5)
+        If Len(Raport_godzin10 & Raport_godzinW_po10) > 6 Then
+            If CInt(Mid(Raport_godzinW_po10, 1, 4)) > CInt(Mid(Raport_godzin10, 1, 4)) Then
+                Praca_10 = (CInt(Mid(Raport_godzinW_po10, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po10, 3, 2)) - (CInt(Mid(Raport_godzin10, 1, 2)) * 60) - (CInt(Mid(Raport_godzin10, 3, 2)))
                 Tabela_Raport.Rows(9).Cells(4).Value = Praca_10 \ 60 & ":" & Mid(100 + Praca_10 Mod 60, 2)
             End If
         End If
 
-        If Len(Raport_godzinP6) > 3 Then Tabela_Raport.Rows(10).Cells(2).Value = Mid(Raport_godzinP6, 1, 2) & ":" & Mid(Raport_godzinP6, 3, 2) & Mid(Raport_godzinP6, 5)
-        If Len(Raport_godzinW_poP6) > 3 Then Tabela_Raport.Rows(10).Cells(3).Value = Mid(Raport_godzinW_poP6, 1, 2) & ":" & Mid(Raport_godzinW_poP6, 3, 2) & Mid(Raport_godzinW_poP6, 5)
-        If Len(Raport_godzinP6 & Raport_godzinW_poP6) > 6 Then
-            If CInt(Mid(Raport_godzinW_poP6, 1, 4)) > CInt(Mid(Raport_godzinP6, 1, 4)) Then
-                Praca_11 = (CInt(Mid(Raport_godzinW_poP6, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poP6, 3, 2)) - (CInt(Mid(Raport_godzinP6, 1, 2)) * 60) - (CInt(Mid(Raport_godzinP6, 3, 2)))
+        If Len(Raport_godzin11) > 3 Then Tabela_Raport.Rows(10).Cells(2).Value = Mid(Raport_godzin11, 1, 2) & ":" & Mid(Raport_godzin11, 3, 2) & Mid(Raport_godzin11, 5)
+        If Len(Raport_godzinW_po11) > 3 Then Tabela_Raport.Rows(10).Cells(3).Value = Mid(Raport_godzinW_po11, 1, 2) & ":" & Mid(Raport_godzinW_po11, 3, 2) & Mid(Raport_godzinW_po11, 5)
+        If Len(Raport_godzin11 & Raport_godzinW_po11) > 6 Then
+            If CInt(Mid(Raport_godzinW_po11, 1, 4)) > CInt(Mid(Raport_godzin11, 1, 4)) Then
+                Praca_11 = (CInt(Mid(Raport_godzinW_po11, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po11, 3, 2)) - (CInt(Mid(Raport_godzin11, 1, 2)) * 60) - (CInt(Mid(Raport_godzin11, 3, 2)))
                 Tabela_Raport.Rows(10).Cells(4).Value = Praca_11 \ 60 & ":" & Mid(100 + Praca_11 Mod 60, 2)
             End If
         End If
-        If Len(Raport_godzinW6) > 3 Then Tabela_Raport.Rows(11).Cells(2).Value = Mid(Raport_godzinW6, 1, 2) & ":" & Mid(Raport_godzinW6, 3, 2) & Mid(Raport_godzinW6, 5)
-        If Len(Raport_godzinW_poW6) > 3 Then Tabela_Raport.Rows(11).Cells(3).Value = Mid(Raport_godzinW_poW6, 1, 2) & ":" & Mid(Raport_godzinW_poW6, 3, 2) & Mid(Raport_godzinW_poW6, 5)
-        If Len(Raport_godzinW6 & Raport_godzinW_poW6) > 6 Then
-            If CInt(Mid(Raport_godzinW_poW6, 1, 4)) > CInt(Mid(Raport_godzinW6, 1, 4)) Then
-                Praca_12 = (CInt(Mid(Raport_godzinW_poW6, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poW6, 3, 2)) - (CInt(Mid(Raport_godzinW6, 1, 2)) * 60) - (CInt(Mid(Raport_godzinW6, 3, 2)))
+        If Len(Raport_godzin12) > 3 Then Tabela_Raport.Rows(11).Cells(2).Value = Mid(Raport_godzin12, 1, 2) & ":" & Mid(Raport_godzin12, 3, 2) & Mid(Raport_godzin12, 5)
+        If Len(Raport_godzinW_po12) > 3 Then Tabela_Raport.Rows(11).Cells(3).Value = Mid(Raport_godzinW_po12, 1, 2) & ":" & Mid(Raport_godzinW_po12, 3, 2) & Mid(Raport_godzinW_po12, 5)
+        If Len(Raport_godzin12 & Raport_godzinW_po12) > 6 Then
+            If CInt(Mid(Raport_godzinW_po12, 1, 4)) > CInt(Mid(Raport_godzin12, 1, 4)) Then
+                Praca_12 = (CInt(Mid(Raport_godzinW_po12, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po12, 3, 2)) - (CInt(Mid(Raport_godzin12, 1, 2)) * 60) - (CInt(Mid(Raport_godzin12, 3, 2)))
                 Tabela_Raport.Rows(11).Cells(4).Value = Praca_12 \ 60 & ":" & Mid(100 + Praca_12 Mod 60, 2)
             End If
         End If
 
-        If Len(Raport_godzinP7) > 3 Then Tabela_Raport.Rows(12).Cells(2).Value = Mid(Raport_godzinP7, 1, 2) & ":" & Mid(Raport_godzinP7, 3, 2) & Mid(Raport_godzinP7, 5)
-        If Len(Raport_godzinW_poP7) > 3 Then Tabela_Raport.Rows(12).Cells(3).Value = Mid(Raport_godzinW_poP7, 1, 2) & ":" & Mid(Raport_godzinW_poP7, 3, 2) & Mid(Raport_godzinW_poP7, 5)
-        If Len(Raport_godzinP7 & Raport_godzinW_poP7) > 6 Then
-            If CInt(Mid(Raport_godzinW_poP7, 1, 4)) > CInt(Mid(Raport_godzinP7, 1, 4)) Then
-                Praca_13 = (CInt(Mid(Raport_godzinW_poP7, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poP7, 3, 2)) - (CInt(Mid(Raport_godzinP7, 1, 2)) * 60) - (CInt(Mid(Raport_godzinP7, 3, 2)))
+        If Len(Raport_godzin13) > 3 Then Tabela_Raport.Rows(12).Cells(2).Value = Mid(Raport_godzin13, 1, 2) & ":" & Mid(Raport_godzin13, 3, 2) & Mid(Raport_godzin13, 5)
+        If Len(Raport_godzinW_po13) > 3 Then Tabela_Raport.Rows(12).Cells(3).Value = Mid(Raport_godzinW_po13, 1, 2) & ":" & Mid(Raport_godzinW_po13, 3, 2) & Mid(Raport_godzinW_po13, 5)
+        If Len(Raport_godzin13 & Raport_godzinW_po13) > 6 Then
+            If CInt(Mid(Raport_godzinW_po13, 1, 4)) > CInt(Mid(Raport_godzin13, 1, 4)) Then
+                Praca_13 = (CInt(Mid(Raport_godzinW_po13, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po13, 3, 2)) - (CInt(Mid(Raport_godzin13, 1, 2)) * 60) - (CInt(Mid(Raport_godzin13, 3, 2)))
                 Tabela_Raport.Rows(12).Cells(4).Value = Praca_13 \ 60 & ":" & Mid(100 + Praca_13 Mod 60, 2)
             End If
         End If
-        If Len(Raport_godzinW7) > 3 Then Tabela_Raport.Rows(13).Cells(2).Value = Mid(Raport_godzinW7, 1, 2) & ":" & Mid(Raport_godzinW7, 3, 2) & Mid(Raport_godzinW7, 5)
-        If Len(Raport_godzinW_poW7) > 3 Then Tabela_Raport.Rows(13).Cells(3).Value = Mid(Raport_godzinW_poW7, 1, 2) & ":" & Mid(Raport_godzinW_poW7, 3, 2) & Mid(Raport_godzinW_poW7, 5)
-        If Len(Raport_godzinW7 & Raport_godzinW_poW7) > 6 Then
-            If CInt(Mid(Raport_godzinW_poW7, 1, 4)) > CInt(Mid(Raport_godzinW7, 1, 4)) Then
-                Praca_14 = (CInt(Mid(Raport_godzinW_poW7, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poW7, 3, 2)) - (CInt(Mid(Raport_godzinW7, 1, 2)) * 60) - (CInt(Mid(Raport_godzinW7, 3, 2)))
+        If Len(Raport_godzin14) > 3 Then Tabela_Raport.Rows(13).Cells(2).Value = Mid(Raport_godzin14, 1, 2) & ":" & Mid(Raport_godzin14, 3, 2) & Mid(Raport_godzin14, 5)
+        If Len(Raport_godzinW_po14) > 3 Then Tabela_Raport.Rows(13).Cells(3).Value = Mid(Raport_godzinW_po14, 1, 2) & ":" & Mid(Raport_godzinW_po14, 3, 2) & Mid(Raport_godzinW_po14, 5)
+        If Len(Raport_godzin14 & Raport_godzinW_po14) > 6 Then
+            If CInt(Mid(Raport_godzinW_po14, 1, 4)) > CInt(Mid(Raport_godzin14, 1, 4)) Then
+                Praca_14 = (CInt(Mid(Raport_godzinW_po14, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po14, 3, 2)) - (CInt(Mid(Raport_godzin14, 1, 2)) * 60) - (CInt(Mid(Raport_godzin14, 3, 2)))
                 Tabela_Raport.Rows(13).Cells(4).Value = Praca_14 \ 60 & ":" & Mid(100 + Praca_14 Mod 60, 2)
             End If
         End If
 
-        If Len(Raport_godzinP8) > 3 Then Tabela_Raport.Rows(14).Cells(2).Value = Mid(Raport_godzinP8, 1, 2) & ":" & Mid(Raport_godzinP8, 3, 2) & Mid(Raport_godzinP8, 5)
-        If Len(Raport_godzinW_poP8) > 3 Then Tabela_Raport.Rows(14).Cells(3).Value = Mid(Raport_godzinW_poP8, 1, 2) & ":" & Mid(Raport_godzinW_poP8, 3, 2) & Mid(Raport_godzinW_poP8, 5)
-        If Len(Raport_godzinP8 & Raport_godzinW_poP8) > 6 Then
-            If CInt(Mid(Raport_godzinW_poP8, 1, 4)) > CInt(Mid(Raport_godzinP8, 1, 4)) Then
-                Praca_15 = (CInt(Mid(Raport_godzinW_poP8, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poP8, 3, 2)) - (CInt(Mid(Raport_godzinP8, 1, 2)) * 60) - (CInt(Mid(Raport_godzinP8, 3, 2)))
+        If Len(Raport_godzin15) > 3 Then Tabela_Raport.Rows(14).Cells(2).Value = Mid(Raport_godzin15, 1, 2) & ":" & Mid(Raport_godzin15, 3, 2) & Mid(Raport_godzin15, 5)
+        If Len(Raport_godzinW_po15) > 3 Then Tabela_Raport.Rows(14).Cells(3).Value = Mid(Raport_godzinW_po15, 1, 2) & ":" & Mid(Raport_godzinW_po15, 3, 2) & Mid(Raport_godzinW_po15, 5)
+        If Len(Raport_godzin15 & Raport_godzinW_po15) > 6 Then
+            If CInt(Mid(Raport_godzinW_po15, 1, 4)) > CInt(Mid(Raport_godzin15, 1, 4)) Then
+                Praca_15 = (CInt(Mid(Raport_godzinW_po15, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po15, 3, 2)) - (CInt(Mid(Raport_godzin15, 1, 2)) * 60) - (CInt(Mid(Raport_godzin15, 3, 2)))
                 Tabela_Raport.Rows(14).Cells(4).Value = Praca_15 \ 60 & ":" & Mid(100 + Praca_15 Mod 60, 2)
             End If
         End If
-        If Len(Raport_godzinW8) > 3 Then Tabela_Raport.Rows(15).Cells(2).Value = Mid(Raport_godzinW8, 1, 2) & ":" & Mid(Raport_godzinW8, 3, 2) & Mid(Raport_godzinW8, 5)
-        If Len(Raport_godzinW_poW8) > 3 Then Tabela_Raport.Rows(15).Cells(3).Value = Mid(Raport_godzinW_poW8, 1, 2) & ":" & Mid(Raport_godzinW_poW8, 3, 2) & Mid(Raport_godzinW_poW8, 5)
-        If Len(Raport_godzinW8 & Raport_godzinW_poW8) > 6 Then
-            If CInt(Mid(Raport_godzinW_poW8, 1, 4)) > CInt(Mid(Raport_godzinW8, 1, 4)) Then
-                Praca_16 = (CInt(Mid(Raport_godzinW_poW8, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poW8, 3, 2)) - (CInt(Mid(Raport_godzinW8, 1, 2)) * 60) - (CInt(Mid(Raport_godzinW8, 3, 2)))
+        If Len(Raport_godzin16) > 3 Then Tabela_Raport.Rows(15).Cells(2).Value = Mid(Raport_godzin16, 1, 2) & ":" & Mid(Raport_godzin16, 3, 2) & Mid(Raport_godzin16, 5)
+        If Len(Raport_godzinW_po16) > 3 Then Tabela_Raport.Rows(15).Cells(3).Value = Mid(Raport_godzinW_po16, 1, 2) & ":" & Mid(Raport_godzinW_po16, 3, 2) & Mid(Raport_godzinW_po16, 5)
+        If Len(Raport_godzin16 & Raport_godzinW_po16) > 6 Then
+            If CInt(Mid(Raport_godzinW_po16, 1, 4)) > CInt(Mid(Raport_godzin16, 1, 4)) Then
+                Praca_16 = (CInt(Mid(Raport_godzinW_po16, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po16, 3, 2)) - (CInt(Mid(Raport_godzin16, 1, 2)) * 60) - (CInt(Mid(Raport_godzin16, 3, 2)))
                 Tabela_Raport.Rows(15).Cells(4).Value = Praca_16 \ 60 & ":" & Mid(100 + Praca_16 Mod 60, 2)
             End If
         End If
 
-        If Len(Raport_godzinS1) > 3 Then Tabela_Raport.Rows(16).Cells(2).Value = Mid(Raport_godzinS1, 1, 2) & ":" & Mid(Raport_godzinS1, 3, 2) & Mid(Raport_godzinS1, 5)
-        If Len(Raport_godzinW_poS1) > 3 Then Tabela_Raport.Rows(16).Cells(3).Value = Mid(Raport_godzinW_poS1, 1, 2) & ":" & Mid(Raport_godzinW_poS1, 3, 2) & Mid(Raport_godzinW_poS1, 5)
-        If Len(Raport_godzinS1 & Raport_godzinW_poS1) > 6 Then
-            If CInt(Mid(Raport_godzinW_poS1, 1, 4)) > CInt(Mid(Raport_godzinS1, 1, 4)) Then
-                Praca_17 = (CInt(Mid(Raport_godzinW_poS1, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poS1, 3, 2)) - (CInt(Mid(Raport_godzinS1, 1, 2)) * 60) - (CInt(Mid(Raport_godzinS1, 3, 2)))
+        If Len(Raport_godzin17) > 3 Then Tabela_Raport.Rows(16).Cells(2).Value = Mid(Raport_godzin17, 1, 2) & ":" & Mid(Raport_godzin17, 3, 2) & Mid(Raport_godzin17, 5)
+        If Len(Raport_godzinW_po17) > 3 Then Tabela_Raport.Rows(16).Cells(3).Value = Mid(Raport_godzinW_po17, 1, 2) & ":" & Mid(Raport_godzinW_po17, 3, 2) & Mid(Raport_godzinW_po17, 5)
+        If Len(Raport_godzin17 & Raport_godzinW_po17) > 6 Then
+            If CInt(Mid(Raport_godzinW_po17, 1, 4)) > CInt(Mid(Raport_godzin17, 1, 4)) Then
+                Praca_17 = (CInt(Mid(Raport_godzinW_po17, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po17, 3, 2)) - (CInt(Mid(Raport_godzin17, 1, 2)) * 60) - (CInt(Mid(Raport_godzin17, 3, 2)))
                 Tabela_Raport.Rows(16).Cells(4).Value = Praca_17 \ 60 & ":" & Mid(100 + Praca_17 Mod 60, 2)
             End If
         End If
-        If Len(Raport_godzinC1) > 3 Then Tabela_Raport.Rows(17).Cells(2).Value = Mid(Raport_godzinC1, 1, 2) & ":" & Mid(Raport_godzinC1, 3, 2) & Mid(Raport_godzinC1, 5)
-        If Len(Raport_godzinW_poC1) > 3 Then Tabela_Raport.Rows(17).Cells(3).Value = Mid(Raport_godzinW_poC1, 1, 2) & ":" & Mid(Raport_godzinW_poC1, 3, 2) & Mid(Raport_godzinW_poC1, 5)
-        If Len(Raport_godzinC1 & Raport_godzinW_poC1) > 6 Then
-            If CInt(Mid(Raport_godzinW_poC1, 1, 4)) > CInt(Mid(Raport_godzinC1, 1, 4)) Then
-                Praca_18 = (CInt(Mid(Raport_godzinW_poC1, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poC1, 3, 2)) - (CInt(Mid(Raport_godzinC1, 1, 2)) * 60) - (CInt(Mid(Raport_godzinC1, 3, 2)))
+        If Len(Raport_godzin18) > 3 Then Tabela_Raport.Rows(17).Cells(2).Value = Mid(Raport_godzin18, 1, 2) & ":" & Mid(Raport_godzin18, 3, 2) & Mid(Raport_godzin18, 5)
+        If Len(Raport_godzinW_po18) > 3 Then Tabela_Raport.Rows(17).Cells(3).Value = Mid(Raport_godzinW_po18, 1, 2) & ":" & Mid(Raport_godzinW_po18, 3, 2) & Mid(Raport_godzinW_po18, 5)
+        If Len(Raport_godzin18 & Raport_godzinW_po18) > 6 Then
+            If CInt(Mid(Raport_godzinW_po18, 1, 4)) > CInt(Mid(Raport_godzin18, 1, 4)) Then
+                Praca_18 = (CInt(Mid(Raport_godzinW_po18, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po18, 3, 2)) - (CInt(Mid(Raport_godzin18, 1, 2)) * 60) - (CInt(Mid(Raport_godzin18, 3, 2)))
                 Tabela_Raport.Rows(17).Cells(4).Value = Praca_18 \ 60 & ":" & Mid(100 + Praca_18 Mod 60, 2)
             End If
         End If
 
-        If Len(Raport_godzinS2) > 3 Then Tabela_Raport.Rows(18).Cells(2).Value = Mid(Raport_godzinS2, 1, 2) & ":" & Mid(Raport_godzinS2, 3, 2) & Mid(Raport_godzinS2, 5)
-        If Len(Raport_godzinW_poS2) > 3 Then Tabela_Raport.Rows(18).Cells(3).Value = Mid(Raport_godzinW_poS2, 1, 2) & ":" & Mid(Raport_godzinW_poS2, 3, 2) & Mid(Raport_godzinW_poS2, 5)
-        If Len(Raport_godzinS2 & Raport_godzinW_poS2) > 6 Then
-            If CInt(Mid(Raport_godzinW_poS2, 1, 4)) > CInt(Mid(Raport_godzinS2, 1, 4)) Then
-                Praca_19 = (CInt(Mid(Raport_godzinW_poS2, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poS2, 3, 2)) - (CInt(Mid(Raport_godzinS2, 1, 2)) * 60) - (CInt(Mid(Raport_godzinS2, 3, 2)))
+        If Len(Raport_godzin19) > 3 Then Tabela_Raport.Rows(18).Cells(2).Value = Mid(Raport_godzin19, 1, 2) & ":" & Mid(Raport_godzin19, 3, 2) & Mid(Raport_godzin19, 5)
+        If Len(Raport_godzinW_po19) > 3 Then Tabela_Raport.Rows(18).Cells(3).Value = Mid(Raport_godzinW_po19, 1, 2) & ":" & Mid(Raport_godzinW_po19, 3, 2) & Mid(Raport_godzinW_po19, 5)
+        If Len(Raport_godzin19 & Raport_godzinW_po19) > 6 Then
+            If CInt(Mid(Raport_godzinW_po19, 1, 4)) > CInt(Mid(Raport_godzin19, 1, 4)) Then
+                Praca_19 = (CInt(Mid(Raport_godzinW_po19, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po19, 3, 2)) - (CInt(Mid(Raport_godzin19, 1, 2)) * 60) - (CInt(Mid(Raport_godzin19, 3, 2)))
                 Tabela_Raport.Rows(18).Cells(4).Value = Praca_19 \ 60 & ":" & Mid(100 + Praca_19 Mod 60, 2)
             End If
         End If
-        If Len(Raport_godzinC2) > 3 Then Tabela_Raport.Rows(19).Cells(2).Value = Mid(Raport_godzinC2, 1, 2) & ":" & Mid(Raport_godzinC2, 3, 2) & Mid(Raport_godzinC2, 5)
-        If Len(Raport_godzinW_poC2) > 3 Then Tabela_Raport.Rows(19).Cells(3).Value = Mid(Raport_godzinW_poC2, 1, 2) & ":" & Mid(Raport_godzinW_poC2, 3, 2) & Mid(Raport_godzinW_poC2, 5)
-        If Len(Raport_godzinC2 & Raport_godzinW_poC2) > 6 Then
-            If CInt(Mid(Raport_godzinW_poC2, 1, 4)) > CInt(Mid(Raport_godzinC2, 1, 4)) Then
-                Praca_20 = (CInt(Mid(Raport_godzinW_poC2, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poC2, 3, 2)) - (CInt(Mid(Raport_godzinC2, 1, 2)) * 60) - (CInt(Mid(Raport_godzinC2, 3, 2)))
+        If Len(Raport_godzin20) > 3 Then Tabela_Raport.Rows(19).Cells(2).Value = Mid(Raport_godzin20, 1, 2) & ":" & Mid(Raport_godzin20, 3, 2) & Mid(Raport_godzin20, 5)
+        If Len(Raport_godzinW_po20) > 3 Then Tabela_Raport.Rows(19).Cells(3).Value = Mid(Raport_godzinW_po20, 1, 2) & ":" & Mid(Raport_godzinW_po20, 3, 2) & Mid(Raport_godzinW_po20, 5)
+        If Len(Raport_godzin20 & Raport_godzinW_po20) > 6 Then
+            If CInt(Mid(Raport_godzinW_po20, 1, 4)) > CInt(Mid(Raport_godzin20, 1, 4)) Then
+                Praca_20 = (CInt(Mid(Raport_godzinW_po20, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po20, 3, 2)) - (CInt(Mid(Raport_godzin20, 1, 2)) * 60) - (CInt(Mid(Raport_godzin20, 3, 2)))
                 Tabela_Raport.Rows(19).Cells(4).Value = Praca_20 \ 60 & ":" & Mid(100 + Praca_20 Mod 60, 2)
             End If
         End If
-        If Len(Raport_godzinS3) > 3 Then Tabela_Raport.Rows(20).Cells(2).Value = Mid(Raport_godzinS3, 1, 2) & ":" & Mid(Raport_godzinS3, 3, 2) & Mid(Raport_godzinS3, 5)
-        If Len(Raport_godzinW_poS3) > 3 Then Tabela_Raport.Rows(20).Cells(3).Value = Mid(Raport_godzinW_poS3, 1, 2) & ":" & Mid(Raport_godzinW_poS3, 3, 2) & Mid(Raport_godzinW_poS3, 5)
-        If Len(Raport_godzinS3 & Raport_godzinW_poS3) > 6 Then
-            If CInt(Mid(Raport_godzinW_poS3, 1, 4)) > CInt(Mid(Raport_godzinS3, 1, 4)) Then
-                Praca_21 = (CInt(Mid(Raport_godzinW_poS3, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poS3, 3, 2)) - (CInt(Mid(Raport_godzinS3, 1, 2)) * 60) - (CInt(Mid(Raport_godzinS3, 3, 2)))
+        If Len(Raport_godzin21) > 3 Then Tabela_Raport.Rows(20).Cells(2).Value = Mid(Raport_godzin21, 1, 2) & ":" & Mid(Raport_godzin21, 3, 2) & Mid(Raport_godzin21, 5)
+        If Len(Raport_godzinW_po21) > 3 Then Tabela_Raport.Rows(20).Cells(3).Value = Mid(Raport_godzinW_po21, 1, 2) & ":" & Mid(Raport_godzinW_po21, 3, 2) & Mid(Raport_godzinW_po21, 5)
+        If Len(Raport_godzin21 & Raport_godzinW_po21) > 6 Then
+            If CInt(Mid(Raport_godzinW_po21, 1, 4)) > CInt(Mid(Raport_godzin21, 1, 4)) Then
+                Praca_21 = (CInt(Mid(Raport_godzinW_po21, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po21, 3, 2)) - (CInt(Mid(Raport_godzin21, 1, 2)) * 60) - (CInt(Mid(Raport_godzin21, 3, 2)))
                 Tabela_Raport.Rows(20).Cells(4).Value = Praca_21 \ 60 & ":" & Mid(100 + Praca_21 Mod 60, 2)
             End If
         End If
 
-        If Len(Raport_godzinC3) > 3 Then Tabela_Raport.Rows(21).Cells(2).Value = Mid(Raport_godzinC3, 1, 2) & ":" & Mid(Raport_godzinC3, 3, 2) & Mid(Raport_godzinC3, 5)
-        If Len(Raport_godzinW_poC3) > 3 Then Tabela_Raport.Rows(21).Cells(3).Value = Mid(Raport_godzinW_poC3, 1, 2) & ":" & Mid(Raport_godzinW_poC3, 3, 2) & Mid(Raport_godzinW_poC3, 5)
-        If Len(Raport_godzinC3 & Raport_godzinW_poC3) > 6 Then
-            If CInt(Mid(Raport_godzinW_poC3, 1, 4)) > CInt(Mid(Raport_godzinC3, 1, 4)) Then
-                Praca_22 = (CInt(Mid(Raport_godzinW_poC3, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poC3, 3, 2)) - (CInt(Mid(Raport_godzinC3, 1, 2)) * 60) - (CInt(Mid(Raport_godzinC3, 3, 2)))
+        If Len(Raport_godzin22) > 3 Then Tabela_Raport.Rows(21).Cells(2).Value = Mid(Raport_godzin22, 1, 2) & ":" & Mid(Raport_godzin22, 3, 2) & Mid(Raport_godzin22, 5)
+        If Len(Raport_godzinW_po22) > 3 Then Tabela_Raport.Rows(21).Cells(3).Value = Mid(Raport_godzinW_po22, 1, 2) & ":" & Mid(Raport_godzinW_po22, 3, 2) & Mid(Raport_godzinW_po22, 5)
+        If Len(Raport_godzin22 & Raport_godzinW_po22) > 6 Then
+            If CInt(Mid(Raport_godzinW_po22, 1, 4)) > CInt(Mid(Raport_godzin22, 1, 4)) Then
+                Praca_22 = (CInt(Mid(Raport_godzinW_po22, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po22, 3, 2)) - (CInt(Mid(Raport_godzin22, 1, 2)) * 60) - (CInt(Mid(Raport_godzin22, 3, 2)))
                 Tabela_Raport.Rows(21).Cells(4).Value = Praca_22 \ 60 & ":" & Mid(100 + Praca_22 Mod 60, 2)
             End If
         End If
-        If Len(Raport_godzinS4) > 3 Then Tabela_Raport.Rows(22).Cells(2).Value = Mid(Raport_godzinS4, 1, 2) & ":" & Mid(Raport_godzinS4, 3, 2) & Mid(Raport_godzinS4, 5)
-        If Len(Raport_godzinW_poS4) > 3 Then Tabela_Raport.Rows(22).Cells(3).Value = Mid(Raport_godzinW_poS4, 1, 2) & ":" & Mid(Raport_godzinW_poS4, 3, 2) & Mid(Raport_godzinW_poS4, 5)
-        If Len(Raport_godzinS4 & Raport_godzinW_poS4) > 6 Then
-            If CInt(Mid(Raport_godzinW_poS4, 1, 4)) > CInt(Mid(Raport_godzinS4, 1, 4)) Then
-                Praca_23 = (CInt(Mid(Raport_godzinW_poS4, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poS4, 3, 2)) - (CInt(Mid(Raport_godzinS4, 1, 2)) * 60) - (CInt(Mid(Raport_godzinS4, 3, 2)))
+        If Len(Raport_godzin23) > 3 Then Tabela_Raport.Rows(22).Cells(2).Value = Mid(Raport_godzin23, 1, 2) & ":" & Mid(Raport_godzin23, 3, 2) & Mid(Raport_godzin23, 5)
+        If Len(Raport_godzinW_po23) > 3 Then Tabela_Raport.Rows(22).Cells(3).Value = Mid(Raport_godzinW_po23, 1, 2) & ":" & Mid(Raport_godzinW_po23, 3, 2) & Mid(Raport_godzinW_po23, 5)
+        If Len(Raport_godzin23 & Raport_godzinW_po23) > 6 Then
+            If CInt(Mid(Raport_godzinW_po23, 1, 4)) > CInt(Mid(Raport_godzin23, 1, 4)) Then
+                Praca_23 = (CInt(Mid(Raport_godzinW_po23, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po23, 3, 2)) - (CInt(Mid(Raport_godzin23, 1, 2)) * 60) - (CInt(Mid(Raport_godzin23, 3, 2)))
                 Tabela_Raport.Rows(22).Cells(4).Value = Praca_23 \ 60 & ":" & Mid(100 + Praca_23 Mod 60, 2)
             End If
         End If
 
-        If Len(Raport_godzinC4) > 3 Then Tabela_Raport.Rows(23).Cells(2).Value = Mid(Raport_godzinC4, 1, 2) & ":" & Mid(Raport_godzinC4, 3, 2) & Mid(Raport_godzinC4, 5)
-        If Len(Raport_godzinW_poC4) > 3 Then Tabela_Raport.Rows(23).Cells(3).Value = Mid(Raport_godzinW_poC4, 1, 2) & ":" & Mid(Raport_godzinW_poC4, 3, 2) & Mid(Raport_godzinW_poC4, 5)
-        If Len(Raport_godzinC4 & Raport_godzinW_poC4) > 6 Then
-            If CInt(Mid(Raport_godzinW_poC4, 1, 4)) > CInt(Mid(Raport_godzinC4, 1, 4)) Then
-                Praca_24 = (CInt(Mid(Raport_godzinW_poC4, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poC4, 3, 2)) - (CInt(Mid(Raport_godzinC4, 1, 2)) * 60) - (CInt(Mid(Raport_godzinC4, 3, 2)))
+        If Len(Raport_godzin24) > 3 Then Tabela_Raport.Rows(23).Cells(2).Value = Mid(Raport_godzin24, 1, 2) & ":" & Mid(Raport_godzin24, 3, 2) & Mid(Raport_godzin24, 5)
+        If Len(Raport_godzinW_po24) > 3 Then Tabela_Raport.Rows(23).Cells(3).Value = Mid(Raport_godzinW_po24, 1, 2) & ":" & Mid(Raport_godzinW_po24, 3, 2) & Mid(Raport_godzinW_po24, 5)
+        If Len(Raport_godzin24 & Raport_godzinW_po24) > 6 Then
+            If CInt(Mid(Raport_godzinW_po24, 1, 4)) > CInt(Mid(Raport_godzin24, 1, 4)) Then
+                Praca_24 = (CInt(Mid(Raport_godzinW_po24, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po24, 3, 2)) - (CInt(Mid(Raport_godzin24, 1, 2)) * 60) - (CInt(Mid(Raport_godzin24, 3, 2)))
                 Tabela_Raport.Rows(23).Cells(4).Value = Praca_24 \ 60 & ":" & Mid(100 + Praca_24 Mod 60, 2)
             End If
         End If
-        If Len(Raport_godzinS5) > 3 Then Tabela_Raport.Rows(24).Cells(2).Value = Mid(Raport_godzinS5, 1, 2) & ":" & Mid(Raport_godzinS5, 3, 2) & Mid(Raport_godzinS5, 5)
-        If Len(Raport_godzinW_poS5) > 3 Then Tabela_Raport.Rows(24).Cells(3).Value = Mid(Raport_godzinW_poS5, 1, 2) & ":" & Mid(Raport_godzinW_poS5, 3, 2) & Mid(Raport_godzinW_poS5, 5)
-        If Len(Raport_godzinS5 & Raport_godzinW_poS5) > 6 Then
-            If CInt(Mid(Raport_godzinW_poS5, 1, 4)) > CInt(Mid(Raport_godzinS5, 1, 4)) Then
-                Praca_25 = (CInt(Mid(Raport_godzinW_poS5, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poS5, 3, 2)) - (CInt(Mid(Raport_godzinS5, 1, 2)) * 60) - (CInt(Mid(Raport_godzinS5, 3, 2)))
+        If Len(Raport_godzin25) > 3 Then Tabela_Raport.Rows(24).Cells(2).Value = Mid(Raport_godzin25, 1, 2) & ":" & Mid(Raport_godzin25, 3, 2) & Mid(Raport_godzin25, 5)
+        If Len(Raport_godzinW_po25) > 3 Then Tabela_Raport.Rows(24).Cells(3).Value = Mid(Raport_godzinW_po25, 1, 2) & ":" & Mid(Raport_godzinW_po25, 3, 2) & Mid(Raport_godzinW_po25, 5)
+        If Len(Raport_godzin25 & Raport_godzinW_po25) > 6 Then
+            If CInt(Mid(Raport_godzinW_po25, 1, 4)) > CInt(Mid(Raport_godzin25, 1, 4)) Then
+                Praca_25 = (CInt(Mid(Raport_godzinW_po25, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po25, 3, 2)) - (CInt(Mid(Raport_godzin25, 1, 2)) * 60) - (CInt(Mid(Raport_godzin25, 3, 2)))
                 Tabela_Raport.Rows(24).Cells(4).Value = Praca_25 \ 60 & ":" & Mid(100 + Praca_25 Mod 60, 2)
             End If
         End If
 
-        If Len(Raport_godzinC5) > 3 Then Tabela_Raport.Rows(25).Cells(2).Value = Mid(Raport_godzinC5, 1, 2) & ":" & Mid(Raport_godzinC5, 3, 2) & Mid(Raport_godzinC5, 5)
-        If Len(Raport_godzinW_poC5) > 3 Then Tabela_Raport.Rows(25).Cells(3).Value = Mid(Raport_godzinW_poC5, 1, 2) & ":" & Mid(Raport_godzinW_poC5, 3, 2) & Mid(Raport_godzinW_poC5, 5)
-        If Len(Raport_godzinC5 & Raport_godzinW_poC5) > 6 Then
-            If CInt(Mid(Raport_godzinW_poC5, 1, 4)) > CInt(Mid(Raport_godzinC5, 1, 4)) Then
-                Praca_26 = (CInt(Mid(Raport_godzinW_poC5, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poC5, 3, 2)) - (CInt(Mid(Raport_godzinC5, 1, 2)) * 60) - (CInt(Mid(Raport_godzinC5, 3, 2)))
+        If Len(Raport_godzin26) > 3 Then Tabela_Raport.Rows(25).Cells(2).Value = Mid(Raport_godzin26, 1, 2) & ":" & Mid(Raport_godzin26, 3, 2) & Mid(Raport_godzin26, 5)
+        If Len(Raport_godzinW_po26) > 3 Then Tabela_Raport.Rows(25).Cells(3).Value = Mid(Raport_godzinW_po26, 1, 2) & ":" & Mid(Raport_godzinW_po26, 3, 2) & Mid(Raport_godzinW_po26, 5)
+        If Len(Raport_godzin26 & Raport_godzinW_po26) > 6 Then
+            If CInt(Mid(Raport_godzinW_po26, 1, 4)) > CInt(Mid(Raport_godzin26, 1, 4)) Then
+                Praca_26 = (CInt(Mid(Raport_godzinW_po26, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po26, 3, 2)) - (CInt(Mid(Raport_godzin26, 1, 2)) * 60) - (CInt(Mid(Raport_godzin26, 3, 2)))
                 Tabela_Raport.Rows(25).Cells(4).Value = Praca_26 \ 60 & ":" & Mid(100 + Praca_26 Mod 60, 2)
             End If
         End If
-        If Len(Raport_godzinS6) > 3 Then Tabela_Raport.Rows(26).Cells(2).Value = Mid(Raport_godzinS6, 1, 2) & ":" & Mid(Raport_godzinS6, 3, 2) & Mid(Raport_godzinS6, 5)
-        If Len(Raport_godzinW_poS6) > 3 Then Tabela_Raport.Rows(26).Cells(3).Value = Mid(Raport_godzinW_poS6, 1, 2) & ":" & Mid(Raport_godzinW_poS6, 3, 2) & Mid(Raport_godzinW_poS6, 5)
-        If Len(Raport_godzinS6 & Raport_godzinW_poS6) > 6 Then
-            If CInt(Mid(Raport_godzinW_poS6, 1, 4)) > CInt(Mid(Raport_godzinS6, 1, 4)) Then
-                Praca_27 = (CInt(Mid(Raport_godzinW_poS6, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poS6, 3, 2)) - (CInt(Mid(Raport_godzinS6, 1, 2)) * 60) - (CInt(Mid(Raport_godzinS6, 3, 2)))
+        If Len(Raport_godzin27) > 3 Then Tabela_Raport.Rows(26).Cells(2).Value = Mid(Raport_godzin27, 1, 2) & ":" & Mid(Raport_godzin27, 3, 2) & Mid(Raport_godzin27, 5)
+        If Len(Raport_godzinW_po27) > 3 Then Tabela_Raport.Rows(26).Cells(3).Value = Mid(Raport_godzinW_po27, 1, 2) & ":" & Mid(Raport_godzinW_po27, 3, 2) & Mid(Raport_godzinW_po27, 5)
+        If Len(Raport_godzin27 & Raport_godzinW_po27) > 6 Then
+            If CInt(Mid(Raport_godzinW_po27, 1, 4)) > CInt(Mid(Raport_godzin27, 1, 4)) Then
+                Praca_27 = (CInt(Mid(Raport_godzinW_po27, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po27, 3, 2)) - (CInt(Mid(Raport_godzin27, 1, 2)) * 60) - (CInt(Mid(Raport_godzin27, 3, 2)))
                 Tabela_Raport.Rows(26).Cells(4).Value = Praca_27 \ 60 & ":" & Mid(100 + Praca_27 Mod 60, 2)
             End If
         End If
-        If Len(Raport_godzinC6) > 3 Then Tabela_Raport.Rows(27).Cells(2).Value = Mid(Raport_godzinC6, 1, 2) & ":" & Mid(Raport_godzinC6, 3, 2) & Mid(Raport_godzinC6, 5)
-        If Len(Raport_godzinW_poC6) > 3 Then Tabela_Raport.Rows(27).Cells(3).Value = Mid(Raport_godzinW_poC6, 1, 2) & ":" & Mid(Raport_godzinW_poC6, 3, 2) & Mid(Raport_godzinW_poC6, 5)
-        If Len(Raport_godzinC6 & Raport_godzinW_poC6) > 6 Then
-            If CInt(Mid(Raport_godzinW_poC6, 1, 4)) > CInt(Mid(Raport_godzinC6, 1, 4)) Then
-                Praca_28 = (CInt(Mid(Raport_godzinW_poC6, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poC6, 3, 2)) - (CInt(Mid(Raport_godzinC6, 1, 2)) * 60) - (CInt(Mid(Raport_godzinC6, 3, 2)))
+        If Len(Raport_godzin28) > 3 Then Tabela_Raport.Rows(27).Cells(2).Value = Mid(Raport_godzin28, 1, 2) & ":" & Mid(Raport_godzin28, 3, 2) & Mid(Raport_godzin28, 5)
+        If Len(Raport_godzinW_po28) > 3 Then Tabela_Raport.Rows(27).Cells(3).Value = Mid(Raport_godzinW_po28, 1, 2) & ":" & Mid(Raport_godzinW_po28, 3, 2) & Mid(Raport_godzinW_po28, 5)
+        If Len(Raport_godzin28 & Raport_godzinW_po28) > 6 Then
+            If CInt(Mid(Raport_godzinW_po28, 1, 4)) > CInt(Mid(Raport_godzin28, 1, 4)) Then
+                Praca_28 = (CInt(Mid(Raport_godzinW_po28, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po28, 3, 2)) - (CInt(Mid(Raport_godzin28, 1, 2)) * 60) - (CInt(Mid(Raport_godzin28, 3, 2)))
                 Tabela_Raport.Rows(27).Cells(4).Value = Praca_28 \ 60 & ":" & Mid(100 + Praca_28 Mod 60, 2)
             End If
         End If
 
-        If Len(Raport_godzinS7) > 3 Then Tabela_Raport.Rows(28).Cells(2).Value = Mid(Raport_godzinS7, 1, 2) & ":" & Mid(Raport_godzinS7, 3, 2) & Mid(Raport_godzinS7, 5)
-        If Len(Raport_godzinW_poS7) > 3 Then Tabela_Raport.Rows(28).Cells(3).Value = Mid(Raport_godzinW_poS7, 1, 2) & ":" & Mid(Raport_godzinW_poS7, 3, 2) & Mid(Raport_godzinW_poS7, 5)
-        If Len(Raport_godzinS7 & Raport_godzinW_poS7) > 6 Then
-            If CInt(Mid(Raport_godzinW_poS7, 1, 4)) > CInt(Mid(Raport_godzinS7, 1, 4)) Then
-                Praca_29 = (CInt(Mid(Raport_godzinW_poS7, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poS7, 3, 2)) - (CInt(Mid(Raport_godzinS7, 1, 2)) * 60) - (CInt(Mid(Raport_godzinS7, 3, 2)))
+        If Len(Raport_godzin29) > 3 Then Tabela_Raport.Rows(28).Cells(2).Value = Mid(Raport_godzin29, 1, 2) & ":" & Mid(Raport_godzin29, 3, 2) & Mid(Raport_godzin29, 5)
+        If Len(Raport_godzinW_po29) > 3 Then Tabela_Raport.Rows(28).Cells(3).Value = Mid(Raport_godzinW_po29, 1, 2) & ":" & Mid(Raport_godzinW_po29, 3, 2) & Mid(Raport_godzinW_po29, 5)
+        If Len(Raport_godzin29 & Raport_godzinW_po29) > 6 Then
+            If CInt(Mid(Raport_godzinW_po29, 1, 4)) > CInt(Mid(Raport_godzin29, 1, 4)) Then
+                Praca_29 = (CInt(Mid(Raport_godzinW_po29, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po29, 3, 2)) - (CInt(Mid(Raport_godzin29, 1, 2)) * 60) - (CInt(Mid(Raport_godzin29, 3, 2)))
                 Tabela_Raport.Rows(28).Cells(4).Value = Praca_29 \ 60 & ":" & Mid(100 + Praca_29 Mod 60, 2)
             End If
         End If
-        If Len(Raport_godzinC7) > 3 Then Tabela_Raport.Rows(29).Cells(2).Value = Mid(Raport_godzinC7, 1, 2) & ":" & Mid(Raport_godzinC7, 3, 2) & Mid(Raport_godzinC7, 5)
-        If Len(Raport_godzinW_poC7) > 3 Then Tabela_Raport.Rows(29).Cells(3).Value = Mid(Raport_godzinW_poC7, 1, 2) & ":" & Mid(Raport_godzinW_poC7, 3, 2) & Mid(Raport_godzinW_poC7, 5)
-        If Len(Raport_godzinC7 & Raport_godzinW_poC7) > 6 Then
-            If CInt(Mid(Raport_godzinW_poC7, 1, 4)) > CInt(Mid(Raport_godzinC7, 1, 4)) Then
-                Praca_30 = (CInt(Mid(Raport_godzinW_poC7, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poC7, 3, 2)) - (CInt(Mid(Raport_godzinC7, 1, 2)) * 60) - (CInt(Mid(Raport_godzinC7, 3, 2)))
+        If Len(Raport_godzin30) > 3 Then Tabela_Raport.Rows(29).Cells(2).Value = Mid(Raport_godzin30, 1, 2) & ":" & Mid(Raport_godzin30, 3, 2) & Mid(Raport_godzin30, 5)
+        If Len(Raport_godzinW_po30) > 3 Then Tabela_Raport.Rows(29).Cells(3).Value = Mid(Raport_godzinW_po30, 1, 2) & ":" & Mid(Raport_godzinW_po30, 3, 2) & Mid(Raport_godzinW_po30, 5)
+        If Len(Raport_godzin30 & Raport_godzinW_po30) > 6 Then
+            If CInt(Mid(Raport_godzinW_po30, 1, 4)) > CInt(Mid(Raport_godzin30, 1, 4)) Then
+                Praca_30 = (CInt(Mid(Raport_godzinW_po30, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po30, 3, 2)) - (CInt(Mid(Raport_godzin30, 1, 2)) * 60) - (CInt(Mid(Raport_godzin30, 3, 2)))
                 Tabela_Raport.Rows(29).Cells(4).Value = Praca_30 \ 60 & ":" & Mid(100 + Praca_30 Mod 60, 2)
             End If
         End If
 
-        If Len(Raport_godzinS8) > 3 Then Tabela_Raport.Rows(30).Cells(2).Value = Mid(Raport_godzinS8, 1, 2) & ":" & Mid(Raport_godzinS8, 3, 2) & Mid(Raport_godzinS8, 5)
-        If Len(Raport_godzinW_poS8) > 3 Then Tabela_Raport.Rows(30).Cells(3).Value = Mid(Raport_godzinW_poS8, 1, 2) & ":" & Mid(Raport_godzinW_poS8, 3, 2) & Mid(Raport_godzinW_poS8, 5)
-        If Len(Raport_godzinS8 & Raport_godzinW_poS8) > 6 Then
-            If CInt(Mid(Raport_godzinW_poS8, 1, 4)) > CInt(Mid(Raport_godzinS8, 1, 4)) Then
-                Praca_31 = (CInt(Mid(Raport_godzinW_poS8, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_poS8, 3, 2)) - (CInt(Mid(Raport_godzinS8, 1, 2)) * 60) - (CInt(Mid(Raport_godzinS8, 3, 2)))
+        If Len(Raport_godzin31) > 3 Then Tabela_Raport.Rows(30).Cells(2).Value = Mid(Raport_godzin31, 1, 2) & ":" & Mid(Raport_godzin31, 3, 2) & Mid(Raport_godzin31, 5)
+        If Len(Raport_godzinW_po31) > 3 Then Tabela_Raport.Rows(30).Cells(3).Value = Mid(Raport_godzinW_po31, 1, 2) & ":" & Mid(Raport_godzinW_po31, 3, 2) & Mid(Raport_godzinW_po31, 5)
+        If Len(Raport_godzin31 & Raport_godzinW_po31) > 6 Then
+            If CInt(Mid(Raport_godzinW_po31, 1, 4)) > CInt(Mid(Raport_godzin31, 1, 4)) Then
+                Praca_31 = (CInt(Mid(Raport_godzinW_po31, 1, 2)) * 60) + CInt(Mid(Raport_godzinW_po31, 3, 2)) - (CInt(Mid(Raport_godzin31, 1, 2)) * 60) - (CInt(Mid(Raport_godzin31, 3, 2)))
                 Tabela_Raport.Rows(30).Cells(4).Value = Praca_31 \ 60 & ":" & Mid(100 + Praca_31 Mod 60, 2)
             End If
         End If
