@@ -315,7 +315,7 @@ Import_danych_z_pliku:
             ' importowanie danych
             FileOpen(2, "C:\Zalvanix\osoby.txt", OpenMode.Input)
 
-Pobieraj_dantnych:
+Pobieraj_danych:
 
             Dim Dane_linia As String = ""
             Input(2, Dane_linia)
@@ -329,7 +329,7 @@ Pobieraj_dantnych:
             Recordset10.Fields("NazwiskoImie").Value = Mid(Dane_linia, InStr(Dane_linia & " ", " ") + 1)
             Recordset10.Update()
 
-            GoTo Pobieraj_dantnych
+            GoTo Pobieraj_danych
 
 Koniec_pobierania:
 
@@ -686,12 +686,12 @@ Wpisuj_karty_w_petli:
             Exit Sub
         End If
 
-        Dim polaczenie As String
-        polaczenie = "SELECT * FROM karty WHERE [Lp] LIKE '" & Autonumer & "'"
+        Dim polecenie As String
+        polecenie = "SELECT * FROM karty WHERE [Lp] LIKE '" & Autonumer & "'"
 
         Recordset10 = New ADODB.Recordset
         Recordset10.ActiveConnection = Connection5
-        Recordset10.Open(polaczenie, Connection5, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+        Recordset10.Open(polecenie, Connection5, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
 
         If Recordset10.RecordCount = 1 Then
             If "a" & Recordset10.Fields("NumKarty").Value = "a" Then
@@ -807,12 +807,12 @@ Sprawdz_karty_w_petli:
             Exit Sub
         End If
 
-        Dim polaczenie As String
-        polaczenie = "SELECT * FROM karty WHERE [Lp] LIKE '" & Autonumer & "'"
+        Dim polecenie As String
+        polecenie = "SELECT * FROM karty WHERE [Lp] LIKE '" & Autonumer & "'"
         Dim Recordset7 As ADODB.Recordset
         Recordset7 = New ADODB.Recordset
         Recordset7.ActiveConnection = Connection7
-        Recordset7.Open(polaczenie, Connection7, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+        Recordset7.Open(polecenie, Connection7, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
 
         If Recordset7.RecordCount = 1 Then
             Karta = Recordset7.Fields("NumKarty").Value
@@ -1022,7 +1022,7 @@ Powtarzaj:
 
         Dim Sw0 As String = "EB"
         Dim Sw1 As String = "BB"
-        Dim Dlugosc As String = "56"
+        Dim Rozkaz As String = "56"
         Dim Adres_inst As String = Dec_Hex(Ktora)
         Dim Adres_HI As String = Dec_Hex(AdrHI)
         Dim Adres_LO As String = Dec_Hex(AdrLO)
@@ -1071,7 +1071,7 @@ Powtarzaj:
         Dim CRC_16_H As String = "00"
         Dim CRC_16_L As String = "00"
 
-        LiczbaCCITTdoPoliczenia = Sw0 & Sw1 & Dlugosc & Adres_inst & Adres_HI & Adres_LO & _
+        LiczbaCCITTdoPoliczenia = Sw0 & Sw1 & Rozkaz & Adres_inst & Adres_HI & Adres_LO & _
         D0 & D1 & D2 & D3 & D4 & D5 & D6 & D7 & D8 & D9 & D10 & D11 & D12 & D13 & D14 & D15 & D16 & CRC_16_H & CRC_16_L
 
         LICZENIE_CCITT_ZALVANIX()
@@ -1083,7 +1083,7 @@ Powtarzaj:
 
         ' pakowanie danych
 
-        Dim Send_string As String = Chr(Hex_Dec(Sw0)) & Chr(Hex_Dec(Sw1)) & Chr(Hex_Dec(Dlugosc)) & Chr(Hex_Dec(Adres_inst)) & _
+        Dim Send_string As String = Chr(Hex_Dec(Sw0)) & Chr(Hex_Dec(Sw1)) & Chr(Hex_Dec(Rozkaz)) & Chr(Hex_Dec(Adres_inst)) & _
         Chr(Hex_Dec(Adres_HI)) & Chr(Hex_Dec(Adres_LO)) & _
         Chr(Hex_Dec(D0)) & Chr(Hex_Dec(D1)) & Chr(Hex_Dec(D2)) & Chr(Hex_Dec(D3)) & Chr(Hex_Dec(D4)) & _
         Chr(Hex_Dec(D5)) & Chr(Hex_Dec(D6)) & Chr(Hex_Dec(D7)) & Chr(Hex_Dec(D8)) & _
@@ -1268,7 +1268,7 @@ Powtarzaj:
 
         Dim Sw0 As String = "EB"
         Dim Sw1 As String = "BB"
-        Dim Dlugosc As String = "57"
+        Dim Rozkaz As String = "57"
         Dim Adres_inst As String = Dec_Hex(Ktora)
         Dim Adres_HI As String = Dec_Hex(AdrHI)
         Dim Adres_LO As String = Dec_Hex(AdrLO)
@@ -1293,7 +1293,7 @@ Powtarzaj:
 
         Dim CRC_16_L As String = "00"
 
-        LiczbaCCITTdoPoliczenia = Sw0 & Sw1 & Dlugosc & Adres_inst & Adres_HI & Adres_LO & _
+        LiczbaCCITTdoPoliczenia = Sw0 & Sw1 & Rozkaz & Adres_inst & Adres_HI & Adres_LO & _
         D0 & D1 & D2 & D3 & D4 & D5 & D6 & D7 & D8 & D9 & D10 & D11 & D12 & D13 & _
         D14 & D15 & D16 & CRC_16_H & CRC_16_L
 
@@ -1305,7 +1305,7 @@ Powtarzaj:
         Tasma.Value = 2
 
         ' pakowanie danych
-        Dim Send_string As String = Chr(Hex_Dec(Sw0)) & Chr(Hex_Dec(Sw1)) & Chr(Hex_Dec(Dlugosc)) & _
+        Dim Send_string As String = Chr(Hex_Dec(Sw0)) & Chr(Hex_Dec(Sw1)) & Chr(Hex_Dec(Rozkaz)) & _
         Chr(Hex_Dec(Adres_inst)) & Chr(Hex_Dec(Adres_HI)) & Chr(Hex_Dec(Adres_LO)) & _
         Chr(Hex_Dec(D0)) & Chr(Hex_Dec(D1)) & Chr(Hex_Dec(D2)) & Chr(Hex_Dec(D3)) & Chr(Hex_Dec(D4)) & _
         Chr(Hex_Dec(D5)) & Chr(Hex_Dec(D6)) & Chr(Hex_Dec(D7)) & Chr(Hex_Dec(D8)) & _

@@ -15,11 +15,11 @@ Partial Public Class Konfiguracja
         ' Reset on every call so that a failure from an earlier run does not carry over. "tak"
         ' marks a failed run.
         Blad_Odczytu_Danych = "nie"
-        Dim Data As Byte()
+        Dim BytesToSend As Byte()
 
         ' Counts the retries left. Four retries plus the first send give five attempts. The fifth
         ' failure sets the error flag.
-        Dim tak As Integer = 4
+        Dim N_Proby As Integer = 4
         Tasma.Maximum = 4
         Tasma.Value = 0
 
@@ -105,9 +105,9 @@ Partial Public Class Konfiguracja
             Receive.IsBackground = True
             Receive.Start()
             '******************************************************************************************************************************
-            Data = System.Text.Encoding.Default.GetBytes(ramka)
+            BytesToSend = System.Text.Encoding.Default.GetBytes(ramka)
             '******************************************************************************************************************************
-            Client.Send(Data, Data.Length, ClientEP)
+            Client.Send(BytesToSend, BytesToSend.Length, ClientEP)
             ' Timer returns seconds as a Double. Storing it in an Integer rounds it, so the wait
             ' below lasts between about 1.5 and 2.5 seconds.
             CzasStart = DateAndTime.Timer
@@ -191,14 +191,14 @@ Partial Public Class Konfiguracja
             ' A reply counts only when its last two bytes equal the checksum computed from its
             ' first 23. Any other outcome, including no reply in the window, is a failed attempt.
             If Od24A + Od25A = Zmienne_publiczne.Dec_Hex(CRC_H) & Zmienne_publiczne.Dec_Hex(CRC_L) Then Exit Do
-            If tak = 0 Then
+            If N_Proby = 0 Then
                 Blad_Odczytu_Danych = "tak"
                 Exit Do
             End If
-            tak = tak - 1
+            N_Proby = N_Proby - 1
             ' The bar moves one step per failed attempt: 1 after the first failure, 4 after the
             ' fourth.
-            Tasma.Value = Tasma.Maximum - tak
+            Tasma.Value = Tasma.Maximum - N_Proby
             Sleep(500)
         Loop
         ' The bar is cleared whether the erase succeeded or every attempt failed.

@@ -45,13 +45,13 @@ Partial Public Class Konfiguracja
             txt_Nazwa_urzadzenia.Text = Tabela_Kontrolery.CurrentRow.Cells("Nazwa").Value
             Me.Refresh()
             Dim Polozenie As String
-            Dim Patch As New ADODB.Connection
-            Patch.Open(string_bazy)
+            Dim Polaczenie As New ADODB.Connection
+            Polaczenie.Open(string_bazy)
             Dim Rec As ADODB.Recordset
             Polozenie = "SELECT * FROM gate WHERE [Num] LIKE '" & Ktora & "%' "
             Rec = New ADODB.Recordset
-            Rec.ActiveConnection = Patch
-            Rec.Open(Polozenie, Patch, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+            Rec.ActiveConnection = Polaczenie
+            Rec.Open(Polozenie, Polaczenie, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
             'wyszukaj adres i port
             PortBR = Rec.Fields("Port").Value
             AdresBR = Rec.Fields("Adres").Value
@@ -82,8 +82,8 @@ Partial Public Class Konfiguracja
                 Polozenie2 = "SELECT * FROM gate WHERE [Num] LIKE '" & Ktora & "%' "
                 Dim Rec2 As ADODB.Recordset
                 Rec2 = New ADODB.Recordset
-                Rec2.ActiveConnection = Patch
-                Rec2.Open(Polozenie, Patch, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+                Rec2.ActiveConnection = Polaczenie
+                Rec2.Open(Polozenie, Polaczenie, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
                 Rec2.Fields("Status").Value = ""
                 Rec2.Fields("Typ").Value = Od2A
                 Rec2.Update()
@@ -94,7 +94,7 @@ Partial Public Class Konfiguracja
                 Tabela_Kontrolery.CurrentRow.Cells("Godzina").Value = ""
                 Tabela_Kontrolery.CurrentRow.Cells("Urzadzenie").Value = ""
             End If
-            Patch.Close()
+            Polaczenie.Close()
             txt_Nazwa_urzadzenia.Text = NazwaBR
             txt_Nazwa_urzadzenia.Refresh()
             ' Save and set-time both check TypBR, and it becomes E3 only when the reader reported
@@ -146,13 +146,13 @@ Partial Public Class Konfiguracja
             If Len(txt_Adres_IP.Text) = 0 Then MsgBox("Proszę wpisać Adres IP", MsgBoxStyle.Critical, "Zalvanix") : Exit Sub
 
             Dim Dzialanie1 As String
-            Dim Patch As New ADODB.Connection
+            Dim Polaczenie As New ADODB.Connection
             Dim Rec As ADODB.Recordset
             Dzialanie1 = "SELECT * FROM gate ORDER By Lp"
-            Patch.Open(string_bazy)
+            Polaczenie.Open(string_bazy)
             Rec = New ADODB.Recordset
-            Rec.ActiveConnection = Patch
-            Rec.Open(Dzialanie1, Patch, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+            Rec.ActiveConnection = Polaczenie
+            Rec.Open(Dzialanie1, Polaczenie, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
             Dim nr As String
             nr = "0"
             If Rec.RecordCount = 0 Then
@@ -172,7 +172,7 @@ Partial Public Class Konfiguracja
             Rec.Fields("Port").Value = txt_Port.Text
             Rec.Update()
             Rec.Close()
-            Patch.Close()
+            Polaczenie.Close()
 
             txt_Nazwa_urzadzenia.Text = ""
             txt_Nazwa_urzadzenia.Refresh()
@@ -185,12 +185,12 @@ Partial Public Class Konfiguracja
             If TypBR = "E3" Then
                 Dim Polozenie As String
                 Polozenie = "SELECT * FROM gate WHERE [Num] LIKE '" & Ktora & "%' "
-                Dim Patch As New ADODB.Connection
-                Patch.Open(string_bazy)
+                Dim Polaczenie As New ADODB.Connection
+                Polaczenie.Open(string_bazy)
                 Dim Rec As ADODB.Recordset
                 Rec = New ADODB.Recordset
-                Rec.ActiveConnection = Patch
-                Rec.Open(Polozenie, Patch, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+                Rec.ActiveConnection = Polaczenie
+                Rec.Open(Polozenie, Polaczenie, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
                 Rec.Fields("Adres").Value = txt_Adres_IP.Text
                 Rec.Fields("Port").Value = txt_Port.Text
                 Rec.Fields("Nazwa").Value = txt_Nazwa_urzadzenia.Text
@@ -222,25 +222,25 @@ Partial Public Class Konfiguracja
                 Par16 = "00" : Par17 = "00" : Par18 = "00" : Par19 = "00" : Par20 = "00"
                 Rec.Update()
                 Rec.Close()
-                Patch.Close()
+                Polaczenie.Close()
                 RCP_X_Wpisz_parametry_uzytkownika()
                 Frame2430.Visible = False
             Else
 
                 Dim Polozenie As String
                 Polozenie = "SELECT * FROM gate WHERE [Num] LIKE '" & Ktora & "%' "
-                Dim Patch As New ADODB.Connection
-                Patch.Open(string_bazy)
+                Dim Polaczenie As New ADODB.Connection
+                Polaczenie.Open(string_bazy)
                 Dim Rec As ADODB.Recordset
                 Rec = New ADODB.Recordset
-                Rec.ActiveConnection = Patch
-                Rec.Open(Polozenie, Patch, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+                Rec.ActiveConnection = Polaczenie
+                Rec.Open(Polozenie, Polaczenie, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
                 Rec.Fields("Nazwa").Value = txt_Nazwa_urzadzenia.Text
                 Rec.Fields("Adres").Value = txt_Adres_IP.Text
                 Rec.Fields("Port").Value = txt_Port.Text
                 Rec.Update()
                 Rec.Close()
-                Patch.Close()
+                Polaczenie.Close()
             End If
         End If
         Wpisz_nazwy_Kontrolerow()
@@ -280,16 +280,16 @@ Partial Public Class Konfiguracja
         If Odp = MsgBoxResult.Ok Then
             Dim Dzialanie As String : Dim Rec As ADODB.Recordset
             Dzialanie = "SELECT * FROM gate ORDER By Lp"
-            Dim Patch As New ADODB.Connection : Patch.Open(string_bazy)
+            Dim Polaczenie As New ADODB.Connection : Polaczenie.Open(string_bazy)
             Rec = New ADODB.Recordset
-            Rec.ActiveConnection = Patch
-            Rec.Open(Dzialanie, Patch, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
+            Rec.ActiveConnection = Polaczenie
+            Rec.Open(Dzialanie, Polaczenie, CursorTypeEnum.adOpenStatic, LockTypeEnum.adLockOptimistic)
             ' This removes the row with the highest Lp, not the selected row. With an empty table
             ' MoveLast raises an error, which On Error Resume Next skips.
             Rec.MoveLast()
             Rec.Delete()
             Rec.Close()
-            Patch.Close()
+            Polaczenie.Close()
             Wpisz_nazwy_Kontrolerow()
         End If
     End Sub

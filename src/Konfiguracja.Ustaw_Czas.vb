@@ -83,8 +83,8 @@ Czytaj_Jeszcze_Raz_RCP:
         ' Wysyłanie zapytania od klienta do serwera:
         Dim DataTime As DateTime
         DataTime = Date.Now
-        Dim U_World As String
-        Dim Dot As String
+        Dim Nadawca As String
+        Dim Odbiorca As String
         Dim X1 As String
         Dim X2 As String
         Dim X3 As String
@@ -111,8 +111,8 @@ Czytaj_Jeszcze_Raz_RCP:
 
         Dim t As System.Threading.Thread
         Dim remoteIPEndPoint As IPEndPoint
-        U_World = "EB"
-        Dot = "BB"
+        Nadawca = "EB"
+        Odbiorca = "BB"
         X1 = "51"
         X2 = Dec_Hex(Ktora)
         ' Adding 100 and keeping two characters pads to two digits: 7 becomes 107, then 07.
@@ -141,7 +141,7 @@ Czytaj_Jeszcze_Raz_RCP:
         X23 = "00"
         ' The checksum is taken over all 25 positions with the last two as 00, and only afterwards
         ' are X22 and X23 replaced by CRC_H and CRC_L; the reply is checked the same way.
-        LiczbaCCITTdoPoliczenia = U_World & Dot & X1 & X2 & X3 & X4 & X5 & X6 & X7 & X8 & X9 & X10 & X11 & X12 & X13 & X14 & X15 & X16 & X17 & X18 & X19 & X20 & X21 & X22 & X23
+        LiczbaCCITTdoPoliczenia = Nadawca & Odbiorca & X1 & X2 & X3 & X4 & X5 & X6 & X7 & X8 & X9 & X10 & X11 & X12 & X13 & X14 & X15 & X16 & X17 & X18 & X19 & X20 & X21 & X22 & X23
 
         'Liczenie CCITT
         LICZENIE_CCITT_ZALVANIX()
@@ -149,8 +149,8 @@ Czytaj_Jeszcze_Raz_RCP:
         X23 = Dec_Hex(CRC_L)
         Me.Refresh()
         Dim DoWyslania As String
-        DoWyslania = (Chr(Hex_Dec(U_World))) & _
-                     (Chr(Hex_Dec(Dot))) & _
+        DoWyslania = (Chr(Hex_Dec(Nadawca))) & _
+                     (Chr(Hex_Dec(Odbiorca))) & _
                      (Chr(Hex_Dec(X1))) & _
                      (Chr(Hex_Dec(X2))) & _
                      (Chr(Hex_Dec(X3))) & _

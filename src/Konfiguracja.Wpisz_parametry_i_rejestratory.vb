@@ -78,12 +78,12 @@ Partial Public Class Konfiguracja
             Przyszlo_LAN = ""
 
             Dim Client_receive As Threading.Thread
-            Dim MobileEP As System.Net.IPEndPoint
-            Dim netStream As Byte()
+            Dim remoteEP As System.Net.IPEndPoint
+            Dim Blok_do_wyslania As Byte()
 
             Dim start_zn As String = "EB"
             Dim ID As String = "BB"
-            Dim prostokąt As String = "52"
+            Dim Rozkaz As String = "52"
             Dim A1 As String = Par1
             Dim A2 As String = Par2
             Dim A3 As String = Par3
@@ -106,26 +106,26 @@ Partial Public Class Konfiguracja
             Dim A19 As String = Par19
             Dim A20 As String = Par20
 
-            Dim len1 As String = "00"
-            Dim len2 As String = "00"
+            Dim CRC_16_H As String = "00"
+            Dim CRC_16_L As String = "00"
 
             ' The checksum input has the same 25-byte layout as the frame, with both checksum
             ' positions as "00". The header and all 20 parameters are therefore covered.
-            LiczbaCCITTdoPoliczenia = start_zn & ID & prostokąt & A1 & A2 & A3 & A4 & A5 & A6 & A7 & A8 & A9 & A10 & A11 & A12 & A13 & A14 & A15 & A16 & A17 & A18 & A19 & A20 & len1 & len2
+            LiczbaCCITTdoPoliczenia = start_zn & ID & Rozkaz & A1 & A2 & A3 & A4 & A5 & A6 & A7 & A8 & A9 & A10 & A11 & A12 & A13 & A14 & A15 & A16 & A17 & A18 & A19 & A20 & CRC_16_H & CRC_16_L
 
             LICZENIE_CCITT_ZALVANIX()
 
-            len1 = Dec_Hex(CRC_H)
-            len2 = Dec_Hex(CRC_L)
+            CRC_16_H = Dec_Hex(CRC_H)
+            CRC_16_L = Dec_Hex(CRC_L)
 
 
             Me.Refresh()
 
             ' Each two-digit hex text becomes one character, giving 25 in all. The order must
             ' match the checksum string above, or the controller will reject the frame.
-            sSend = Chr(Hex_Dec(start_zn)) & Chr(Hex_Dec(ID)) & Chr(Hex_Dec(prostokąt)) & Chr(Hex_Dec(A1)) & Chr(Hex_Dec(A2)) & Chr(Hex_Dec(A3)) & Chr(Hex_Dec(A4)) & Chr(Hex_Dec(A5)) & Chr(Hex_Dec(A6)) & Chr(Hex_Dec(A7)) & Chr(Hex_Dec(A8)) & Chr(Hex_Dec(A9)) & Chr(Hex_Dec(A10)) & Chr(Hex_Dec(A11)) & Chr(Hex_Dec(A12)) & Chr(Hex_Dec(A13)) & Chr(Hex_Dec(A14)) & Chr(Hex_Dec(A15)) & Chr(Hex_Dec(A16)) & Chr(Hex_Dec(A17)) & Chr(Hex_Dec(A18)) & Chr(Hex_Dec(A19)) & Chr(Hex_Dec(A20)) & Chr(Hex_Dec(len1)) & Chr(Hex_Dec(len2))
+            sSend = Chr(Hex_Dec(start_zn)) & Chr(Hex_Dec(ID)) & Chr(Hex_Dec(Rozkaz)) & Chr(Hex_Dec(A1)) & Chr(Hex_Dec(A2)) & Chr(Hex_Dec(A3)) & Chr(Hex_Dec(A4)) & Chr(Hex_Dec(A5)) & Chr(Hex_Dec(A6)) & Chr(Hex_Dec(A7)) & Chr(Hex_Dec(A8)) & Chr(Hex_Dec(A9)) & Chr(Hex_Dec(A10)) & Chr(Hex_Dec(A11)) & Chr(Hex_Dec(A12)) & Chr(Hex_Dec(A13)) & Chr(Hex_Dec(A14)) & Chr(Hex_Dec(A15)) & Chr(Hex_Dec(A16)) & Chr(Hex_Dec(A17)) & Chr(Hex_Dec(A18)) & Chr(Hex_Dec(A19)) & Chr(Hex_Dec(A20)) & Chr(Hex_Dec(CRC_16_H)) & Chr(Hex_Dec(CRC_16_L))
 
-            MobileEP = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(AdresBR), PortBR)
+            remoteEP = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(AdresBR), PortBR)
 
             ' The receiver is started before Send, so a fast reply is not missed. As a background
             ' thread it does not keep the process alive on exit.
@@ -135,9 +135,9 @@ Partial Public Class Konfiguracja
             Client_receive.Start() ' Odczyt
 
             ' Send data
-            netStream = Encoding.Default.GetBytes(sSend)
+            Blok_do_wyslania = Encoding.Default.GetBytes(sSend)
 
-            Client.Send(netStream, netStream.Length, MobileEP) 'wysyłamy dane
+            Client.Send(Blok_do_wyslania, Blok_do_wyslania.Length, remoteEP) 'wysyłamy dane
 
             CzasStart = Microsoft.VisualBasic.Timer
 
@@ -236,7 +236,7 @@ Partial Public Class Konfiguracja
                 Tasma.Value = Tasma.Maximum - i2
                 Sleep(500)
             End If
-        Loop While 1 < 2
+        Loop
         ' The bar is cleared on both success and failure.
         Tasma.Value = 0
     End Sub

@@ -21,8 +21,8 @@ Partial Public Class Zdarzenia
         Dim LicznikA As Int16 = 0
         Dim t As System.Threading.Thread
         Blad_Odczytu_Danych = "nie"
-        Dim PrywatnyZegar As Integer
-        PrywatnyZegar = 20
+        Dim Proby_odczytu As Integer
+        Proby_odczytu = 20
 ZAPYTAJ_PONOWNIE2:
         ' Wysyła i odbiera końcówki kart z danej linii
         Tasma.Value = 0
@@ -230,11 +230,11 @@ PONOWNIE:
         ' A timed-out or corrupt reply fails this test. The same address is then asked again,
         ' because the address only moves after OK2.
         If Od24A & Od25A = Dec_Hex(CRC_H) & Dec_Hex(CRC_L) Then GoTo OK2
-        ' PrywatnyZegar is set only once per call, so the 20 retries are shared by all blocks of
+        ' Proby_odczytu is set only once per call, so the 20 retries are shared by all blocks of
         ' one read rather than given to each block.
-        If PrywatnyZegar <> 0 Then
-            PrywatnyZegar = PrywatnyZegar - 1
-            Tasma.Value = Tasma.Maximum - PrywatnyZegar
+        If Proby_odczytu <> 0 Then
+            Proby_odczytu = Proby_odczytu - 1
+            Tasma.Value = Tasma.Maximum - Proby_odczytu
             ' Each retry takes about four seconds, the pause plus the wait. The bar reaches 21
             ' when no retries are left.
             Call Sleep(1000)

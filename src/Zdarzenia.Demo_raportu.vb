@@ -8,7 +8,7 @@ Imports System.Data.OleDb
 Partial Public Class Zdarzenia
     Inherits System.Windows.Forms.Form
 
-    Private Sub Klawisz_test_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TEST_wczytanie_demo_06_2018.Click
+    Private Sub TEST_wczytanie_demo_06_2018_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TEST_wczytanie_demo_06_2018.Click
 
         ' Any line that fails is skipped and the rest of the handler still runs, so errors here
         ' show no message.

@@ -33,8 +33,8 @@ Partial Public Class Zdarzenia
         ' Pen widths are in the same millimetre units as the coordinates. The 0.3 pen draws the
         ' heavy rules above and below the table. The 0.1 pen draws the thin rule under the header
         ' row.
-        Dim szululki_b As New XPen(XColors.Black, 0.3)
-        Dim szululki_k As New XPen(XColors.Black, 0.1)
+        Dim pioro_grube As New XPen(XColors.Black, 0.3)
+        Dim pioro_cienkie As New XPen(XColors.Black, 0.1)
 
         ' Unicode encoding lets Polish letters such as "ś" in "Wyjście", and any in the employee
         ' name, be drawn as typed.
@@ -64,7 +64,7 @@ Partial Public Class Zdarzenia
 
         wiersz = 64
         ' Top rule of the table, running from x 25 to 150, 1 mm above the header row at 65.
-        gfx.DrawLine(szululki_b, 25, wiersz, 150, wiersz)
+        gfx.DrawLine(pioro_grube, 25, wiersz, 150, wiersz)
 
         wiersz = 65
         ' Columns start every 20 mm at x 30, 50, 70, 90, 110 and 130. Text is neither clipped nor
@@ -80,7 +80,7 @@ Partial Public Class Zdarzenia
         gfx.DrawString("Czas pracy", font_00_03, XBrushes.Black, New XRect(130, wiersz, 0, 0), XStringFormats.TopLeft)
 
         ' Thin rule at 69.5, between the header text at 65 and the first day row at 70.
-        gfx.DrawLine(szululki_k, 25, wiersz + 4.5, 150, wiersz + 4.5)
+        gfx.DrawLine(pioro_cienkie, 25, wiersz + 4.5, 150, wiersz + 4.5)
 
         ' day 1
         wiersz = 70
@@ -367,7 +367,7 @@ Partial Public Class Zdarzenia
 
         wiersz = 225
         ' Bottom rule at 225, 5 mm below the day-31 row, separating the days from the totals line.
-        gfx.DrawLine(szululki_b, 25, wiersz, 150, wiersz)
+        gfx.DrawLine(pioro_grube, 25, wiersz, 150, wiersz)
 
         wiersz = 230
         ' The monthly totals are read from row index 31, only from columns 4 and 5. This keeps

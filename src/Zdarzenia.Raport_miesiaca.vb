@@ -3,12 +3,12 @@ Partial Public Class Zdarzenia
 #Region "Obsługa klawiszy"
 
     ''' <summary>
-    ''' Handler for the search button. It fills the report grid for the card in Raport_karta, for
+    ''' Handler for the report button. It fills the report grid for the card in Raport_karta, for
     ''' the month given by Raport_rok and Raport_miesiac, and then totals the hours. On Error Resume
     ''' Next covers the whole method. Any statement that fails, such as CInt on a non-numeric time
     ''' field, is passed over and the method carries on with the next statement.
     ''' </summary>
-    Private Sub Klawisz_szukaj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Klawisz_raport_miesiaca.Click
+    Private Sub Klawisz_raport_miesiaca_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Klawisz_raport_miesiaca.Click
         On Error Resume Next
         ' Clear the grid first, so that a second search, or one stopped by the check below, never
         ' shows the previous person's rows.

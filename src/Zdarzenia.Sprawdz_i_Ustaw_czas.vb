@@ -38,13 +38,13 @@ Ponow:
                 ' Shown as day-month-year, with "20" put before the two-digit year in Od6A.
                 Tabela_Rejestratory.Rows(a).Cells("Data").Value = Od8A & "-" & Od7A & "-20" & Od6A
                 Tabela_Rejestratory.Rows(a).Cells("Godzina").Value = Od9A & ":" & Od10A
-                Dim Kfac As Integer = 0
+                Dim Liczba_zdarzen As Integer = 0
                 ' Od12..Od14 form one 24-bit value, divided by 16. For example, 0,1,0 gives 256 /
                 ' 16 = 16 events.
-                Kfac = (Od12 * 256 * 256 + Od13 * 256 + Od14) / 16
-                Tabela_Rejestratory.Rows(a).Cells("Zdarzen").Value = CStr(Kfac)
+                Liczba_zdarzen = (Od12 * 256 * 256 + Od13 * 256 + Od14) / 16
+                Tabela_Rejestratory.Rows(a).Cells("Zdarzen").Value = CStr(Liczba_zdarzen)
                 ' Integer percentage of 8192 events. For example, 4096 gives 50 %.
-                Tabela_Rejestratory.Rows(a).Cells("Zajeta").Value = CStr(Kfac * 100 \ 8192) & " %"
+                Tabela_Rejestratory.Rows(a).Cells("Zajeta").Value = CStr(Liczba_zdarzen * 100 \ 8192) & " %"
             Else ' jesli blad odczytu
                 Tabela_Rejestratory.Rows(a).Cells("Status").Value = "ERR"
                 Tabela_Rejestratory.Rows(a).Cells("Data").Value = ""

@@ -42,7 +42,7 @@ Partial Public Class Zdarzenia
         Od19A = "" : Od20A = "" : Od21A = "" : Od22A = "" : Od23A = "" : Od24A = "" : Od25A = ""
         Przyszlo_LAN = ""
 
-        Dim Packets As System.Threading.Thread
+        Dim ReceiveThread As System.Threading.Thread
         Dim EndPoint As System.Net.IPEndPoint
         Dim ID_A As String = "EB"
         Dim ID_B As String = "BB"
@@ -79,9 +79,9 @@ Partial Public Class Zdarzenia
         CRC_H_Str = Dec_Hex(CRC_H)
         CRC_L_Str = Dec_Hex(CRC_L)
         Me.Refresh()
-        Dim TXserialPort As String
+        Dim WysylanyCiag As String
         ' Each two-digit hex field becomes one character, giving the 25-byte frame.
-        TXserialPort = _
+        WysylanyCiag = _
   Chr(Hex_Dec(ID_A)) & _
   Chr(Hex_Dec(ID_B)) & _
   Chr(Hex_Dec(Rozkaz_A)) & _
@@ -112,10 +112,10 @@ Partial Public Class Zdarzenia
         ' The receiving thread is started before the query is sent so an early reply is not lost;
         ' as a background thread it does not keep the application running.
         Przyszlo_LAN = ""
-        Packets = New System.Threading.Thread(AddressOf Receivedata)
-        Packets.IsBackground = True
-        Packets.Start()
-        DaneLAN = System.Text.Encoding.Default.GetBytes(TXserialPort)
+        ReceiveThread = New System.Threading.Thread(AddressOf Receivedata)
+        ReceiveThread.IsBackground = True
+        ReceiveThread.Start()
+        DaneLAN = System.Text.Encoding.Default.GetBytes(WysylanyCiag)
         Client.Send(DaneLAN, DaneLAN.Length, EndPoint)
         ' Timer counts seconds since midnight and is stored here as an Integer, so the wait is
         ' about two seconds, not exact.

@@ -15,7 +15,7 @@ Partial Public Class Zdarzenia
         ' The 0.3 width is used for the outer rules at the top and bottom of the table.
         Dim myPen As Pen = New Pen(Drawing.Color.Black, 0.3)
         ' The 0.1 width is used only for the thin rule under the headings.
-        Dim mająca As Drawing.Pen = New Pen(Drawing.Color.Black, 0.1) ' mająca cieniutka wgłębienie
+        Dim pioro_cienkie As Drawing.Pen = New Pen(Drawing.Color.Black, 0.1)
 
         Dim tex As String = ""
         Dim wiersz As String
@@ -28,7 +28,7 @@ Partial Public Class Zdarzenia
         Dim xt, yt As Integer
         ' From here on every coordinate is in millimetres, with x from 25 to 150 and y from 30 to
         ' 230. Pen widths are read in the same units when a line is drawn, so myPen is 0.3 mm and
-        ' mająca 0.1 mm wide even though both are created before this line. Fonts keep their size
+        ' pioro_cienkie 0.1 mm wide even though both are created before this line. Fonts keep their size
         ' in points, the default of the Font constructor used below, so they do not scale with
         ' PageUnit.
         ev.Graphics.PageUnit = GraphicsUnit.Millimeter
@@ -68,7 +68,7 @@ Partial Public Class Zdarzenia
 
         ' yt is an Integer, but adding 4.5F gives a Single. The rule under the headings therefore
         ' sits at 69.5 mm, half a millimetre above the first data row at 70 mm.
-        ev.Graphics.DrawLine(mająca, 25, yt + 4.5F, 150, yt + 4.5F)
+        ev.Graphics.DrawLine(pioro_cienkie, 25, yt + 4.5F, 150, yt + 4.5F)
 
         ' Data rows follow a fixed grid. Row i of Tabela_Raport goes at y = 70 + 5 × i mm for i =
         ' 0 to 30, so row 12 is at 130 mm and row 30 at 220 mm. Cell c goes at x = 30 + 20 × c mm
