@@ -32,7 +32,7 @@ Partial Public Class Konfiguracja
             'tu jest uwspolnieniowanie programu
             Dim iAddress As IPAddress
             Dim myEndPoint As IPEndPoint
-            LGC = "EB"             'uk³ad Logic
+            LGC = "EB"             'układ Logic
             PPV0 = "BB" : PPV1 = "55" : PPV2 = Dec_Hex(Ktora)
             PPV3 = "00" : PPV4 = "00" : PPV5 = "00" : PPV6 = "00" : PPV7 = "00" : PPV8 = "00" : PPV9 = "00"
             LN1 = "00" : LN2 = "00" : LN3 = "00" : LN4 = "00" : LN5 = "00" : LN6 = "00" : LN7 = "00" : LN8 = "00"
@@ -84,7 +84,7 @@ Partial Public Class Konfiguracja
                         Od25 = Hex_Dec(Od25A)
                         ' The reply checksum is computed the same way as the command's: bytes 1 to
                         ' 23 with the two checksum bytes replaced by zeros.
-                        LiczbaCCITTdoPoliczenia = Od1A & Od2A & Od3A & Od4A & Od5A & Od6A & Od7A & Od8A & Od9A & Od10A & Od11A & Od12A & Od13A & Od14A & Od15A & Od16A & Od17A & Od18A & Od19A & Od20A & Od21A & Od22A & Od23A & "0000" 'sta³a tu powinno byc 25 bajtow
+                        LiczbaCCITTdoPoliczenia = Od1A & Od2A & Od3A & Od4A & Od5A & Od6A & Od7A & Od8A & Od9A & Od10A & Od11A & Od12A & Od13A & Od14A & Od15A & Od16A & Od17A & Od18A & Od19A & Od20A & Od21A & Od22A & Od23A & "0000" 'stała tu powinno byc 25 bajtow
                         LICZENIE_CCITT_ZALVANIX()                                                                      'stala tu powinno byc 0000 na koncu
                         Exit While
                     End If

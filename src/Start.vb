@@ -87,7 +87,6 @@ Partial Public Class Start
 
         DB_daneRcp_stan = 0
         BazaDanychDaneRcp = New ADODB.Connection
-        BazaDanychDaneRcp = New ADODB.Connection
 
         string_bazy = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=C:\Zalvanix\zalvanix_rcp.mdb;Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
         BazaDanychDaneRcp.Open(string_bazy)
