@@ -27,7 +27,7 @@ Partial Public Class Konfiguracja
             Od16A = "" : Od17A = "" : Od18A = "" : Przyszlo_LAN = ""
             Od19A = "" : Od20A = "" : Od21A = "" : Od22A = "" : Od23A = "" : Od24A = "" : Od25A = ""
             Dim PPV0, PPV1, PPV2, PPV3, PPV4, PPV5, PPV6, PPV7, PPV8, PPV9 As String
-            Dim LGC, LN1, LN2, LN3, LN4, LN5, LN6, LN7, LN8, LN9, LN10, LN11, LN12, CRCH, CRCL, Polecenie As String
+            Dim LGC, LN1, LN2, LN3, LN4, LN5, LN6, LN7, LN8, LN9, LN10, LN11, LN12, CRCH, CRCL, ramka As String
             Dim ThreadReadData As Threading.Thread                            'czytanie danych odebranych
             'tu jest uwspolnieniowanie programu
             Dim iAddress As IPAddress
@@ -46,7 +46,7 @@ Partial Public Class Konfiguracja
             CRCH = Dec_Hex(CRC_H) : CRCL = Dec_Hex(CRC_L)
             Me.Refresh()
             ' The frame is 25 bytes: EB, ten PPV bytes, twelve LN bytes and two checksum bytes.
-            Polecenie = Chr(Hex_Dec(LGC)) & Chr(Hex_Dec(PPV0)) & Chr(Hex_Dec(PPV1)) & Chr(Hex_Dec(PPV2)) & Chr(Hex_Dec(PPV3)) & Chr(Hex_Dec(PPV4)) & Chr(Hex_Dec(PPV5)) & Chr(Hex_Dec(PPV6)) & Chr(Hex_Dec(PPV7)) & Chr(Hex_Dec(PPV8)) & Chr(Hex_Dec(PPV9)) & Chr(Hex_Dec(LN1)) & Chr(Hex_Dec(LN2)) & Chr(Hex_Dec(LN3)) & Chr(Hex_Dec(LN4)) & Chr(Hex_Dec(LN5)) & Chr(Hex_Dec(LN6)) & Chr(Hex_Dec(LN7)) & Chr(Hex_Dec(LN8)) & Chr(Hex_Dec(LN9)) & Chr(Hex_Dec(LN10)) & Chr(Hex_Dec(LN11)) & Chr(Hex_Dec(LN12)) & Chr(Hex_Dec(CRCH)) & Chr(Hex_Dec(CRCL))
+            ramka = Chr(Hex_Dec(LGC)) & Chr(Hex_Dec(PPV0)) & Chr(Hex_Dec(PPV1)) & Chr(Hex_Dec(PPV2)) & Chr(Hex_Dec(PPV3)) & Chr(Hex_Dec(PPV4)) & Chr(Hex_Dec(PPV5)) & Chr(Hex_Dec(PPV6)) & Chr(Hex_Dec(PPV7)) & Chr(Hex_Dec(PPV8)) & Chr(Hex_Dec(PPV9)) & Chr(Hex_Dec(LN1)) & Chr(Hex_Dec(LN2)) & Chr(Hex_Dec(LN3)) & Chr(Hex_Dec(LN4)) & Chr(Hex_Dec(LN5)) & Chr(Hex_Dec(LN6)) & Chr(Hex_Dec(LN7)) & Chr(Hex_Dec(LN8)) & Chr(Hex_Dec(LN9)) & Chr(Hex_Dec(LN10)) & Chr(Hex_Dec(LN11)) & Chr(Hex_Dec(LN12)) & Chr(Hex_Dec(CRCH)) & Chr(Hex_Dec(CRCL))
             iAddress = IPAddress.Parse(AdresBR)
             myEndPoint = New System.Net.IPEndPoint(iAddress, PortBR)
 
@@ -55,7 +55,7 @@ Partial Public Class Konfiguracja
             ThreadReadData = New Threading.Thread(AddressOf Receivedata)    'uruchamia rownolegly model obslugi receive LAN
             ThreadReadData.IsBackground = True                                       'nie konczy pracy w tle
             ThreadReadData.Start()
-            BytesToSend = System.Text.Encoding.Default.GetBytes(Polecenie)
+            BytesToSend = System.Text.Encoding.Default.GetBytes(ramka)
             Client.Send(BytesToSend, BytesToSend.Length, myEndPoint)
             'po wyslaniu czeka na odebranie danych z odpytywanej przez LAN elektroniki
             CzasStart = DateAndTime.Timer

@@ -11,7 +11,7 @@ Partial Public Class Zdarzenia
         ' Any failing statement is skipped and the next one runs.
         On Error Resume Next
         Scieszka_do_zapisu_pliku_PDF = ""
-        Dim object1
+        Dim Plik
         Dim okno_dialogowe_zapisu_PDF As New SaveFileDialog()
         okno_dialogowe_zapisu_PDF.Filter = ("Adobe Acrobat Document (.pdf)|*.pdf")
         okno_dialogowe_zapisu_PDF.FilterIndex = 1
@@ -27,22 +27,22 @@ Partial Public Class Zdarzenia
 
             'otwarcie pliku o domyslnej nazwie 
 
-            object1 = okno_dialogowe_zapisu_PDF.OpenFile()         'sciezka do pliku jest ustawiona
+            Plik = okno_dialogowe_zapisu_PDF.OpenFile()         'sciezka do pliku jest ustawiona
 
-            If (object1 IsNot Nothing) Then
+            If (Plik IsNot Nothing) Then
 
                 Scieszka_do_zapisu_pliku_PDF = okno_dialogowe_zapisu_PDF.FileName
 
                 ' OpenFile creates the file. The handle is closed here so the PDF writer can open
                 ' the same path.
-                object1.Close()
+                Plik.Close()
 
             End If
 
         Else
             Exit Sub
         End If
-        object1 = Nothing
+        Plik = Nothing
         Me.Refresh()
 
         ' The path stays empty when the chosen file cannot be opened, and is emptied when the PDF

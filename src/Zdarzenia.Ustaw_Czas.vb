@@ -85,7 +85,7 @@ Partial Public Class Zdarzenia
 
             Dim WysylanyCiag As String
             Dim Czas_Teraz As DateTime = DateTime.Now()
-            Dim Thread As System.Threading.Thread
+            Dim ReceiveThread As System.Threading.Thread
             Dim Bajt1 As String = "EB"
             Dim Bajt2 As String = "BB"
             Dim Bajt3 As String = "51" ' zapytanie o 25 bajtow 
@@ -132,9 +132,9 @@ Partial Public Class Zdarzenia
             e = New System.Net.IPEndPoint(System.Net.IPAddress.Parse(AdresBR), PortBR)
             ' The receiving thread is started before Send so that a fast reply is not missed.
             ' IsBackground keeps it from holding the process open.
-            Thread = New System.Threading.Thread(AddressOf Receivedata)
-            Thread.IsBackground = True
-            Thread.Start()
+            ReceiveThread = New System.Threading.Thread(AddressOf Receivedata)
+            ReceiveThread.IsBackground = True
+            ReceiveThread.Start()
             SendBytes = System.Text.Encoding.Default.GetBytes(WysylanyCiag)
             Client.Send(SendBytes, SendBytes.Length, e)
             ' CzasStart is an Integer, so the fraction of Timer (seconds since midnight) is
