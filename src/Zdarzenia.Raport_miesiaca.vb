@@ -490,8 +490,6 @@ Partial Public Class Zdarzenia
                             If "a" & Raport_godzinW_po16 = "a" Or Mid(Raport_godzinW_po16, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po16 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "17" Then
-                            ' Exit values follow the same switch: W_poS1 day 17, W_poC1 day 18, up
-                            ' to W_poS8 day 31.
                             If "a" & Raport_godzinW_po17 = "a" Or Mid(Raport_godzinW_po17, 1, 4) < (CInt(Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2))) Then Raport_godzinW_po17 = Mid(Wiersz, 33, 2) & Mid(Wiersz, 35, 2)
 
                         ElseIf Mid(Wiersz, 31, 2) = "18" Then

@@ -28,9 +28,9 @@ Partial Public Class Zdarzenia
         Dim xt, yt As Integer
         ' From here on every coordinate is in millimetres, with x from 25 to 150 and y from 30 to
         ' 230. Pen widths are read in the same units when a line is drawn, so myPen is 0.3 mm and
-        ' pioro_cienkie 0.1 mm wide even though both are created before this line. Fonts keep their size
-        ' in points, the default of the Font constructor used below, so they do not scale with
-        ' PageUnit.
+        ' pioro_cienkie 0.1 mm wide even though both are created before this line. Fonts keep their
+        ' size in points, the default of the Font constructor used below, so they do not scale
+        ' with PageUnit.
         ev.Graphics.PageUnit = GraphicsUnit.Millimeter
 
 
